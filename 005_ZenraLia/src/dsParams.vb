@@ -1,0 +1,5 @@
+Partial Class dsParams
+    Partial Public Class tblParamsDataTable
+    End Class
+
+End Class

@@ -1,0 +1,54 @@
+Partial Class frmMain
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents mnuDefaultReason As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuCheckForUpdates As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuExecSQL As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuBudgetDraft As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents NOTIF As System.Windows.Forms.NotifyIcon
+    Friend WithEvents mnuLicense As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator8 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator9 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuDocTemplates As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator10 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuGroupInOut As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuInOutReport As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuCashBook As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuSumCustSup As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuSumCustSupCodes As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator11 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuClientsPath As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuBill As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuBills As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuReceiptTemplates As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuReceipt As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuReceipts As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuPriceList As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuFriends As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuCashMems As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuCashFriends As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuMemberFields As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuFriendFields As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator12 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuUsers As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuLog As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SEP01 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents btnMembers As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btnFriends As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btnSuppliers As System.Windows.Forms.ToolStripButton
+    Friend WithEvents SEP002 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents cboBudgetYears As System.Windows.Forms.ToolStripComboBox
+    Friend WithEvents SEP003 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents btnBudget As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btnCashBook As System.Windows.Forms.ToolStripButton
+    Friend WithEvents mnuModifsReport As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuCancellations As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuBudgetHistory As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator13 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuDeposits As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuBankAccounts As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuWithdraws As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuTaxes As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuCertifs As System.Windows.Forms.ToolStripMenuItem
+End Class
