@@ -2,7 +2,7 @@ Imports System.Reflection
 Imports System.IO
 
 Public Class clsSettings
-    Public Shared WindowsVolume As String = IO.Path.GetDirectoryName(Environment.GetFolderPath(Environment.SpecialFolder.ProgramFiles))
+    Public Shared WindowsVolume As String = If(Environment.GetEnvironmentVariable("ZENRALIA_ROOT"), IO.Path.GetDirectoryName(Environment.GetFolderPath(Environment.SpecialFolder.ProgramFiles)))
     Public Shared AppRoot As String = WindowsVolume & "jalsaren.gr"
     Public Shared AppBackupPath As String = WindowsVolume & "jalsaren.gr\Passe-Partout\backup"
     Public Shared HelpPath As String = WindowsVolume & "jalsaren.gr\Passe-Partout\help"

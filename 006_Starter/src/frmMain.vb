@@ -3,7 +3,7 @@ Public Class frmMain
     ''' Parent of Program Files: "C:\Program Files" gives "C:\", whose trailing backslash lets
     ''' AppDataPath append directly.
     ''' </summary>
-    Dim WindowsVolume As String = IO.Path.GetDirectoryName(Environment.GetFolderPath(Environment.SpecialFolder.ProgramFiles))
+    Dim WindowsVolume As String = If(Environment.GetEnvironmentVariable("ZENRALIA_ROOT"), IO.Path.GetDirectoryName(Environment.GetFolderPath(Environment.SpecialFolder.ProgramFiles)))
     Dim FilesForRename() As String = {"ZenraLia.upd", "DocRes.upd", "ImageRes.upd", "ReportRes.upd", "Globals.upd", "VistaDB.4.upd"}
     ''' <summary>
     ''' Paired with FilesForRename by index, so both arrays must keep the same length and order.
