@@ -5,6 +5,9 @@ cd "$(dirname "$0")"
 dotnet build ZenraLia.sln -nologo -v q -clp:ErrorsOnly
 export MONO_IOMAP=all
 export ZENRALIA_ROOT="${ZENRALIA_ROOT:-$(mktemp -d)/}"
+export ZENRALIA_SERVICES_DATA="${ZENRALIA_ROOT}services"
+eval "$(stubs/services/start.sh 2120)"
+trap 'pkill -f "ZenraLiaServices.exe 2120" || true' EXIT
 RUNNER="${NUGET_PACKAGES:-$HOME/.nuget/packages}/nunit.consolerunner/3.16.3/tools/nunit3-console.exe"
 set +e
 xvfb-run -a mono "$RUNNER" tests/bin/Debug/Tests.exe --noresult --labels=Before 2>&1 | tee /tmp/zenralia-tests.log

@@ -25,13 +25,14 @@ Public Class clsSettings
         Unknown
     End Enum
     Public Shared VersionNames() As String = {"Same", "Newer", "Older", "Unknown"}
-    Public Shared UpdateServiceURL As String = "http://www.jalsaren.gr/upd.asmx"
-    Public Shared ErrorLogServiceURL As String = "http://www.jalsaren.gr/logerr.asmx"
+    Public Shared ServicesURL As String = If(Environment.GetEnvironmentVariable("ZENRALIA_SERVICES"), "http://www.jalsaren.gr/")
+    Public Shared UpdateServiceURL As String = ServicesURL & "upd.asmx"
+    Public Shared ErrorLogServiceURL As String = ServicesURL & "logerr.asmx"
     Public Shared Pingresponse As Integer = 234
     Public Shared TrialDays = 20
-    Public Shared TimeServiceURL As String = "http://www.jalsaren.gr/webtime.asmx"
-    Public Shared RegistrationServiceURL As String = "http://www.jalsaren.gr/regist.asmx"
-    Public Shared UpdatesDownloadURL As String = "http://www.jalsaren.gr/getzenralia.aspx"
+    Public Shared TimeServiceURL As String = ServicesURL & "webtime.asmx"
+    Public Shared RegistrationServiceURL As String = ServicesURL & "regist.asmx"
+    Public Shared UpdatesDownloadURL As String = ServicesURL & "getzenralia.aspx"
     Public Shared BuyNowURL As String = "http://www.jalsaren.gr"
     Public Shared HelpURL As String = "http://www.jalsaren.gr/help.aspx?assembly=zenralia"
     Public Shared Function GetTimeStamp() As String
