@@ -565,7 +565,7 @@ Public Class frmAPD
 
     Private Function FieldsValid() As Boolean
 
-        Dim dRes As New clsCompareResult
+        Dim dRes As clsCompareResult
         Dim Msg As String = ""
         Dim Result As Boolean = True
         Dim Percent As Decimal = 0

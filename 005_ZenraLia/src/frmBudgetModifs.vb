@@ -67,7 +67,7 @@ Public Class frmBudgetModifs
         End Select
     End Function
     Private Sub LoadModifsHistory()
-        Dim IdBudget As New VistaDBParameter("@idBudget", VistaDBType.Int, 4, Budget.ToString)
+        Dim IdBudget As New VistaDBParameter("@idBudget", VistaDBType.Int, 4, 1)
         Exc = ""
         Try
             ReportRendered = False

@@ -289,6 +289,9 @@ Partial Public Class frmIncome
         lblCustomer.Text = Customer.Text & ": " & Customer.SubItems(1).Text & _
                      ", Α.Φ.Μ.: " & Customer.SubItems(2).Text & ", Δ.Ο.Υ.: " & Customer.SubItems(3).Text
     End Sub
+    Public Sub SetSupplier(ByVal LST As ListViewItem)
+        SetCustomer(LST)
+    End Sub
 
     ''' <summary>
     ''' Also records which index (members or friends) supplied the selection.

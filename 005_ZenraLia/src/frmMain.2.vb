@@ -32,8 +32,8 @@ Partial Public Class frmMain
         ' process ends.
         Me.NOTIF.Visible = False
         ' Application.Exit also closes every other open form, so closing this window ends the
-        ' whole program.
-        Application.Exit()
+        ' whole program; when Exit itself closes it, Exit is not called again.
+        If e.CloseReason <> CloseReason.ApplicationExitCall Then Application.Exit()
     End Sub
 
     Private Sub frmMain_Load(sender As Object, e As EventArgs) Handles MyBase.Load

@@ -18,10 +18,10 @@ Partial Public Class frmMain
                 ' The frmMemberRecord class serves both member and friend records, so the instance
                 ' is compared to pick the right field. There is no Case Else, so any other
                 ' instance of that class ignores New.
-                Select Case ActivatedForm
-                    Case fMemberRecord
+                Select Case True
+                    Case ActivatedForm Is fMemberRecord
                         fMemberRecord.CreateNew()
-                    Case fFriendRecord
+                    Case ActivatedForm Is fFriendRecord
                         fFriendRecord.CreateNew()
                 End Select
 
@@ -48,8 +48,8 @@ Partial Public Class frmMain
 
             Case "frmMember"
                 ' Any frmMember instance other than fFriend is treated as the member window.
-                Select Case ActivatedForm
-                    Case fFriend
+                Select Case True
+                    Case ActivatedForm Is fFriend
                         fFriend.CreateNew()
                     Case Else
                         fMember.CreateNew()
@@ -61,8 +61,8 @@ Partial Public Class frmMain
             Case "frmMembersIndex"
                 ' Any frmMembersIndex instance other than fMembersIndex is treated as the friends
                 ' index.
-                Select Case ActivatedForm
-                    Case fMembersIndex
+                Select Case True
+                    Case ActivatedForm Is fMembersIndex
                         fMembersIndex.CreateNew()
                     Case Else
                         fFriendsIndex.CreateNew()
@@ -244,8 +244,8 @@ Partial Public Class frmMain
                 fDefaultReason.Save()
 
             Case "frmMember"
-                Select Case ActivatedForm
-                    Case fFriend
+                Select Case True
+                    Case ActivatedForm Is fFriend
                         fFriend.Save()
                     Case Else
                         fMember.Save()
@@ -254,10 +254,10 @@ Partial Public Class frmMain
             Case "frmCertifReport"
                 ' Two certificate reports share frmCertifReport. There is no Case Else, so any
                 ' other instance ignores Save.
-                Select Case ActivatedForm
-                    Case fMTPYCertifReport
+                Select Case True
+                    Case ActivatedForm Is fMTPYCertifReport
                         fMTPYCertifReport.Save()
-                    Case fIKACertifReport
+                    Case ActivatedForm Is fIKACertifReport
                         fIKACertifReport.Save()
                 End Select
 
@@ -270,8 +270,8 @@ Partial Public Class frmMain
             Case "frmPersonFields"
                 ' Any frmPersonFields instance other than fMemberFields saves through
                 ' fFriendFields.
-                Select Case ActivatedForm
-                    Case fMemberFields
+                Select Case True
+                    Case ActivatedForm Is fMemberFields
                         fMemberFields.Save()
                     Case Else
                         fFriendFields.Save()
@@ -280,8 +280,8 @@ Partial Public Class frmMain
             Case "frmCashReport"
                 ' Any frmCashReport instance other than fCashReportMems saves through
                 ' fCashReportFriends.
-                Select Case ActivatedForm
-                    Case fCashReportMems
+                Select Case True
+                    Case ActivatedForm Is fCashReportMems
                         fCashReportMems.Save()
                     Case Else
                         fCashReportFriends.Save()
@@ -303,10 +303,10 @@ Partial Public Class frmMain
             ' into frmMembersReport below.
             Case "frmDatabase"
             Case "frmMembersReport"
-                Select Case ActivatedForm
+                Select Case True
                     ' Only fFriendsReport is told apart. Every other frmMembersReport instance
                     ' saves as the members report.
-                    Case fFriendsReport
+                    Case ActivatedForm Is fFriendsReport
                         fFriendsReport.Save()
                     Case Else
                         fMembersReport.Save()
@@ -415,10 +415,10 @@ Partial Public Class frmMain
             Case "frmMemberRecord"
                 ' There is no Case Else, so a frmMemberRecord instance other than these two
                 ' ignores Delete.
-                Select Case ActivatedForm
-                    Case fMemberRecord
+                Select Case True
+                    Case ActivatedForm Is fMemberRecord
                         fMemberRecord.Delete()
-                    Case fFriendRecord
+                    Case ActivatedForm Is fFriendRecord
                         fFriendRecord.Delete()
                 End Select
 

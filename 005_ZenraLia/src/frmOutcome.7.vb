@@ -97,17 +97,17 @@ Partial Public Class frmOutcome
         If VB.Trim(txtFPA.Text).Length = 0 Then
             FieldsValid = False
             msg = msg & "Το ποσό Φ.Π.Α. είναι κενό." & vbNewLine
-        ElseIf VB.CDec(VB.Trim(txtFPA.Text)) < 0 Then
+        ElseIf CDec(VB.Trim(txtFPA.Text)) < 0 Then
             FieldsValid = False
             msg = msg & "Το ποσό Φ.Π.Α. είναι αρνητικό." & vbNewLine
-        ElseIf VB.CDec(VB.Trim(txtFPA.Text)) > myMod.MaxAmount Then
+        ElseIf CDec(VB.Trim(txtFPA.Text)) > myMod.MaxAmount Then
             FieldsValid = False
             msg = msg & "Το ποσό Φ.Π.Α. είναι υπερβολικά μεγάλο." & vbNewLine
         End If
 
         If VB.Trim(txtTaxPercent.Text).Length > 0 Then
             ' The "%" sign is stripped, so "20%" and "20" both give 20.
-            PCost = VB.CDec(VB.Trim(txtTaxPercent.Text).Replace("%", ""))
+            PCost = CDec(VB.Trim(txtTaxPercent.Text).Replace("%", ""))
 
             ' A zero rate is always accepted and needs no bill date.
             If PCost <> 0 Then
@@ -153,7 +153,7 @@ Partial Public Class frmOutcome
         End If
 
         If VB.Trim(txtMTPYPercent.Text).Length > 0 Then
-            MTPY = VB.CDec(VB.Trim(txtMTPYPercent.Text).Replace("%", ""))
+            MTPY = CDec(VB.Trim(txtMTPYPercent.Text).Replace("%", ""))
             PCostLabels = ""
 
             If MTPY <> 0 Then
@@ -206,28 +206,28 @@ Partial Public Class frmOutcome
         If VB.Trim(txtAmount.Text).Length = 0 Then
             FieldsValid = False
             msg = msg & "Το συνολικό ποσό είναι κενό." & vbNewLine
-        ElseIf VB.CDec(VB.Trim(txtAmount.Text)) < 0 Then
+        ElseIf CDec(VB.Trim(txtAmount.Text)) < 0 Then
             FieldsValid = False
             msg = msg & "Το συνολικό ποσό είναι αρνητικό." & vbNewLine
-        ElseIf VB.CDec(VB.Trim(txtAmount.Text)) > myMod.MaxAmount Then
+        ElseIf CDec(VB.Trim(txtAmount.Text)) > myMod.MaxAmount Then
             FieldsValid = False
             msg = msg & "Το συνολικό ποσό είναι υπερβολικά μεγάλο." & vbNewLine
         ElseIf mIdBill > 0 Then
             If mFormState = myMod.FormStates.CreateNew Then
                 ' A new order may pay at most the unpaid rest of the bill. Example: bill 1000,
                 ' paid 700, so anything above 300 is rejected.
-                If VB.CDec(VB.Trim(txtAmount.Text)) > (BillAmount - AmountPaidForBill) Then
+                If CDec(VB.Trim(txtAmount.Text)) > (BillAmount - AmountPaidForBill) Then
                     FieldsValid = False
-                    msg = msg & "Το συνολικό ποσό (" & VB.CDec(VB.Trim(txtAmount.Text)).ToString("C") & ") είναι μεγαλύτερο από το υπόλοιπο προς εξόφληση ποσό (" & (BillAmount - AmountPaidForBill).ToString("C") & ") του παραστατικού που αντλήσατε από το πρόχειρο παραστατικών." & vbNewLine
+                    msg = msg & "Το συνολικό ποσό (" & CDec(VB.Trim(txtAmount.Text)).ToString("C") & ") είναι μεγαλύτερο από το υπόλοιπο προς εξόφληση ποσό (" & (BillAmount - AmountPaidForBill).ToString("C") & ") του παραστατικού που αντλήσατε από το πρόχειρο παραστατικών." & vbNewLine
                 End If
             Else
                 ' When editing, this order's amount as loaded is subtracted from what has been
                 ' paid, so the order is not counted twice against the bill. Example: bill 1000,
                 ' paid 700 including this order's 300; a new amount of 500 gives (700 - 300) + 500
                 ' = 900, which is allowed.
-                If (AmountPaidForBill - LoadedOutcomeAmount) + VB.CDec(VB.Trim(txtAmount.Text)) > BillAmount Then
+                If (AmountPaidForBill - LoadedOutcomeAmount) + CDec(VB.Trim(txtAmount.Text)) > BillAmount Then
                     FieldsValid = False
-                    msg = msg & "Το συνολικό ποσό (" & VB.CDec(VB.Trim(txtAmount.Text)).ToString("C") & ") είναι μεγαλύτερο από το υπόλοιπο προς εξόφληση ποσό (" & (BillAmount - AmountPaidForBill).ToString("C") & ") του παραστατικού που αντλήσατε από το πρόχειρο παραστατικών." & vbNewLine
+                    msg = msg & "Το συνολικό ποσό (" & CDec(VB.Trim(txtAmount.Text)).ToString("C") & ") είναι μεγαλύτερο από το υπόλοιπο προς εξόφληση ποσό (" & (BillAmount - AmountPaidForBill).ToString("C") & ") του παραστατικού που αντλήσατε από το πρόχειρο παραστατικών." & vbNewLine
                 End If
             End If
         End If

@@ -71,7 +71,7 @@ Public Class frmPriceListReport
             Report = New Stimulsoft.Report.StiReport
             Report.RegData(mPriceList)
             Report.Load(ReportRes.clsReports.PriceList)
-            Me.SetOrganizationHeader(Report)
+            SetOrganizationHeader(Report)
             Dim txt As Stimulsoft.Report.Components.StiText = Report.GetComponents("txtHeader")
             txt.Text = "ΤΙΜΟΚΑΤΑΛΟΓΟΣ ΕΙΣΦΟΡΩΝ"
             txt = Report.GetComponents("txtFooter")

@@ -21,6 +21,7 @@ Public Class frmRegister
     Private MachineID As String
 
     Private Sub frmRegister_FormClosing(ByVal sender As Object, ByVal e As FormClosingEventArgs) Handles Me.FormClosing
+        If e.CloseReason = CloseReason.ApplicationExitCall Then Exit Sub
         If ForceClose Then
             Application.Exit()
             Exit Sub

@@ -314,6 +314,9 @@ Public Class frmSupplier
             If Not fAPD Is Nothing Then fAPD.InitSupplier(ret)
             If Not fOutcomeTax Is Nothing Then fOutcomeTax.InitSupplier(ret)
             If Not fOutcomeTaxTemp Is Nothing Then fOutcomeTaxTemp.InitSupplier(ret)
+            If Not fBill Is Nothing Then fBill.InitSupplier(ret)
+            If Not fOutcomeIKA Is Nothing Then fOutcomeIKA.InitSupplier(ret)
+            If Not fOutcomeMTPY Is Nothing Then fOutcomeMTPY.InitSupplier(ret)
             If Not fSuppliers Is Nothing Then fSuppliers.RefreshCategories()
 
             If mFormState = FormStates.CreateNew Then

@@ -1,0 +1,22 @@
+CREATE PROCEDURE usp_GetIKACertificates
+    @idBudget INT,
+    @Title NVARCHAR(50) = '%',
+    @AFM NVARCHAR(10) = '%',
+    @DOY NVARCHAR(30) = '%'
+AS
+BEGIN
+    SELECT S.idSupplier, S.Title, S.AFM, S.Address, S.DOY, CAST(SUM(O.IKAEmployeeAmount) AS MONEY) AS TaxSum
+    FROM tblOutcomes O JOIN LookupSuppliers S ON S.idSupplier = O.idSupplier
+    WHERE O.idBudget = @idBudget AND O.isCancelled = 0 AND O.IKAEmployerAmount + O.IKAEmployeeAmount > 0
+      AND S.idSupplier NOT IN (SELECT idSupplier FROM IKACertif WHERE idBudget = @idBudget)
+      AND S.Title LIKE @Title AND S.AFM LIKE @AFM AND S.DOY LIKE @DOY
+    GROUP BY S.idSupplier, S.Title, S.AFM, S.Address, S.DOY
+    ORDER BY S.Title;
+
+    SELECT C.idCertif, C.idSupplier, C.DateCertif, S.Title, S.AFM, S.Address, S.DOY,
+        CAST(ISNULL((SELECT SUM(O.IKAEmployeeAmount) FROM IKACertifItems I JOIN tblOutcomes O ON O.idOutcome = I.idOutcome
+                     WHERE I.idCertif = C.idCertif), 0) AS MONEY) AS TaxAmount
+    FROM IKACertif C JOIN LookupSuppliers S ON S.idSupplier = C.idSupplier
+    WHERE C.idBudget = @idBudget AND S.Title LIKE @Title AND S.AFM LIKE @AFM AND S.DOY LIKE @DOY
+    ORDER BY C.DateCertif DESC, C.idCertif DESC;
+END

@@ -1,0 +1,38 @@
+CREATE PROCEDURE usp_SetOrganizationDetails
+    @Title NVARCHAR(100),
+    @Address NVARCHAR(100),
+    @City NVARCHAR(50) = '',
+    @AFM VARCHAR(9),
+    @DOY NVARCHAR(50) = '',
+    @Phone NVARCHAR(50) = '',
+    @Fax NVARCHAR(50) = '',
+    @Email NVARCHAR(100) = '',
+    @WebSite NVARCHAR(100) = '',
+    @TaxPercent DECIMAL(5,2) = 0,
+    @StampPercent DECIMAL(5,2) = 0,
+    @APDServicesLimit MONEY = 0,
+    @APDSalesLimit MONEY = 0,
+    @APDTotLimit MONEY = 0,
+    @AggregateAmount MONEY = 0,
+    @idOutcomeStart BIGINT = 1,
+    @idIncomeStart BIGINT = 1,
+    @idAPDStart BIGINT = 1,
+    @idMemberStart INT = 1,
+    @idAssetStart INT = 1,
+    @RepName NVARCHAR(100) = '',
+    @RepFName NVARCHAR(50) = '',
+    @RepProfession NVARCHAR(50) = '',
+    @RepAFM NVARCHAR(9) = '',
+    @RepAddress NVARCHAR(100) = '',
+    @RepPhones NVARCHAR(50) = '',
+    @LogoImage NVARCHAR(20) = ''
+AS
+BEGIN
+    UPDATE tblOrganization SET Title = @Title, Address = @Address, City = @City, AFM = @AFM, DOY = @DOY,
+        Phone = @Phone, Fax = @Fax, Email = @Email, WebSite = @WebSite, TaxPercent = @TaxPercent,
+        StampPercent = @StampPercent, APDServicesLimit = @APDServicesLimit, APDSalesLimit = @APDSalesLimit,
+        APDTotLimit = @APDTotLimit, AggregateAmount = @AggregateAmount, idOutcomeStart = @idOutcomeStart,
+        idIncomeStart = @idIncomeStart, idAPDStart = @idAPDStart, idMemberStart = @idMemberStart,
+        idAssetStart = @idAssetStart, RepName = @RepName, RepFName = @RepFName, RepProfession = @RepProfession,
+        RepAFM = @RepAFM, RepAddress = @RepAddress, RepPhones = @RepPhones, LogoImage = @LogoImage;
+END

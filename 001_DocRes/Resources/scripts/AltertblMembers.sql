@@ -1,0 +1,3 @@
+ALTER TABLE tblMembers ADD isHonMember BIT NOT NULL DEFAULT 0;
+ALTER TABLE tblMembers ADD DeactivateReason NVARCHAR(50) NOT NULL DEFAULT '';
+ALTER TABLE tblMembers ADD DateDeactivate DATETIME NULL;

@@ -1,0 +1,12 @@
+CREATE TABLE AssetsTemp (
+    idAsset INT IDENTITY(1,1) PRIMARY KEY,
+    idAssetState INT NOT NULL DEFAULT 0,
+    idAssetSource INT NOT NULL DEFAULT 0,
+    idAssetCategory INT NOT NULL DEFAULT 0,
+    AssetState NVARCHAR(50) NOT NULL DEFAULT '',
+    AssetSource NVARCHAR(50) NOT NULL DEFAULT '',
+    AssetCategory NVARCHAR(50) NOT NULL DEFAULT '',
+    DateAcquisition DATETIME NULL,
+    Descr NVARCHAR(400) NOT NULL DEFAULT '',
+    Comments NVARCHAR(100) NOT NULL DEFAULT ''
+);

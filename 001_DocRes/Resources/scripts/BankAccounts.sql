@@ -1,0 +1,4 @@
+CREATE TABLE BankAccounts (
+    idAccount INT IDENTITY(1,1) PRIMARY KEY,
+    BankAccount NVARCHAR(150) NOT NULL DEFAULT ''
+);

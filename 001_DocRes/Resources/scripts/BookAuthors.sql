@@ -1,0 +1,4 @@
+CREATE TABLE BookAuthors (
+    idBook INT NOT NULL DEFAULT 0,
+    idAuthor INT NOT NULL DEFAULT 0
+);

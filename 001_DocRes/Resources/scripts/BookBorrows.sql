@@ -1,0 +1,9 @@
+CREATE TABLE BookBorrows (
+    id INT IDENTITY(1,1) PRIMARY KEY,
+    idBook INT NOT NULL DEFAULT 0,
+    idMember INT NOT NULL DEFAULT 0,
+    idFriend INT NOT NULL DEFAULT 0,
+    DateBorrowed DATETIME NOT NULL,
+    DateReturned DATETIME NULL,
+    Comments NVARCHAR(100) NOT NULL DEFAULT ''
+);

@@ -1,0 +1,4 @@
+CREATE TABLE BookTags (
+    idBook INT NOT NULL DEFAULT 0,
+    idTag INT NOT NULL DEFAULT 0
+);

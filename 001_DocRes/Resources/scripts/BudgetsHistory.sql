@@ -1,0 +1,7 @@
+CREATE TABLE BudgetsHistory (
+    idHistory INT IDENTITY(1,1) PRIMARY KEY,
+    idBudget INT NOT NULL DEFAULT 0,
+    idChange INT NOT NULL DEFAULT 0,
+    DateCreated DATETIME NOT NULL,
+    UsedFunds MONEY NOT NULL DEFAULT 0
+);

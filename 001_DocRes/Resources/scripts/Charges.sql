@@ -1,0 +1,9 @@
+CREATE TABLE Charges (
+    idCharge INT IDENTITY(1,1) PRIMARY KEY,
+    idBudget INT NOT NULL DEFAULT 0,
+    idMember INT NOT NULL DEFAULT 0,
+    idPrice INT NOT NULL DEFAULT 0,
+    isMember BIT NOT NULL DEFAULT 1,
+    DateCharge DATETIME NOT NULL,
+    Amount MONEY NOT NULL DEFAULT 0
+);

@@ -1,0 +1,1 @@
+ALTER TABLE tblOrganization ADD AggregateAmount MONEY NOT NULL DEFAULT 0;

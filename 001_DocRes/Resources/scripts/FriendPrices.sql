@@ -1,0 +1,5 @@
+CREATE TABLE FriendPrices (
+    idBudget INT NOT NULL DEFAULT 0,
+    idPrice INT NOT NULL DEFAULT 0,
+    idMember INT NOT NULL DEFAULT 0
+);

@@ -1,0 +1,6 @@
+CREATE TABLE InOutGroupItems (
+    idItem INT IDENTITY(1,1) PRIMARY KEY,
+    idGroup INT NOT NULL DEFAULT 0,
+    idDrawingBudget INT NOT NULL DEFAULT 0,
+    idOrder INT NOT NULL DEFAULT 0
+);

@@ -1,0 +1,6 @@
+CREATE TABLE InOutGroups (
+    idGroup INT IDENTITY(1,1) PRIMARY KEY,
+    Title NVARCHAR(50) NOT NULL DEFAULT '',
+    isOutcome BIT NOT NULL DEFAULT 0,
+    idOrder INT NOT NULL DEFAULT 0
+);

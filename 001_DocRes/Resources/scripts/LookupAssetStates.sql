@@ -1,0 +1,4 @@
+CREATE TABLE LookupAssetStates (
+    ID INT IDENTITY(1,1) PRIMARY KEY,
+    Label NVARCHAR(50) NOT NULL DEFAULT ''
+);

@@ -1,0 +1,4 @@
+CREATE TABLE MTPYCertifItems (
+    idCertif INT NOT NULL DEFAULT 0,
+    idOutcome BIGINT NOT NULL DEFAULT 0
+);

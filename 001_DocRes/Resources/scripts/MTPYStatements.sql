@@ -1,0 +1,10 @@
+CREATE TABLE MTPYStatements (
+    idStatement INT IDENTITY(1,1) PRIMARY KEY,
+    idBudget INT NOT NULL DEFAULT 0,
+    idOutcome BIGINT NOT NULL DEFAULT 0,
+    DateStatement DATETIME NULL,
+    DateFrom DATETIME NULL,
+    DateTo DATETIME NULL,
+    Amount MONEY NOT NULL DEFAULT 0,
+    TaxPurpose INT NOT NULL DEFAULT 0
+);

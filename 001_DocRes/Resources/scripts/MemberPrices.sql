@@ -1,0 +1,5 @@
+CREATE TABLE MemberPrices (
+    idBudget INT NOT NULL DEFAULT 0,
+    idPrice INT NOT NULL DEFAULT 0,
+    idMember INT NOT NULL DEFAULT 0
+);

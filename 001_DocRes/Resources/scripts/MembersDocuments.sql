@@ -1,0 +1,7 @@
+CREATE TABLE MembersDocuments (
+    idDocument INT IDENTITY(1,1) PRIMARY KEY,
+    idMember INT NOT NULL DEFAULT 0,
+    forMember BIT NOT NULL DEFAULT 1,
+    Title NVARCHAR(100) NOT NULL DEFAULT '',
+    FileName NVARCHAR(50) NOT NULL DEFAULT ''
+);

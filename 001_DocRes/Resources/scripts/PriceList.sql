@@ -1,0 +1,10 @@
+CREATE TABLE PriceList (
+    idPrice INT IDENTITY(1,1) PRIMARY KEY,
+    idBudget INT NOT NULL DEFAULT 0,
+    Title NVARCHAR(100) NOT NULL DEFAULT '',
+    Amount MONEY NOT NULL DEFAULT 0,
+    Period INT NOT NULL DEFAULT 0,
+    idDrawingBudget INT NOT NULL DEFAULT 0,
+    idIncomeType INT NOT NULL DEFAULT 0,
+    DateStart DATETIME NOT NULL
+);

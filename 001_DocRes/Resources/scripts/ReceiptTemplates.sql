@@ -1,0 +1,13 @@
+CREATE TABLE ReceiptTemplates (
+    idTemplate INT IDENTITY(1,1) PRIMARY KEY,
+    idGroup INT NOT NULL DEFAULT 0,
+    MainTitle NVARCHAR(100) NOT NULL DEFAULT '',
+    SubTitle NVARCHAR(100) NOT NULL DEFAULT '',
+    Descr NVARCHAR(400) NOT NULL DEFAULT '',
+    SumaryLabel NVARCHAR(50) NOT NULL DEFAULT '',
+    DateLabel NVARCHAR(50) NOT NULL DEFAULT '',
+    isActive BIT NOT NULL DEFAULT 1,
+    forMembers BIT NOT NULL DEFAULT 1,
+    resetNums BIT NOT NULL DEFAULT 0,
+    startNumber INT NOT NULL DEFAULT 1
+);

@@ -1,0 +1,14 @@
+CREATE TABLE Translations (
+    LabelOutcome NVARCHAR(30) NOT NULL DEFAULT '',
+    LabelIncome NVARCHAR(30) NOT NULL DEFAULT '',
+    LabelLabors NVARCHAR(30) NOT NULL DEFAULT '',
+    LabelLabor NVARCHAR(30) NOT NULL DEFAULT '',
+    LabelInStats NVARCHAR(30) NOT NULL DEFAULT '',
+    LabelOutStats NVARCHAR(30) NOT NULL DEFAULT '',
+    SignPresident NVARCHAR(30) NOT NULL DEFAULT '',
+    SignSecretary NVARCHAR(30) NOT NULL DEFAULT '',
+    SignTeasurer NVARCHAR(30) NOT NULL DEFAULT '',
+    SignAccountant NVARCHAR(30) NOT NULL DEFAULT '',
+    SignMembers NVARCHAR(30) NOT NULL DEFAULT '',
+    LabelDS NVARCHAR(30) NOT NULL DEFAULT ''
+);

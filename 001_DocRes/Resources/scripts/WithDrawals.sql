@@ -1,0 +1,10 @@
+CREATE TABLE WithDrawals (
+    idWithdraw INT IDENTITY(1,1) PRIMARY KEY,
+    idBudget INT NOT NULL DEFAULT 0,
+    idMember INT NOT NULL DEFAULT 0,
+    idAccount INT NOT NULL DEFAULT 0,
+    DateWithdraw DATETIME NOT NULL,
+    Amount MONEY NOT NULL DEFAULT 0,
+    Reason NVARCHAR(150) NOT NULL DEFAULT '',
+    Comments NVARCHAR(150) NOT NULL DEFAULT ''
+);

@@ -1,0 +1,8 @@
+CREATE TABLE tblInvoiceCancellations (
+    idCancel BIGINT IDENTITY(1,1) PRIMARY KEY,
+    idBudget INT NOT NULL DEFAULT 0,
+    idInvoice BIGINT NOT NULL DEFAULT 0,
+    isOutcome BIT NOT NULL DEFAULT 0,
+    DateCancel DATETIME NOT NULL,
+    Reason NVARCHAR(250) NOT NULL DEFAULT ''
+);

@@ -1,0 +1,25 @@
+Option Strict On
+Option Explicit On
+
+
+Namespace My
+    
+    Partial Friend Class MyApplication
+        
+        <Global.System.Diagnostics.DebuggerStepThroughAttribute()> _
+        Public Sub New()
+            MyBase.New(Global.Microsoft.VisualBasic.ApplicationServices.AuthenticationMode.Windows)
+            Me.IsSingleInstance = false
+            Me.EnableVisualStyles = true
+            Me.SaveMySettingsOnExit = true
+            Me.ShutDownStyle = Global.Microsoft.VisualBasic.ApplicationServices.ShutdownMode.AfterMainFormCloses
+        End Sub
+        
+        <Global.System.Diagnostics.DebuggerStepThroughAttribute()> _
+        Protected Overrides Sub OnCreateMainForm()
+            Global.ZenraLia.myMod.fMain = New Global.ZenraLia.frmMain
+            Me.MainForm = Global.ZenraLia.myMod.fMain
+            AddHandler Global.ZenraLia.myMod.fMain.Shown, AddressOf MainForm_Shown
+        End Sub
+    End Class
+End Namespace
