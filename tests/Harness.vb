@@ -23,6 +23,8 @@ Public Module Harness
             Ticker.Start()
             AddHandler Application.ThreadException, Sub(Sender, E) Errors.Add(E.Exception.ToString())
         End If
+        ' NUnit gives each test the runner's culture back; the program runs in the Greek one (frmMain_Load).
+        GreekCulture()
         If fMain IsNot Nothing AndAlso Not fMain.IsDisposed Then Return
         fMain = New frmMain
         fMain.Show()

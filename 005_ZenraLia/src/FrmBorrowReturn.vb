@@ -307,6 +307,7 @@ Public Class frmBorrowReturn
                 ' back at this form and brought forward.
                 fMembersIndex = New frmMembersIndex(frmMembersIndex.IndexPurposes.Members, Me)
                 fMembersIndex.StartPosition = FormStartPosition.CenterScreen
+                fMembersIndex.MdiParent = fMain
                 fMembersIndex.Show()
             Else
                 fMembersIndex.Opener = Me
@@ -316,6 +317,7 @@ Public Class frmBorrowReturn
             If fFriendsIndex Is Nothing Then
                 fFriendsIndex = New frmMembersIndex(frmMembersIndex.IndexPurposes.Friends, Me)
                 fFriendsIndex.StartPosition = FormStartPosition.CenterScreen
+                fFriendsIndex.MdiParent = fMain
                 fFriendsIndex.Show()
             Else
                 fFriendsIndex.Opener = Me
@@ -353,6 +355,7 @@ Public Class frmBorrowReturn
                 If fMembersIndex Is Nothing Then
                     fMembersIndex = New frmMembersIndex(frmMembersIndex.IndexPurposes.Members, Me)
                     fMembersIndex.StartPosition = FormStartPosition.CenterScreen
+                    fMembersIndex.MdiParent = fMain
                     fMembersIndex.Show()
                 Else
                     fMembersIndex.Opener = Me
@@ -362,6 +365,7 @@ Public Class frmBorrowReturn
                 If fFriendsIndex Is Nothing Then
                     fFriendsIndex = New frmMembersIndex(frmMembersIndex.IndexPurposes.Friends, Me)
                     fFriendsIndex.StartPosition = FormStartPosition.CenterScreen
+                    fFriendsIndex.MdiParent = fMain
                     fFriendsIndex.Show()
                 Else
                     fFriendsIndex.Opener = Me

@@ -38,6 +38,9 @@ Public Class clsCompareResult
         cValue = Value
         cPrevDate = PrevDate
         cNextDate = NextDate
+        ' MAX/MIN over no rows comes back as DBNull: no neighbouring date.
+        If IsDBNull(cPrevDate) Then cPrevDate = Nothing
+        If IsDBNull(cNextDate) Then cNextDate = Nothing
         cFormState = FormState
         cPurpose = Purpose
         cGridRow = GridRow

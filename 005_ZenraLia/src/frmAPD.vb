@@ -966,6 +966,7 @@ Public Class frmAPD
                         If fReportView Is Nothing Then
                             fReportView = New frmReportView(returnValue, frmReportView.ReportTypes.APD)
                             fReportView.StartPosition = FormStartPosition.CenterScreen
+                            fReportView.MdiParent = fMain
                             fReportView.Show()
                         End If
                     End If
@@ -1152,6 +1153,7 @@ Public Class frmAPD
         If fSuppliers Is Nothing Then
             fSuppliers = New frmSuppliers(Me)
             fSuppliers.StartPosition = FormStartPosition.CenterScreen
+            fSuppliers.MdiParent = fMain
             fSuppliers.Show()
         Else
             fSuppliers.Opener = Me

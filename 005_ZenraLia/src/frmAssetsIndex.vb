@@ -530,6 +530,7 @@ Public Class frmAssetsIndex
         If fAsset Is Nothing Then
             fAsset = New frmAsset(FormStates.CreateNew, 0, Nothing)
             fAsset.StartPosition = FormStartPosition.CenterScreen
+            fAsset.MdiParent = fMain
             fAsset.Show()
         Else
             fAsset.ClearFields()
@@ -681,6 +682,7 @@ Public Class frmAssetsIndex
         If fAsset Is Nothing Then
             fAsset = New frmAsset(FormStates.Edit, CInt(grdAssets.SelectedRows(0).Cells("idAsset").Value), DR)
             fAsset.StartPosition = FormStartPosition.CenterScreen
+            fAsset.MdiParent = fMain
             fAsset.Show()
         Else
             fAsset.LoadAsset(FormStates.Edit, CInt(grdAssets.SelectedRows(0).Cells("idAsset").Value), DR)
@@ -694,6 +696,7 @@ Public Class frmAssetsIndex
         If fAssetsHistoryReport Is Nothing Then
             fAssetsHistoryReport = New frmAssetsHistoryReport
             fAssetsHistoryReport.StartPosition = FormStartPosition.CenterScreen
+            fAssetsHistoryReport.MdiParent = fMain
             fAssetsHistoryReport.Show()
             fAssetsHistoryReport.LoadData(SQL, strCRIT)
         End If
@@ -703,6 +706,7 @@ Public Class frmAssetsIndex
         If fAssetsReport Is Nothing Then
             fAssetsReport = New frmAssetsReport
             fAssetsReport.StartPosition = FormStartPosition.CenterScreen
+            fAssetsReport.MdiParent = fMain
             fAssetsReport.Show()
             fAssetsReport.LoadData(SQL, strCRIT)
         End If

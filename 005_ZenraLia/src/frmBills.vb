@@ -884,6 +884,7 @@ Public Class frmBills
         If fBill Is Nothing Then
             fBill = New frmBill(FormStates.Edit, SelBill.Cells("idBill").Value, dr)
             fBill.StartPosition = FormStartPosition.CenterScreen
+            fBill.MdiParent = fMain
             fBill.Show()
         Else
             fBill.LoadBill(FormStates.Edit, SelBill.Cells("idBill").Value, dr)
@@ -901,6 +902,7 @@ Public Class frmBills
         If fSuppliers Is Nothing Then
             fSuppliers = New frmSuppliers(Me)
             fSuppliers.StartPosition = FormStartPosition.CenterScreen
+            fSuppliers.MdiParent = fMain
             fSuppliers.Show()
         Else
             ' An open supplier form is reused, with Opener pointed back at this form.
@@ -938,6 +940,7 @@ Public Class frmBills
         If fOutcome Is Nothing Then
             fOutcome = New frmOutcome(FormStates.CreateNew, 0, Nothing)
             fOutcome.StartPosition = FormStartPosition.CenterScreen
+            fOutcome.MdiParent = fMain
             fOutcome.Show()
         Else
             fOutcome.CreateNew()
@@ -956,6 +959,7 @@ Public Class frmBills
             ' follows the on-screen ordering. An open report is reloaded rather than duplicated.
             fBillsReport = New frmBillsReport(Bills, grdBills.SortedColumn, grdBills.SortOrder)
             fBillsReport.StartPosition = FormStartPosition.CenterScreen
+            fBillsReport.MdiParent = fMain
             fBillsReport.Show()
         Else
             fBillsReport.LoadData(Bills, grdBills.SortedColumn, grdBills.SortOrder)
@@ -969,6 +973,7 @@ Public Class frmBills
             ' open, nothing happens and it keeps its earlier filters.
             fBillHistReport = New frmBillHistReport(Criteria(), CriteriaForOutcomes())
             fBillHistReport.StartPosition = FormStartPosition.CenterScreen
+            fBillHistReport.MdiParent = fMain
             fBillHistReport.Show()
         End If
     End Sub

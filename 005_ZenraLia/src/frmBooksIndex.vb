@@ -534,6 +534,7 @@ Public Class frmBooksIndex
         If fBook Is Nothing Then
             fBook = New frmBook(FormStates.CreateNew, 0, Nothing)
             fBook.StartPosition = FormStartPosition.CenterScreen
+            fBook.MdiParent = fMain
             fBook.Show()
         Else
             fBook.CreateNew()
@@ -735,6 +736,7 @@ Public Class frmBooksIndex
         If fBook Is Nothing Then
             fBook = New frmBook(FormStates.Edit, grdBooks.SelectedRows(0).Cells("idBook").Value, rNew)
             fBook.StartPosition = FormStartPosition.CenterScreen
+            fBook.MdiParent = fMain
             fBook.Show()
         Else
             fBook.LoadBook(FormStates.Edit, grdBooks.SelectedRows(0).Cells("idBook").Value, rNew)
@@ -753,6 +755,7 @@ Public Class frmBooksIndex
         If fBooksReport Is Nothing Then
             fBooksReport = New frmBooksReport
             fBooksReport.StartPosition = FormStartPosition.CenterScreen
+            fBooksReport.MdiParent = fMain
             fBooksReport.Show()
             fBooksReport.LoadData(SQL())
         End If
@@ -762,6 +765,7 @@ Public Class frmBooksIndex
         If fBorrowsReport Is Nothing Then
             fBorrowsReport = New frmBorrowsReport
             fBorrowsReport.StartPosition = FormStartPosition.CenterScreen
+            fBorrowsReport.MdiParent = fMain
             fBorrowsReport.Show()
         End If
     End Sub
@@ -772,6 +776,7 @@ Public Class frmBooksIndex
             ' open.
             fBorrowReturn = New frmBorrowReturn(grdBooks.SelectedRows(0).Cells("idBook").Value)
             fBorrowReturn.StartPosition = FormStartPosition.CenterScreen
+            fBorrowReturn.MdiParent = fMain
             fBorrowReturn.Show()
         End If
     End Sub

@@ -169,6 +169,7 @@ Public Class frmBudget
         If fBudgetCodes Is Nothing Then
             fBudgetCodes = New frmBudgetCodes(CType(lstBudgets.SelectedItems(0), cBudget))
             fBudgetCodes.StartPosition = FormStartPosition.CenterScreen
+            fBudgetCodes.MdiParent = fMain
             fBudgetCodes.Show()
         Else
             fBudgetCodes.ShowBudgetCodes(CType(lstBudgets.SelectedItems(0), cBudget))

@@ -579,6 +579,7 @@ Public Class frmBudgetCodes
         If fBudgetReport Is Nothing Then
             fBudgetReport = New frmBudgetReport(mBudget.IdBudget, False)
             fBudgetReport.StartPosition = FormStartPosition.CenterScreen
+            fBudgetReport.MdiParent = fMain
             fBudgetReport.Show()
         End If
     End Sub
@@ -612,10 +613,12 @@ Public Class frmBudgetCodes
         If Organization.Budget.IsActive Then
             fBudgetImage = New frmBudgetImage(Organization.Budget.IdBudget)
             fBudgetImage.StartPosition = FormStartPosition.CenterScreen
+            fBudgetImage.MdiParent = fMain
             fBudgetImage.Show()
         ElseIf Organization.Budget.IsClosed Then
             fAssessment = New frmAssessment(Organization.Budget.IdBudget)
             fAssessment.StartPosition = FormStartPosition.CenterScreen
+            fAssessment.MdiParent = fMain
             fAssessment.Show()
         End If
     End Sub

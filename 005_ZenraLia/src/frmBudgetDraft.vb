@@ -477,6 +477,7 @@ Public Class frmBudgetDraft
         If fBudgetDraftReport Is Nothing Then
             fBudgetDraftReport = New frmBudgetDraftReport(tblCodes, mBudget, CDec(txtUsedFundsNew.Text))
             fBudgetDraftReport.StartPosition = FormStartPosition.CenterScreen
+            fBudgetDraftReport.MdiParent = fMain
             fBudgetDraftReport.Show()
         End If
 

@@ -87,6 +87,7 @@ Public Class frmBudgetHistory
             ' report window is already open, nothing happens.
             fBudgetReport = New frmBudgetReport(CInt(Me.SelHistoryItem.Tag), True)
             fBudgetReport.StartPosition = FormStartPosition.CenterScreen
+            fBudgetReport.MdiParent = fMain
             fBudgetReport.Show()
         End If
     End Sub

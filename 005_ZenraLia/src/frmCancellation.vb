@@ -267,6 +267,7 @@ Public Class frmCancellation
                         If fReportView Is Nothing Then
                             fReportView = New frmReportView(idInvoice, frmReportView.ReportTypes.InvoiceCancellation)
                             fReportView.StartPosition = FormStartPosition.CenterScreen
+                            fReportView.MdiParent = fMain
                             fReportView.Show()
                         End If
                     End If
@@ -279,6 +280,7 @@ Public Class frmCancellation
                         If fReportView Is Nothing Then
                             fReportView = New frmReportView(idInvoice, frmReportView.ReportTypes.InvoiceCancellation)
                             fReportView.StartPosition = FormStartPosition.CenterScreen
+                            fReportView.MdiParent = fMain
                             fReportView.Show()
                         End If
                     End If
@@ -371,6 +373,7 @@ Public Class frmCancellation
                     If fExporter Is Nothing Then
                         fExporter = New frmExporter(False, frmExporter.ReportTypes.ReceiptCancellation, IncomeReceipts)
                         fExporter.StartPosition = FormStartPosition.CenterScreen
+                        fExporter.MdiParent = fMain
                         fExporter.Show()
                     End If
                 End If
@@ -431,6 +434,7 @@ Public Class frmCancellation
                         ' CancelInvoice passes the value returned by usp_CancelInvoice.
                         fReportView = New frmReportView(CLng(mSelectedRow.Cells("idCancel").Value), frmReportView.ReportTypes.InvoiceCancellation)
                         fReportView.StartPosition = FormStartPosition.CenterScreen
+                        fReportView.MdiParent = fMain
                         fReportView.Show()
                     End If
                 End If
@@ -439,6 +443,7 @@ Public Class frmCancellation
                     If fExporter Is Nothing Then
                         fExporter = New frmExporter(False, frmExporter.ReportTypes.ReceiptCancellation, IncomeReceipts)
                         fExporter.StartPosition = FormStartPosition.CenterScreen
+                        fExporter.MdiParent = fMain
                         fExporter.Show()
                     End If
                 End If

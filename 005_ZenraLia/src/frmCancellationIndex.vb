@@ -386,10 +386,12 @@ Public Class frmCancellationIndex
             If SelCancellation.Cells("CancelType").Value = CancelTypes.Outcomes Or SelCancellation.Cells("CancelType").Value = CancelTypes.Incomes Then
                 fReportView = New frmReportView(CancelID, frmReportView.ReportTypes.InvoiceCancellation)
                 fReportView.StartPosition = FormStartPosition.CenterScreen
+                fReportView.MdiParent = fMain
                 fReportView.Show()
             Else
                 fReportView = New frmReportView(CancelID, frmReportView.ReportTypes.ReceiptCancellation)
                 fReportView.StartPosition = FormStartPosition.CenterScreen
+                fReportView.MdiParent = fMain
                 fReportView.Show()
             End If
         End If

@@ -66,6 +66,7 @@ Public Class frmDeposits
         If fDeposit Is Nothing Then
             fDeposit = New frmDeposit(FormStates.CreateNew, 0)
             fDeposit.StartPosition = FormStartPosition.CenterScreen
+            fDeposit.MdiParent = fMain
             fDeposit.Show()
         Else
             fDeposit.ClearFields()
@@ -480,6 +481,7 @@ Public Class frmDeposits
             ' row is selected.
             fDeposit = New frmDeposit(FormStates.Edit, grdDeposits.SelectedRows.Item(0).Cells("idDeposit").Value)
             fDeposit.StartPosition = FormStartPosition.CenterScreen
+            fDeposit.MdiParent = fMain
             fDeposit.Show()
         Else
             fDeposit.LoadDeposit(grdDeposits.SelectedRows.Item(0).Cells("idDeposit").Value)
@@ -501,6 +503,7 @@ Public Class frmDeposits
         If fDepositsReport Is Nothing Then
             fDepositsReport = New frmDepositsReport
             fDepositsReport.StartPosition = FormStartPosition.CenterScreen
+            fDepositsReport.MdiParent = fMain
             fDepositsReport.Show()
             fDepositsReport.LoadData(SQLClause, strCRIT)
         Else

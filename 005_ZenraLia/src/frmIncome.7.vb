@@ -530,6 +530,7 @@ Partial Public Class frmIncome
             If fSuppliers Is Nothing Then
                 fSuppliers = New frmSuppliers(Me)
                 fSuppliers.StartPosition = FormStartPosition.CenterScreen
+                fSuppliers.MdiParent = fMain
                 fSuppliers.Show()
             Else
                 fSuppliers.Opener = Me

@@ -255,6 +255,7 @@ Public Class frmLogger
         If fLogReport Is Nothing Then
             fLogReport = New frmLogReport(SearchQuery, tblUsers)
             fLogReport.StartPosition = FormStartPosition.CenterScreen
+            fLogReport.MdiParent = fMain
             fLogReport.Show()
         End If
     End Sub

@@ -208,6 +208,7 @@ Partial Public Class frmMain
     Private Sub mnuConnect_Click(sender As Object, e As EventArgs) Handles mnuConnect.Click
 
         fClientsList = New frmClientsList
+        fClientsList.MdiParent = fMain
         fClientsList.Show()
     End Sub
 
@@ -229,18 +230,21 @@ Partial Public Class frmMain
         ' is no longer held there.
         fMembersIndex = New frmMembersIndex(frmMembersIndex.IndexPurposes.Members, Nothing)
         fMembersIndex.StartPosition = FormStartPosition.CenterScreen
+        fMembersIndex.MdiParent = fMain
         fMembersIndex.Show()
     End Sub
 
     Private Sub mnuBudgetDrawing_Click(sender As Object, e As EventArgs) Handles mnuBudgetDrawing.Click
         fBudgetDrawing = New frmBudgetDrawing(myMod.FormStates.CreateNew)
         fBudgetDrawing.StartPosition = FormStartPosition.CenterScreen
+        fBudgetDrawing.MdiParent = fMain
         fBudgetDrawing.Show()
     End Sub
 
     Private Sub mnuSuppliers_Click(sender As Object, e As EventArgs) Handles mnuSuppliers.Click
         fSuppliers = New frmSuppliers(Nothing)
         fSuppliers.StartPosition = FormStartPosition.CenterScreen
+        fSuppliers.MdiParent = fMain
         fSuppliers.Show()
     End Sub
 
@@ -248,29 +252,34 @@ Partial Public Class frmMain
         ' One lookup form serves several lists; the LookupUses value decides which list it edits.
         fLookupSupplierCategories = New frmLookups(LookupUses.SupplierCategories)
         fLookupSupplierCategories.StartPosition = FormStartPosition.CenterScreen
+        fLookupSupplierCategories.MdiParent = fMain
         fLookupSupplierCategories.Show()
     End Sub
 
     Private Sub mnuFundSources_Click(sender As Object, e As EventArgs) Handles mnuFundSources.Click
         fLookupFundSources = New frmLookups(LookupUses.FundSources)
         fLookupFundSources.StartPosition = FormStartPosition.CenterScreen
+        fLookupFundSources.MdiParent = fMain
         fLookupFundSources.Show()
     End Sub
 
     Private Sub mnuIncomeSources_Click(sender As Object, e As EventArgs) Handles mnuIncomeSources.Click
         fLookupIncomeSources = New frmLookups(LookupUses.IncomeSources)
         fLookupIncomeSources.StartPosition = FormStartPosition.CenterScreen
+        fLookupIncomeSources.MdiParent = fMain
         fLookupIncomeSources.Show()
     End Sub
 
     Private Sub mnuIncomeTypes_Click(sender As Object, e As EventArgs) Handles mnuIncomeTypes.Click
         fLookupIncomeTypes = New frmLookups(LookupUses.IncomeTypes)
         fLookupIncomeTypes.StartPosition = FormStartPosition.CenterScreen
+        fLookupIncomeTypes.MdiParent = fMain
         fLookupIncomeTypes.Show()
     End Sub
     Private Sub mnuOutcomeTypes_Click(sender As Object, e As EventArgs) Handles mnuOutcomeTypes.Click
         fLookupOutcomeTypes = New frmLookups(LookupUses.OutcomeTypes)
         fLookupOutcomeTypes.StartPosition = FormStartPosition.CenterScreen
+        fLookupOutcomeTypes.MdiParent = fMain
         fLookupOutcomeTypes.Show()
     End Sub
 
@@ -282,6 +291,7 @@ Partial Public Class frmMain
     Private Sub mnuBudget_Click(sender As Object, e As EventArgs) Handles mnuBudget.Click
         fBudgetCodes = New frmBudgetCodes(Organization.Budget)
         fBudgetCodes.StartPosition = FormStartPosition.CenterScreen
+        fBudgetCodes.MdiParent = fMain
         fBudgetCodes.Show()
     End Sub
 

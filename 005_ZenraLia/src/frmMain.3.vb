@@ -87,6 +87,7 @@ Partial Public Class frmMain
                 Else
                     fSupplier = New frmSupplier(FormStates.CreateNew)
                     fSupplier.StartPosition = FormStartPosition.CenterScreen
+                    fSupplier.MdiParent = fMain
                     fSupplier.Show()
                     fSupplier.Activate()
                 End If
@@ -500,12 +501,14 @@ Partial Public Class frmMain
         ' open, but the toolbar handlers now reach only the newest one.
         fIncome = New frmIncome(FormStates.CreateNew)
         fIncome.StartPosition = FormStartPosition.CenterScreen
+        fIncome.MdiParent = fMain
         fIncome.Show()
     End Sub
 
     Private Sub mnuCashPay_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuCashPay.Click
         fOutcome = New frmOutcome(FormStates.CreateNew)
         fOutcome.StartPosition = FormStartPosition.CenterScreen
+        fOutcome.MdiParent = fMain
         fOutcome.Show()
     End Sub
 
@@ -513,6 +516,7 @@ Partial Public Class frmMain
         ' The constructor argument chooses which lookup list this frmLookups window serves.
         fLookupInvoiceTypes = New frmLookups(LookupUses.InvoiceTypes)
         fLookupInvoiceTypes.StartPosition = FormStartPosition.CenterScreen
+        fLookupInvoiceTypes.MdiParent = fMain
         fLookupInvoiceTypes.Show()
     End Sub
 
@@ -520,12 +524,14 @@ Partial Public Class frmMain
     Private Sub mnuVouchers_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuVouchers.Click
         fVouchers = New frmVouchers
         fVouchers.StartPosition = FormStartPosition.CenterScreen
+        fVouchers.MdiParent = fMain
         fVouchers.Show()
     End Sub
 
     Private Sub mnuOrganization_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuOrganization.Click
         fOrganization = New frmOrganization
         fOrganization.StartPosition = FormStartPosition.CenterScreen
+        fOrganization.MdiParent = fMain
         fOrganization.Show()
     End Sub
 

@@ -235,6 +235,7 @@ Partial Public Class frmMain
         ' change of year.
         fBudgetImage = New frmBudgetImage(myMod.Organization.Budget.IdBudget)
         fBudgetImage.StartPosition = FormStartPosition.CenterScreen
+        fBudgetImage.MdiParent = fMain
         fBudgetImage.Show()
 
     End Sub
@@ -247,6 +248,7 @@ Partial Public Class frmMain
         ' A new APD form opens in CreateNew state with id 0 and no related record.
         fAPD = New frmAPD(FormStates.CreateNew, 0, Nothing)
         fAPD.StartPosition = FormStartPosition.CenterScreen
+        fAPD.MdiParent = fMain
         fAPD.Show()
 
     End Sub
@@ -258,6 +260,7 @@ Partial Public Class frmMain
 
         fPDAs = New frmPDAs()
         fPDAs.StartPosition = FormStartPosition.CenterScreen
+        fPDAs.MdiParent = fMain
         fPDAs.Show()
 
     End Sub
@@ -281,6 +284,7 @@ Partial Public Class frmMain
 
         fBudget = New frmBudget(FormStates.CreateNew)
         fBudget.StartPosition = FormStartPosition.CenterScreen
+        fBudget.MdiParent = fMain
         fBudget.Show()
 
     End Sub
@@ -294,6 +298,7 @@ Partial Public Class frmMain
         ' mnuModifyBudget is enabled only while the year is active.
         fModifyBudget = New frmModifyBudget(myMod.Organization.Budget)
         fModifyBudget.StartPosition = FormStartPosition.CenterScreen
+        fModifyBudget.MdiParent = fMain
         fModifyBudget.Show()
 
     End Sub
@@ -587,6 +592,7 @@ Partial Public Class frmMain
         ' Assessment is enabled when a year is closed, and the form gets that year's budget id.
         fAssessment = New frmAssessment(myMod.Organization.Budget.IdBudget)
         fAssessment.StartPosition = FormStartPosition.CenterScreen
+        fAssessment.MdiParent = fMain
         fAssessment.Show()
 
     End Sub
@@ -612,6 +618,7 @@ Partial Public Class frmMain
 
             fErrorLog = New frmErrorLog()
             fErrorLog.StartPosition = FormStartPosition.CenterScreen
+            fErrorLog.MdiParent = fMain
             fErrorLog.Show()
 
         End If
@@ -627,6 +634,7 @@ Partial Public Class frmMain
 
             fInfo = New frmInfo()
             fInfo.StartPosition = FormStartPosition.CenterScreen
+            fInfo.MdiParent = fMain
             fInfo.Show()
 
         End If
@@ -642,6 +650,7 @@ Partial Public Class frmMain
 
             fDefaultReason = New frmDefaultReason()
             fDefaultReason.StartPosition = FormStartPosition.CenterScreen
+            fDefaultReason.MdiParent = fMain
             fDefaultReason.Show()
 
         End If
@@ -672,6 +681,7 @@ Partial Public Class frmMain
 
             fUpdates = New frmUpdates()
             fUpdates.StartPosition = FormStartPosition.CenterScreen
+            fUpdates.MdiParent = fMain
             fUpdates.Show()
 
         End If
@@ -716,6 +726,7 @@ Partial Public Class frmMain
         ' is activated.
         fBudgetDraft = New frmBudgetDraft(myMod.Organization.Budget)
         fBudgetDraft.StartPosition = FormStartPosition.CenterScreen
+        fBudgetDraft.MdiParent = fMain
         fBudgetDraft.Show()
 
     End Sub
@@ -733,6 +744,7 @@ Partial Public Class frmMain
 
             fRegistrationInfo = New frmRegistrationInfo()
             fRegistrationInfo.StartPosition = FormStartPosition.CenterScreen
+            fRegistrationInfo.MdiParent = fMain
             fRegistrationInfo.Show()
 
         End If
@@ -752,6 +764,7 @@ Partial Public Class frmMain
 
             fGroupInOut = New frmGroupInOut()
             fGroupInOut.StartPosition = FormStartPosition.CenterScreen
+            fGroupInOut.MdiParent = fMain
             fGroupInOut.Show()
 
         End If
@@ -783,6 +796,7 @@ Partial Public Class frmMain
 
             fInOutReport = New frmInOutReport()
             fInOutReport.StartPosition = FormStartPosition.CenterScreen
+            fInOutReport.MdiParent = fMain
             fInOutReport.Show()
 
         End If
@@ -802,6 +816,7 @@ Partial Public Class frmMain
 
             fCashBook = New frmCashBook()
             fCashBook.StartPosition = FormStartPosition.CenterScreen
+            fCashBook.MdiParent = fMain
             fCashBook.Show()
 
         End If
@@ -821,6 +836,7 @@ Partial Public Class frmMain
 
             fSupCustReport = New frmSupCustReport()
             fSupCustReport.StartPosition = FormStartPosition.CenterScreen
+            fSupCustReport.MdiParent = fMain
             fSupCustReport.Show()
 
         End If
@@ -840,6 +856,7 @@ Partial Public Class frmMain
 
             fSumCodes = New frmSumCodes()
             fSumCodes.StartPosition = FormStartPosition.CenterScreen
+            fSumCodes.MdiParent = fMain
             fSumCodes.Show()
 
         End If
@@ -878,6 +895,7 @@ Partial Public Class frmMain
         ' A new bill form opens in CreateNew state with id 0 and no related record.
         fBill = New frmBill(FormStates.CreateNew, 0, Nothing)
         fBill.StartPosition = FormStartPosition.CenterScreen
+        fBill.MdiParent = fMain
         fBill.Show()
 
     End Sub
@@ -889,6 +907,7 @@ Partial Public Class frmMain
 
         fBills = New frmBills()
         fBills.StartPosition = FormStartPosition.CenterScreen
+        fBills.MdiParent = fMain
         fBills.Show()
 
     End Sub
@@ -926,6 +945,7 @@ Partial Public Class frmMain
 
         fCancellationIndex = New frmCancellationIndex()
         fCancellationIndex.StartPosition = FormStartPosition.CenterScreen
+        fCancellationIndex.MdiParent = fMain
         fCancellationIndex.Show()
 
     End Sub
@@ -956,6 +976,7 @@ Partial Public Class frmMain
 
         fPriceList = New frmPriceList()
         fPriceList.StartPosition = FormStartPosition.CenterScreen
+        fPriceList.MdiParent = fMain
         fPriceList.Show()
 
     End Sub
@@ -971,6 +992,7 @@ Partial Public Class frmMain
 
         fFriendsIndex = New frmMembersIndex(frmMembersIndex.IndexPurposes.Friends, Nothing)
         fFriendsIndex.StartPosition = FormStartPosition.CenterScreen
+        fFriendsIndex.MdiParent = fMain
         fFriendsIndex.Show()
 
     End Sub
@@ -982,6 +1004,7 @@ Partial Public Class frmMain
 
         fCashReportMems = New frmCashReport(frmCashReport.IndexPurposes.Members)
         fCashReportMems.StartPosition = FormStartPosition.CenterScreen
+        fCashReportMems.MdiParent = fMain
         fCashReportMems.Show()
 
     End Sub
@@ -993,6 +1016,7 @@ Partial Public Class frmMain
 
         fCashReportFriends = New frmCashReport(frmCashReport.IndexPurposes.Friends)
         fCashReportFriends.StartPosition = FormStartPosition.CenterScreen
+        fCashReportFriends.MdiParent = fMain
         fCashReportFriends.Show()
 
     End Sub
@@ -1008,6 +1032,7 @@ Partial Public Class frmMain
 
         fMemberFields = New frmPersonFields(frmPersonFields.IndexPurposes.Members)
         fMemberFields.StartPosition = FormStartPosition.CenterScreen
+        fMemberFields.MdiParent = fMain
         fMemberFields.Show()
 
     End Sub
@@ -1019,6 +1044,7 @@ Partial Public Class frmMain
 
         fFriendFields = New frmPersonFields(frmPersonFields.IndexPurposes.Friends)
         fFriendFields.StartPosition = FormStartPosition.CenterScreen
+        fFriendFields.MdiParent = fMain
         fFriendFields.Show()
 
     End Sub
@@ -1036,6 +1062,7 @@ Partial Public Class frmMain
 
         fUsers = New frmUsers()
         fUsers.StartPosition = FormStartPosition.CenterScreen
+        fUsers.MdiParent = fMain
         fUsers.Show()
 
     End Sub
@@ -1051,6 +1078,7 @@ Partial Public Class frmMain
 
         fLogger = New frmLogger()
         fLogger.StartPosition = FormStartPosition.CenterScreen
+        fLogger.MdiParent = fMain
         fLogger.Show()
 
     End Sub
@@ -1076,6 +1104,7 @@ Partial Public Class frmMain
 
             fUpdates = New frmUpdates()
             fUpdates.StartPosition = FormStartPosition.CenterScreen
+            fUpdates.MdiParent = fMain
             fUpdates.Show()
 
         Else
@@ -1101,6 +1130,7 @@ Partial Public Class frmMain
 
         fMembersIndex = New frmMembersIndex(frmMembersIndex.IndexPurposes.Members, Nothing)
         fMembersIndex.StartPosition = FormStartPosition.CenterScreen
+        fMembersIndex.MdiParent = fMain
         fMembersIndex.Show()
 
     End Sub
@@ -1112,6 +1142,7 @@ Partial Public Class frmMain
 
         fFriendsIndex = New frmMembersIndex(frmMembersIndex.IndexPurposes.Friends, Nothing)
         fFriendsIndex.StartPosition = FormStartPosition.CenterScreen
+        fFriendsIndex.MdiParent = fMain
         fFriendsIndex.Show()
 
     End Sub
@@ -1123,6 +1154,7 @@ Partial Public Class frmMain
 
         fSuppliers = New frmSuppliers(Nothing)
         fSuppliers.StartPosition = FormStartPosition.CenterScreen
+        fSuppliers.MdiParent = fMain
         fSuppliers.Show()
 
     End Sub
@@ -1170,6 +1202,7 @@ Partial Public Class frmMain
         ' in cboBudgetYears at the time of the click.
         fBudgetCodes = New frmBudgetCodes(myMod.Organization.Budget)
         fBudgetCodes.StartPosition = FormStartPosition.CenterScreen
+        fBudgetCodes.MdiParent = fMain
         fBudgetCodes.Show()
 
     End Sub
@@ -1185,6 +1218,7 @@ Partial Public Class frmMain
 
             fCashBook = New frmCashBook()
             fCashBook.StartPosition = FormStartPosition.CenterScreen
+            fCashBook.MdiParent = fMain
             fCashBook.Show()
 
         End If
@@ -1202,6 +1236,7 @@ Partial Public Class frmMain
 
         fBudgetModifs = New frmBudgetModifs()
         fBudgetModifs.StartPosition = FormStartPosition.CenterScreen
+        fBudgetModifs.MdiParent = fMain
         fBudgetModifs.Show()
 
     End Sub

@@ -10,12 +10,14 @@ Partial Public Class frmMain
         ' take effect.
         fBudgetHistory.StartPosition = FormStartPosition.CenterScreen
         ' Show is modeless, so the main window stays usable while this screen is open.
+        fBudgetHistory.MdiParent = fMain
         fBudgetHistory.Show()
     End Sub
 
     Private Sub mnuDeposits_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuDeposits.Click
         fDeposits = New frmDeposits
         fDeposits.StartPosition = FormStartPosition.CenterScreen
+        fDeposits.MdiParent = fMain
         fDeposits.Show()
     End Sub
 
@@ -25,12 +27,14 @@ Partial Public Class frmMain
         ' list does not replace the reference to another.
         fLookupBankAccounts = New frmLookups(LookupUses.BankAccounts)
         fLookupBankAccounts.StartPosition = FormStartPosition.CenterScreen
+        fLookupBankAccounts.MdiParent = fMain
         fLookupBankAccounts.Show()
     End Sub
 
     Private Sub mnuWithdraws_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuWithdraws.Click
         fWithdrawals = New frmWithdrawals
         fWithdrawals.StartPosition = FormStartPosition.CenterScreen
+        fWithdrawals.MdiParent = fMain
         fWithdrawals.Show()
     End Sub
 
@@ -55,78 +59,91 @@ Partial Public Class frmMain
     Private Sub mnuMovements_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuMovements.Click
         fMovements = New frmMovements
         fMovements.StartPosition = FormStartPosition.CenterScreen
+        fMovements.MdiParent = fMain
         fMovements.Show()
     End Sub
 
     Private Sub mnuMovementsAnalisys_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuMovementsAnalisys.Click
         fMovementsAnalisys = New frmMovementsAnalisys
         fMovementsAnalisys.StartPosition = FormStartPosition.CenterScreen
+        fMovementsAnalisys.MdiParent = fMain
         fMovementsAnalisys.Show()
     End Sub
 
     Private Sub mnuMevesByReason_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuMevesByReason.Click
         fMovesByReason = New frmMovesByReason
         fMovesByReason.StartPosition = FormStartPosition.CenterScreen
+        fMovesByReason.MdiParent = fMain
         fMovesByReason.Show()
     End Sub
 
     Private Sub mnuAssets_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuAssets.Click
         fAssetsIndex = New frmAssetsIndex
         fAssetsIndex.StartPosition = FormStartPosition.CenterScreen
+        fAssetsIndex.MdiParent = fMain
         fAssetsIndex.Show()
     End Sub
 
     Private Sub mnuAssetStates_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuAssetStates.Click
         fLookupAssetStates = New frmLookups(LookupUses.AssetStates)
         fLookupAssetStates.StartPosition = FormStartPosition.CenterScreen
+        fLookupAssetStates.MdiParent = fMain
         fLookupAssetStates.Show()
     End Sub
 
     Private Sub mnuAssetSources_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuAssetSources.Click
         fLookupAssetSources = New frmLookups(LookupUses.AssetSources)
         fLookupAssetSources.StartPosition = FormStartPosition.CenterScreen
+        fLookupAssetSources.MdiParent = fMain
         fLookupAssetSources.Show()
     End Sub
 
     Private Sub mnuAssetCategories_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuAssetCategories.Click
         fLookupAssetCategories = New frmLookups(LookupUses.AssetCategories)
         fLookupAssetCategories.StartPosition = FormStartPosition.CenterScreen
+        fLookupAssetCategories.MdiParent = fMain
         fLookupAssetCategories.Show()
     End Sub
 
     Private Sub mnuBooks_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuBooks.Click
         fBooksIndex = New frmBooksIndex
         fBooksIndex.StartPosition = FormStartPosition.CenterScreen
+        fBooksIndex.MdiParent = fMain
         fBooksIndex.Show()
     End Sub
 
     Private Sub mnuAuthors_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuAuthors.Click
         fLookupAuthors = New frmLookups(LookupUses.Authors)
         fLookupAuthors.StartPosition = FormStartPosition.CenterScreen
+        fLookupAuthors.MdiParent = fMain
         fLookupAuthors.Show()
     End Sub
 
     Private Sub mnuTags_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuTags.Click
         fLookupTags = New frmLookups(LookupUses.Tags)
         fLookupTags.StartPosition = FormStartPosition.CenterScreen
+        fLookupTags.MdiParent = fMain
         fLookupTags.Show()
     End Sub
 
     Private Sub mnuAssignments_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuAssignments.Click
         fWFAssignments = New frmWFAssignments
         fWFAssignments.StartPosition = FormStartPosition.CenterScreen
+        fWFAssignments.MdiParent = fMain
         fWFAssignments.Show()
     End Sub
 
     Private Sub mnuSendReceive_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuSendReceive.Click
         fWFSendReceive = New frmWFSendReceive
         fWFSendReceive.StartPosition = FormStartPosition.CenterScreen
+        fWFSendReceive.MdiParent = fMain
         fWFSendReceive.Show()
     End Sub
 
     Private Sub mnuLaborOutcomes_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuLaborOutcomes.Click
         fLaborOutcomes = New frmLaborOutcomes
         fLaborOutcomes.StartPosition = FormStartPosition.CenterScreen
+        fLaborOutcomes.MdiParent = fMain
         fLaborOutcomes.Show()
     End Sub
 

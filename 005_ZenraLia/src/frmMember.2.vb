@@ -147,7 +147,7 @@ Partial Public Class frmMember
             If Not SelMember("DateDeactivate") Is DBNull.Value Then
                 txtDateDeactivate.Text = CDate(SelMember("DateDeactivate")).ToString(myMod.FormatDateSimple)
             End If
-            DateInsert.Text = CDate(SelMember("DateInsert")).ToString(myMod.FormatDateSimple)
+            DateInsert.Value = CDate(CDate(SelMember("DateInsert")).ToString(myMod.FormatDateSimple))
             txtEmail.Text = CStr(SelMember("Email"))
             txtFatherName.Text = CStr(SelMember("FatherName"))
             txtMotherName.Text = CStr(SelMember("MotherName"))

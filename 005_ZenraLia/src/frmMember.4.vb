@@ -66,7 +66,7 @@ Partial Public Class frmMember
                 .txtAddress.Text = SelMember("Address")
                 .txtDeactivateReason.Text = SelMember("DeactivateReason")
                 If SelMember("DateDeactivate") IsNot DBNull.Value Then .txtDateDeactivate.Text = CDate(SelMember("DateDeactivate")).ToString(FormatDateSimple)
-                .DateInsert.Text = CDate(SelMember("DateInsert")).ToString(FormatDateSimple)
+                .DateInsert.Value = CDate(CDate(SelMember("DateInsert")).ToString(FormatDateSimple))
                 .txtEmail.Text = SelMember("Email")
                 .txtFatherName.Text = SelMember("FatherName")
                 .txtMotherName.Text = SelMember("MotherName")

@@ -133,6 +133,7 @@ Public Class frmMemberRecord
                                                             mIndexPurpose = IndexPurposes.Members, _
                                                             DateFrom.Value, DateTo.Value)
             fMemberRecordReport.StartPosition = FormStartPosition.CenterScreen
+            fMemberRecordReport.MdiParent = fMain
             fMemberRecordReport.Show()
         End If
     End Sub

@@ -1065,6 +1065,7 @@ Public Class frmMembersIndex
             If fMember Is Nothing Then
                 fMember = New frmMember(FormStates.CreateNew, mIndexPurpose, 0)
                 fMember.StartPosition = FormStartPosition.CenterScreen
+                fMember.MdiParent = fMain
                 fMember.Show()
             Else
                 fMember.ClearFields()
@@ -1073,6 +1074,7 @@ Public Class frmMembersIndex
             If fFriend Is Nothing Then
                 fFriend = New frmMember(FormStates.CreateNew, mIndexPurpose, 0)
                 fFriend.StartPosition = FormStartPosition.CenterScreen
+                fFriend.MdiParent = fMain
                 fFriend.Show()
             Else
                 fFriend.ClearFields()
@@ -1096,6 +1098,7 @@ Public Class frmMembersIndex
             If fMember Is Nothing Then
                 fMember = New frmMember(FormStates.Edit, frmMember.IndexPurposes.Members, CInt(grdMembers.SelectedRows(0).Cells("idMember").Value))
                 fMember.StartPosition = FormStartPosition.CenterScreen
+                fMember.MdiParent = fMain
                 fMember.Show()
             Else
                 fMember.LoadMember(CInt(grdMembers.SelectedRows(0).Cells("idMember").Value))
@@ -1105,6 +1108,7 @@ Public Class frmMembersIndex
             If fFriend Is Nothing Then
                 fFriend = New frmMember(FormStates.Edit, frmMember.IndexPurposes.Friends, CInt(grdMembers.SelectedRows(0).Cells("idMember").Value))
                 fFriend.StartPosition = FormStartPosition.CenterScreen
+                fFriend.MdiParent = fMain
                 fFriend.Show()
             Else
                 fFriend.LoadFriend(CInt(grdMembers.SelectedRows(0).Cells("idMember").Value))
@@ -1146,12 +1150,14 @@ Public Class frmMembersIndex
             If fMembersReport Is Nothing Then
                 fMembersReport = New frmMembersReport(SearchQuery, frmMembersReport.IndexPurposes.Members)
                 fMembersReport.StartPosition = FormStartPosition.CenterScreen
+                fMembersReport.MdiParent = fMain
                 fMembersReport.Show()
             End If
         Else
             If fFriendsReport Is Nothing Then
                 fFriendsReport = New frmMembersReport(SearchQuery, frmMembersReport.IndexPurposes.Friends)
                 fFriendsReport.StartPosition = FormStartPosition.CenterScreen
+                fFriendsReport.MdiParent = fMain
                 fFriendsReport.Show()
             End If
         End If
@@ -1190,6 +1196,7 @@ Public Class frmMembersIndex
         If fLabels Is Nothing Then
             fLabels = New frmLabels(SearchQuery, mIndexPurpose)
             fLabels.StartPosition = FormStartPosition.CenterScreen
+            fLabels.MdiParent = fMain
             fLabels.Show()
         End If
     End Sub
@@ -1346,6 +1353,7 @@ Public Class frmMembersIndex
             If fMemberRecord Is Nothing Then
                 fMemberRecord = New frmMemberRecord(frmMemberRecord.IndexPurposes.Members)
                 fMemberRecord.StartPosition = FormStartPosition.CenterScreen
+                fMemberRecord.MdiParent = fMain
                 fMemberRecord.Show()
                 fMemberRecord.Calculate(CInt(grdMembers.SelectedRows(0).Cells("idMember").Value))
             Else
@@ -1356,6 +1364,7 @@ Public Class frmMembersIndex
             If fFriendRecord Is Nothing Then
                 fFriendRecord = New frmMemberRecord(frmMemberRecord.IndexPurposes.Friends)
                 fFriendRecord.StartPosition = FormStartPosition.CenterScreen
+                fFriendRecord.MdiParent = fMain
                 fFriendRecord.Show()
                 fFriendRecord.Calculate(CInt(grdMembers.SelectedRows(0).Cells("idMember").Value))
             Else
@@ -1377,6 +1386,7 @@ Public Class frmMembersIndex
             End If
 
             fAllMembersRecordsReport.StartPosition = FormStartPosition.CenterScreen
+            fAllMembersRecordsReport.MdiParent = fMain
             fAllMembersRecordsReport.Show()
         End If
     End Sub
@@ -1390,6 +1400,7 @@ Public Class frmMembersIndex
                 fChargesReport = New frmChargesReport(False)
             End If
             fChargesReport.StartPosition = FormStartPosition.CenterScreen
+            fChargesReport.MdiParent = fMain
             fChargesReport.Show()
         End If
     End Sub

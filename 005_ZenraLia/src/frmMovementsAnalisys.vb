@@ -842,6 +842,7 @@ Public Class frmMovementsAnalisys
         If fAnalisysReport Is Nothing Then
             fAnalisysReport = New frmAnalisysReport(False, DateFromInc.Value, DateToInc.Value)
             fAnalisysReport.StartPosition = FormStartPosition.CenterScreen
+            fAnalisysReport.MdiParent = fMain
             fAnalisysReport.Show()
         End If
     End Sub
@@ -850,6 +851,7 @@ Public Class frmMovementsAnalisys
         If fAnalisysReport Is Nothing Then
             fAnalisysReport = New frmAnalisysReport(True, DateFromOut.Value, DatToOut.Value)
             fAnalisysReport.StartPosition = FormStartPosition.CenterScreen
+            fAnalisysReport.MdiParent = fMain
             fAnalisysReport.Show()
         End If
     End Sub

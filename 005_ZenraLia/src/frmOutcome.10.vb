@@ -93,6 +93,7 @@ Partial Public Class frmOutcome
         If fSuppliers Is Nothing Then
             fSuppliers = New frmSuppliers(Me)
             fSuppliers.StartPosition = FormStartPosition.CenterScreen
+            fSuppliers.MdiParent = fMain
             fSuppliers.Show()
         Else
             fSuppliers.Opener = Me
@@ -105,6 +106,7 @@ Partial Public Class frmOutcome
         ' current mIdBill.
         fBillHistory = New frmBillHistory(mIdBill, BillHistory)
         fBillHistory.StartPosition = FormStartPosition.Manual
+        fBillHistory.MdiParent = fMain
         fBillHistory.Show()
     End Sub
 

@@ -236,7 +236,8 @@ Partial Public Class frmOutcome
 
             cmdTXT.CommandText = "SELECT SUM(Amount) FROM tblOutcomes WHERE idBill=" & mIdBill
 
-            AmountPaidForBill = cmdTXT.ExecuteScalar
+            Dim PaidForBill As Object = cmdTXT.ExecuteScalar
+            AmountPaidForBill = If(IsDBNull(PaidForBill), 0D, PaidForBill)
 
             ' The amount box is prefilled with the unpaid balance. For example, a bill of 1000.00
             ' with 400.00 already paid gives 600.00.

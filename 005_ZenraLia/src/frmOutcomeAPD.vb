@@ -632,6 +632,7 @@ Public Class frmOutcomeAPD
                     If myMod.fReportView Is Nothing Then
                         myMod.fReportView = New frmReportView(ResultValue, frmReportView.ReportTypes.Outcome)
                         myMod.fReportView.StartPosition = FormStartPosition.CenterScreen
+                        myMod.fReportView.MdiParent = myMod.fMain
                         myMod.fReportView.Show()
                     End If
 

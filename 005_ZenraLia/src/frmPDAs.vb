@@ -527,10 +527,10 @@ Public Class frmPDAs
         grdAPDs.Columns("PureAmount").HeaderText = "Πληρωτέο"
         grdAPDs.Columns("PureAmount").DefaultCellStyle.Format = "C"
         grdAPDs.Columns("PureAmount").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
-        grdAPDs.Columns("DateOutCome").HeaderText = "Ημερ. Εντάλματος"
+        grdAPDs.Columns("DateOutcome").HeaderText = "Ημερ. Εντάλματος"
 
         grdAPDs.Columns("DateAPD").DefaultCellStyle.Format = FormatDateSimple
-        grdAPDs.Columns("DateOutCome").DefaultCellStyle.Format = FormatDateSimple
+        grdAPDs.Columns("DateOutcome").DefaultCellStyle.Format = FormatDateSimple
 
         grdAPDs.Columns("idAPD").Width = 80
         grdAPDs.Columns("DateAPD").Width = 120
@@ -541,7 +541,7 @@ Public Class frmPDAs
         grdAPDs.Columns("StampAmount").Width = 80
         grdAPDs.Columns("PureAmount").Width = 80
         grdAPDs.Columns("Supplier").Width = 180
-        grdAPDs.Columns("DateOutCome").Width = 150
+        grdAPDs.Columns("DateOutcome").Width = 150
         ' The grid is sorted newest first, so the only deletable receipt, the latest one, is at
         ' the top.
         grdAPDs.Sort(grdAPDs.Columns("idAPD"), System.ComponentModel.ListSortDirection.Descending)
@@ -679,6 +679,7 @@ Public Class frmPDAs
         If fAPD Is Nothing Then
             fAPD = New frmAPD(FormStates.Edit, SelPDA.Cells("idAPD").Value, APDRow)
             fAPD.StartPosition = FormStartPosition.CenterScreen
+            fAPD.MdiParent = fMain
             fAPD.Show()
         Else
             fAPD.LoadAPD(FormStates.Edit, SelPDA.Cells("idAPD").Value, APDRow)
@@ -688,6 +689,7 @@ Public Class frmPDAs
         If fReportView Is Nothing Then
             fReportView = New frmReportView(SelPDA.Cells("idAPD").Value, frmReportView.ReportTypes.APD)
             fReportView.StartPosition = FormStartPosition.CenterScreen
+            fReportView.MdiParent = fMain
             fReportView.Show()
         End If
     End Sub
@@ -721,6 +723,7 @@ Public Class frmPDAs
         If fOutcomeAPD Is Nothing Then
             fOutcomeAPD = New frmOutcomeAPD(FormStates.CreateNew, SelPDA.Cells("idAPD").Value, 0, APDRow)
             fOutcomeAPD.StartPosition = FormStartPosition.CenterScreen
+            fOutcomeAPD.MdiParent = fMain
             fOutcomeAPD.Show()
         Else
             fOutcomeAPD.NewAPDOutcome(FormStates.CreateNew, SelPDA.Cells("idAPD").Value, 0, APDRow)
@@ -762,6 +765,7 @@ Public Class frmPDAs
         If fSuppliers Is Nothing Then
             fSuppliers = New frmSuppliers(Me)
             fSuppliers.StartPosition = FormStartPosition.CenterScreen
+            fSuppliers.MdiParent = fMain
             fSuppliers.Show()
         Else
             fSuppliers.Opener = Me
@@ -804,6 +808,7 @@ Public Class frmPDAs
                 Next
                 fExporter = New frmExporter(True, frmExporter.ReportTypes.APD, idAPDs)
                 fExporter.StartPosition = FormStartPosition.CenterScreen
+                fExporter.MdiParent = fMain
                 fExporter.Show()
             Catch Ex As Exception
                 Exc = Ex.Message
@@ -826,6 +831,7 @@ Public Class frmPDAs
                 Next
                 fExporter = New frmExporter(False, frmExporter.ReportTypes.APD, idAPDs)
                 fExporter.StartPosition = FormStartPosition.CenterScreen
+                fExporter.MdiParent = fMain
                 fExporter.Show()
             Catch Ex As Exception
                 Exc = Ex.Message

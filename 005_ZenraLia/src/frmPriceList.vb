@@ -528,6 +528,7 @@ Public Class frmPriceList
         If fPriceListReport Is Nothing Then
             fPriceListReport = New frmPriceListReport(Me.tblPriceList)
             fPriceListReport.StartPosition = FormStartPosition.CenterScreen
+            fPriceListReport.MdiParent = fMain
             fPriceListReport.Show()
         End If
     End Sub

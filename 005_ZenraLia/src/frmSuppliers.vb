@@ -184,6 +184,7 @@ Public Class frmSuppliers
         If fSupplier Is Nothing Then
             fSupplier = New frmSupplier(FormStates.Edit, grdSuppliers.SelectedRows(0))
             fSupplier.StartPosition = FormStartPosition.CenterScreen
+            fSupplier.MdiParent = fMain
             fSupplier.Show()
         Else
             fSupplier.GetSupplier(grdSuppliers.SelectedRows(0))

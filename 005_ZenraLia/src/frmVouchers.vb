@@ -1460,6 +1460,7 @@ Public Class frmVouchers
                 fReportView = New frmReportView(SelVoucher.Cells("idIncome").Value, frmReportView.ReportTypes.Income)
             End If
             fReportView.StartPosition = FormStartPosition.CenterScreen
+            fReportView.MdiParent = fMain
             fReportView.Show()
         Else
             If SelVoucher.Cells("isOutcome").Value = 1 Then
@@ -1492,6 +1493,7 @@ Public Class frmVouchers
                 If fOutcome Is Nothing Then
                     fOutcome = New frmOutcome(FormStates.Edit, SelVoucher.Cells("idOutcome").Value, DR)
                     fOutcome.StartPosition = FormStartPosition.CenterScreen
+                    fOutcome.MdiParent = fMain
                     fOutcome.Show()
                 Else
                     fOutcome.LoadOutcome(FormStates.Edit, SelVoucher.Cells("idOutcome").Value, DR)
@@ -1501,6 +1503,7 @@ Public Class frmVouchers
                 If fOutcomeAPD Is Nothing Then
                     fOutcomeAPD = New frmOutcomeAPD(FormStates.Edit, SelVoucher.Cells("idAPD").Value, SelVoucher.Cells("idOutcome").Value, DR)
                     fOutcomeAPD.StartPosition = FormStartPosition.CenterScreen
+                    fOutcomeAPD.MdiParent = fMain
                     fOutcomeAPD.Show()
                 Else
                     fOutcomeAPD.LoadOutcome(FormStates.Edit, SelVoucher.Cells("idAPD").Value, SelVoucher.Cells("idOutcome").Value, DR)
@@ -1511,6 +1514,7 @@ Public Class frmVouchers
             If fIncome Is Nothing Then
                 fIncome = New frmIncome(FormStates.Edit, SelVoucher.Cells("idIncome").Value, DR)
                 fIncome.StartPosition = FormStartPosition.CenterScreen
+                fIncome.MdiParent = fMain
                 fIncome.Show()
             Else
                 fIncome.LoadIncome(FormStates.Edit, SelVoucher.Cells("idIncome").Value, DR)
@@ -1548,6 +1552,7 @@ Public Class frmVouchers
             'Χρησιμοποιεί το frmVouchers σαν opener
             fSuppliers = New frmSuppliers(Me)
             fSuppliers.StartPosition = FormStartPosition.CenterScreen
+            fSuppliers.MdiParent = fMain
             fSuppliers.Show()
         Else
             fSuppliers.Opener = Me
@@ -1591,6 +1596,7 @@ Public Class frmVouchers
                     fExporter = New frmExporter(True, frmExporter.ReportTypes.Outcome, IDs)
                 End If
                 fExporter.StartPosition = FormStartPosition.CenterScreen
+                fExporter.MdiParent = fMain
                 fExporter.Show()
             Catch ex As Exception
                 Exc = ex.Message
@@ -1625,6 +1631,7 @@ Public Class frmVouchers
                     fExporter = New frmExporter(False, frmExporter.ReportTypes.Outcome, IDs)
                 End If
                 fExporter.StartPosition = FormStartPosition.CenterScreen
+                fExporter.MdiParent = fMain
                 fExporter.Show()
             Catch ex As Exception
                 Exc = ex.Message
@@ -1644,6 +1651,7 @@ Public Class frmVouchers
                 'Χρησιμοποιεί το frmVouchers σαν opener
                 fMembersIndex = New frmMembersIndex(frmMembersIndex.IndexPurposes.Members, Me)
                 fMembersIndex.StartPosition = FormStartPosition.CenterScreen
+                fMembersIndex.MdiParent = fMain
                 fMembersIndex.Show()
             Else
                 fMembersIndex.Opener = Me
@@ -1654,6 +1662,7 @@ Public Class frmVouchers
                 'Χρησιμοποιεί το frmVouchers σαν opener
                 fFriendsIndex = New frmMembersIndex(frmMembersIndex.IndexPurposes.Friends, Me)
                 fFriendsIndex.StartPosition = FormStartPosition.CenterScreen
+                fFriendsIndex.MdiParent = fMain
                 fFriendsIndex.Show()
             Else
                 fFriendsIndex.Opener = Me
@@ -1708,6 +1717,7 @@ Public Class frmVouchers
             If fReportView Is Nothing Then
                 fReportView = New frmReportView(idCancel, frmReportView.ReportTypes.InvoiceCancellation)
                 fReportView.StartPosition = FormStartPosition.CenterScreen
+                fReportView.MdiParent = fMain
                 fReportView.Show()
             End If
         Else

@@ -375,6 +375,7 @@ Public Class frmWithdrawal
         If fMembersIndex Is Nothing Then
             fMembersIndex = New frmMembersIndex(frmMembersIndex.IndexPurposes.Members, Me)
             fMembersIndex.StartPosition = FormStartPosition.CenterScreen
+            fMembersIndex.MdiParent = fMain
             fMembersIndex.Show()
         Else
             ' An already open index is re-pointed at this form instead of opening a second one.

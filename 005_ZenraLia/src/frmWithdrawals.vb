@@ -134,6 +134,7 @@ Public Class frmWithdrawals
         If fWithdrawal Is Nothing Then
             fWithdrawal = New frmWithdrawal(FormStates.CreateNew, 0)
             fWithdrawal.StartPosition = FormStartPosition.CenterScreen
+            fWithdrawal.MdiParent = fMain
             fWithdrawal.Show()
         Else
             fWithdrawal.ClearFields()
@@ -517,6 +518,7 @@ Public Class frmWithdrawals
         If fMembersIndex Is Nothing Then
             fMembersIndex = New frmMembersIndex(frmMembersIndex.IndexPurposes.Members, Me)
             fMembersIndex.StartPosition = FormStartPosition.CenterScreen
+            fMembersIndex.MdiParent = fMain
             fMembersIndex.Show()
         Else
             ' The existing members index is pointed back at this form before being activated.
@@ -544,6 +546,7 @@ Public Class frmWithdrawals
         If fWithdrawalsReport Is Nothing Then
             fWithdrawalsReport = New frmWithdrawalsReport()
             fWithdrawalsReport.StartPosition = FormStartPosition.CenterScreen
+            fWithdrawalsReport.MdiParent = fMain
             fWithdrawalsReport.Show()
             fWithdrawalsReport.LoadData(SQLClause, strCRIT)
         Else
@@ -555,6 +558,7 @@ Public Class frmWithdrawals
         If fWithdrawal Is Nothing Then
             fWithdrawal = New frmWithdrawal(FormStates.Edit, CInt(grdWithdraws.SelectedRows(0).Cells("idWithdraw").Value))
             fWithdrawal.StartPosition = FormStartPosition.CenterScreen
+            fWithdrawal.MdiParent = fMain
             fWithdrawal.Show()
         Else
             fWithdrawal.LoadWithdraw(CInt(grdWithdraws.SelectedRows(0).Cells("idWithdraw").Value))

@@ -137,7 +137,7 @@ Partial Public Module myMod
     End Enum
 
     Public Enum StampTypes
-        Products = 0
+        Products = 2
         Services = 1
     End Enum
 

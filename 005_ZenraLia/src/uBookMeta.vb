@@ -111,9 +111,9 @@ Public Class uBookMeta
 
     Private Sub btnAdd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAdd.Click
         Dim ci As cComboItem = Nothing
-        ' Text typed that matches no list entry leaves SelectedItem empty, so it is added with ID
-        ' 0.
-        If Me.cboItems.SelectedItem Is Nothing Then
+        ' Text typed that matches no list entry leaves SelectedItem empty (on Mono the previous
+        ' entry stays selected), so it is added with ID 0.
+        If Me.cboItems.SelectedItem Is Nothing OrElse CType(Me.cboItems.SelectedItem, cComboItem).Text <> Me.cboItems.Text Then
 
             Me.Add(Me.cboItems.Text, 0)
 

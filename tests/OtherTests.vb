@@ -1,0 +1,562 @@
+''' <summary>
+''' Deposits and withdrawals (P, J136–J145), fixed assets (X, J201–J208), the lending library
+''' (Y, J209–J215) and the workflow with external units (Z, J216–J229), behind the licence check.
+''' </summary>
+<TestFixture, Apartment(Threading.ApartmentState.STA)>
+Public Class OtherTests
+    <SetUp>
+    Public Sub Start()
+        StartProgram()
+        Reset()
+    End Sub
+
+    <TearDown>
+    Public Sub Stop_()
+        Disconnect()
+    End Sub
+
+    ''' <summary>Runs a statement on the connected data file (what another job would have written).</summary>
+    Private Sub Exec(ByVal Sql As String, ByVal ParamArray Values() As Object)
+        Dim Command As New VistaDB.Provider.VistaDBCommand With {.Connection = Conn, .CommandText = Sql}
+        For i As Integer = 0 To Values.Length - 1
+            Command.Parameters.Add(New VistaDB.Provider.VistaDBParameter("@p" & i, Values(i)))
+        Next
+        Conn.Open()
+        Try
+            Command.ExecuteNonQuery()
+        Finally
+            Conn.Close()
+        End Try
+    End Sub
+
+    ''' <summary>Clicks a main-window menu item and waits for the window it opens.</summary>
+    Private Function Open(Of T As Form)(ByVal MenuName As String) As T
+        Menu(MenuName)
+        WaitFor(Function() Application.OpenForms.OfType(Of T).Any(Function(F) F.Visible), 10, GetType(T).Name)
+        Return Application.OpenForms.OfType(Of T).First()
+    End Function
+
+    ''' <summary>Waits for a window of type T opened by the program and returns it.</summary>
+    Private Function Shown(Of T As Form)() As T
+        WaitFor(Function() Application.OpenForms.OfType(Of T).Any(Function(F) F.Visible), 10, GetType(T).Name)
+        Pump()
+        Return Application.OpenForms.OfType(Of T).First()
+    End Function
+
+    ''' <summary>The text a report window's viewer shows.</summary>
+    Private Function ViewerText(ByVal F As Form) As String
+        For Each C As Control In AllControls(F)
+            If TypeOf C Is Stimulsoft.Report.Viewer.StiViewerControl Then Return CType(Field(C, "txtPage"), TextBox).Text
+        Next
+        Return ""
+    End Function
+
+    Private Iterator Function AllControls(ByVal Parent As Control) As IEnumerable(Of Control)
+        For Each C As Control In Parent.Controls
+            Yield C
+            For Each Child As Control In AllControls(C)
+                Yield Child
+            Next
+        Next
+    End Function
+
+    ''' <summary>Selects the grid row whose Column holds Value, as a click on it does.</summary>
+    Private Sub Pick(ByVal Grid As DataGridView, ByVal Column As String, ByVal Value As Object)
+        Dim Row As DataGridViewRow = Grid.Rows.Cast(Of DataGridViewRow).First(Function(R) R.Cells(Column).Value.Equals(Value))
+        Grid.ClearSelection()
+        Grid.CurrentCell = Row.Cells(Column)
+        Row.Selected = True
+    End Sub
+
+    Private Sub Connected()
+        Connect(NewDataFile())
+    End Sub
+
+#Region "Y. Lending library"
+
+    ''' <summary>Adds a book through frmBooksIndex's New path (frmBook), with one author and one tag.</summary>
+    Private Function NewBook(ByVal Index As frmBooksIndex, ByVal Title As String, ByVal Author As String) As Integer
+        Index.CreateNew()
+        Dim Book As frmBook = Shown(Of frmBook)()
+        Ctl(Of TextBox)(Book, "txtTitle").Text = Title
+        Ctl(Of ComboBox)(Book, "cboPublisher").Text = "Εκδόσεις Δοκιμής"
+        Ctl(Of DateTimePicker)(Book, "DatePublished").Value = New Date(2010, 5, 1)
+        Ctl(Of TextBox)(Book, "txtISBN").Text = "9789600000001"
+        Dim Authors As uBookMeta = Ctl(Of uBookMeta)(Book, "metAuthors")
+        Ctl(Of ComboBox)(Authors, "cboItems").Text = Author
+        Ctl(Of Button)(Authors, "btnAdd").PerformClick()
+        Dim Tags As uBookMeta = Ctl(Of uBookMeta)(Book, "metTags")
+        Ctl(Of ComboBox)(Tags, "cboItems").Text = "Ιστορία"
+        Ctl(Of Button)(Tags, "btnAdd").PerformClick()
+        Book.Save()
+        Pump()
+        Return CInt(Query("SELECT MAX(idBook) AS N FROM tblBooks").Rows(0)(0))
+    End Function
+
+    Private Function Search(ByVal Index As frmBooksIndex) As DataGridView
+        Ctl(Of Button)(Index, "btnSearch").PerformClick()
+        Pump()
+        Return Ctl(Of DataGridView)(Index, "grdBooks")
+    End Function
+
+    ''' <summary>J210: a new book with its author and tag, then edited through the index's Edit.</summary>
+    <Test>
+    Public Sub BookNewAndEdit()
+        Connected()
+        Dim Index As frmBooksIndex = Open(Of frmBooksIndex)("mnuBooks")
+        Dim Id As Integer = NewBook(Index, "Η Ιλιάδα", "Όμηρος")
+        StringAssert.Contains("ολοκληρώθηκε με επιτυχία", Messages.Last())
+        Assert.AreEqual("Η Ιλιάδα", Query("SELECT Title FROM tblBooks WHERE idBook=" & Id).Rows(0)(0))
+        Assert.AreEqual("Όμηρος", Query("SELECT L.Label FROM BookAuthors B JOIN LookupAuthors L ON B.idAuthor=L.ID WHERE B.idBook=" & Id).Rows(0)(0))
+        Assert.AreEqual(1, Query("SELECT COUNT(*) FROM BookTags WHERE idBook=" & Id).Rows(0)(0))
+        Dim Grid As DataGridView = Search(Index)
+        Grid.Rows(0).Selected = True
+        Invoke(Index, "mnuEdit_Click", Nothing, EventArgs.Empty)
+        Dim Book As frmBook = Shown(Of frmBook)()
+        Assert.AreEqual("Η Ιλιάδα", Ctl(Of TextBox)(Book, "txtTitle").Text)
+        Assert.AreEqual(1, Ctl(Of uBookMeta)(Book, "metAuthors").Items.Count)
+        Ctl(Of TextBox)(Book, "txtTitle").Text = "Ιλιάς"
+        Book.Save()
+        Pump()
+        Assert.AreEqual(1, Query("SELECT COUNT(*) FROM tblBooks").Rows(0)(0))
+        Assert.AreEqual("Ιλιάς", Query("SELECT Title FROM tblBooks WHERE idBook=" & Id).Rows(0)(0))
+        Assert.AreEqual(1, Query("SELECT COUNT(*) FROM BookAuthors WHERE idBook=" & Id).Rows(0)(0))
+        Assert.AreEqual("Ιλιάς", Grid.Rows(0).Cells("Title").Value)
+    End Sub
+
+    ''' <summary>J209: search by keyword in the title and by author.</summary>
+    <Test>
+    Public Sub BookSearch()
+        Connected()
+        Dim Index As frmBooksIndex = Open(Of frmBooksIndex)("mnuBooks")
+        NewBook(Index, "Οδύσσεια", "Όμηρος")
+        NewBook(Index, "Αντιγόνη", "Σοφοκλής")
+        Index.Close()
+        Index = Open(Of frmBooksIndex)("mnuBooks")
+        Assert.AreEqual(2, Search(Index).Rows.Count)
+        Ctl(Of TextBox)(Index, "txtKeyword").Text = "Οδύσ*"
+        Assert.AreEqual("Οδύσσεια", Search(Index).Rows.Cast(Of DataGridViewRow).Single().Cells("Title").Value)
+        Ctl(Of TextBox)(Index, "txtKeyword").Text = ""
+        Ctl(Of ListView)(Index, "lstAuthors").Items.Cast(Of ListViewItem).First(Function(I) I.Text = "Σοφοκλής").Checked = True
+        Assert.AreEqual("Αντιγόνη", Search(Index).Rows.Cast(Of DataGridViewRow).Single().Cells("Title").Value)
+    End Sub
+
+    ''' <summary>J211: deleting a book removes it and its author and tag links.</summary>
+    <Test>
+    Public Sub BookDelete()
+        Connected()
+        Dim Index As frmBooksIndex = Open(Of frmBooksIndex)("mnuBooks")
+        Dim Id As Integer = NewBook(Index, "Μήδεια", "Ευριπίδης")
+        fBook.Close()
+        Search(Index).Rows(0).Selected = True
+        Index.Delete()
+        Pump()
+        Assert.AreEqual(0, Query("SELECT COUNT(*) FROM tblBooks").Rows(0)(0))
+        Assert.AreEqual(0, Query("SELECT COUNT(*) FROM BookAuthors").Rows(0)(0))
+        Assert.AreEqual(0, Query("SELECT COUNT(*) FROM BookTags").Rows(0)(0))
+        Assert.AreEqual(0, Ctl(Of DataGridView)(Index, "grdBooks").Rows.Count)
+    End Sub
+
+    ''' <summary>Opens lend/return for the index's first book; when lending, picks member 1 in the members index.</summary>
+    Private Function BorrowReturn(ByVal Index As frmBooksIndex, ByVal Lend As Boolean) As frmBorrowReturn
+        Search(Index).Rows(0).Selected = True
+        Invoke(Index, "mnuBorrow_Click", Nothing, EventArgs.Empty)
+        Dim F As frmBorrowReturn = Shown(Of frmBorrowReturn)()
+        If Lend Then
+            PickMember(Ctl(Of Button)(F, "btnPerson"))
+        End If
+        Return F
+    End Function
+
+''' <summary>Clicks a "…." member button and chooses member 1 in the members index it opens (double click).</summary>
+    Private Sub PickMember(ByVal Button As Button)
+        Button.PerformClick()
+        Dim Members As frmMembersIndex = Shown(Of frmMembersIndex)()
+        Ctl(Of Button)(Members, "btnSearch").PerformClick()
+        Pump()
+        Ctl(Of DataGridView)(Members, "grdMembers").Rows(0).Selected = True
+        Invoke(Members, "grdMembers_DoubleClick", Nothing, EventArgs.Empty)
+        Pump()
+    End Sub
+
+    Private Sub AddMember()
+        Exec("INSERT INTO tblMembers (idMember, FirstName, LastName, DateInsert) VALUES (1, 'Νίκος', 'Παππάς', @p0)", Date.Today)
+    End Sub
+
+    ''' <summary>J212: a book lent to a member shows as lent; reopened, it offers its return with the borrower.</summary>
+    <Test>
+    Public Sub BookLendAndReturn()
+        Connected()
+        AddMember()
+        Dim Index As frmBooksIndex = Open(Of frmBooksIndex)("mnuBooks")
+        Dim Id As Integer = NewBook(Index, "Ορέστεια", "Αισχύλος")
+        Dim F As frmBorrowReturn = BorrowReturn(Index, True)
+        StringAssert.Contains("Παππάς", Ctl(Of Label)(F, "lblPerson").Text)
+        Ctl(Of Button)(F, "btnAccept").PerformClick()
+        WaitFor(Function() fBorrowReturn Is Nothing, 10, "lending")
+        Assert.AreEqual(1, Query("SELECT COUNT(*) FROM BookBorrows WHERE idMember=1 AND DateReturned IS NULL AND idBook=" & Id).Rows(0)(0))
+        Assert.IsTrue(CBool(Query("SELECT isBorrowed FROM tblBooks").Rows(0)(0)))
+        Assert.IsTrue(CBool(Ctl(Of DataGridView)(Index, "grdBooks").Rows(0).Cells("isBorrowed").Value))
+        F = BorrowReturn(Index, False)
+        Assert.AreEqual("Επιστροφή βιβλίου", F.Text)
+        StringAssert.Contains("Παππάς", Ctl(Of Label)(F, "lblPerson").Text)
+        Ctl(Of Button)(F, "btnAccept").PerformClick()
+        WaitFor(Function() fBorrowReturn Is Nothing, 10, "return")
+        Assert.AreEqual(0, Query("SELECT COUNT(*) FROM BookBorrows WHERE DateReturned IS NULL").Rows(0)(0))
+        Assert.IsFalse(CBool(Query("SELECT isBorrowed FROM tblBooks").Rows(0)(0)))
+    End Sub
+
+    ''' <summary>
+    ''' The library's refusals: a book with no title is not saved; lending with no member chosen is
+    ''' refused; a lent book opens only for its return (it cannot be lent a second time).
+    ''' </summary>
+    <Test>
+    Public Sub LibraryRefusals()
+        Connected()
+        AddMember()
+        Dim Index As frmBooksIndex = Open(Of frmBooksIndex)("mnuBooks")
+        Index.CreateNew()
+        Shown(Of frmBook)().Save()
+        StringAssert.Contains("ο τίτλος είναι κενός", Messages.Last())
+        Assert.AreEqual(0, Query("SELECT COUNT(*) FROM tblBooks").Rows(0)(0))
+        NewBook(Index, "Πέρσαι", "Αισχύλος")
+        Dim F As frmBorrowReturn = BorrowReturn(Index, False)
+        Ctl(Of Button)(F, "btnAccept").PerformClick()
+        StringAssert.Contains("Δεν επιλέξατε μέλος από το μητρώο μελών.", Messages.Last())
+        Assert.AreEqual(0, Query("SELECT COUNT(*) FROM BookBorrows").Rows(0)(0))
+        F.Close()
+        F = BorrowReturn(Index, True)
+        Ctl(Of Button)(F, "btnAccept").PerformClick()
+        WaitFor(Function() fBorrowReturn Is Nothing, 10, "lending")
+        F = BorrowReturn(Index, False)
+        Assert.AreEqual("Επιστροφή βιβλίου", F.Text)
+        Assert.IsFalse(Ctl(Of Button)(F, "btnPerson").Visible)
+        Assert.AreEqual(1, Query("SELECT COUNT(*) FROM BookBorrows").Rows(0)(0))
+    End Sub
+
+    ''' <summary>J213: the books report lists the searched books with their authors.</summary>
+    <Test>
+    Public Sub BooksReport()
+        Connected()
+        Dim Index As frmBooksIndex = Open(Of frmBooksIndex)("mnuBooks")
+        NewBook(Index, "Βάκχες", "Ευριπίδης")
+        Search(Index)
+        Invoke(Index, "mnuPrint_Click", Nothing, EventArgs.Empty)
+        Dim Text As String = ViewerText(Shown(Of frmBooksReport)())
+        StringAssert.Contains("Βάκχες", Text)
+        StringAssert.Contains("Ευριπίδης", Text)
+    End Sub
+
+    ''' <summary>J214: the borrowing history report shows who borrowed which book.</summary>
+    <Test>
+    Public Sub BorrowsReport()
+        Connected()
+        AddMember()
+        Dim Index As frmBooksIndex = Open(Of frmBooksIndex)("mnuBooks")
+        NewBook(Index, "Ηλέκτρα", "Σοφοκλής")
+        Ctl(Of Button)(BorrowReturn(Index, True), "btnAccept").PerformClick()
+        WaitFor(Function() fBorrowReturn Is Nothing, 10, "lending")
+        Invoke(Index, "mnuPrintBorrows_Click", Nothing, EventArgs.Empty)
+        Dim Report As frmBorrowsReport = Shown(Of frmBorrowsReport)()
+        Ctl(Of Button)(Report, "btnRunReport").PerformClick()
+        Pump()
+        Dim Text As String = ViewerText(Report)
+        StringAssert.Contains("Ηλέκτρα", Text)
+        StringAssert.Contains("Παππάς", Text)
+    End Sub
+#End Region
+#Region "X. Fixed assets"
+
+    ''' <summary>Fills frmAsset (as opened by the index's New) and saves; returns the new asset's number.</summary>
+    Private Function NewAsset(ByVal Index As frmAssetsIndex, ByVal Descr As String, Optional ByVal State As String = "Καλή") As Integer
+        Index.CreateNew()
+        Dim F As frmAsset = FillAsset(Descr, State)
+        F.Save()
+        Pump()
+        Return CInt(Query("SELECT MAX(idAsset) FROM tblAssets").Rows(0)(0))
+    End Function
+
+    Private Function FillAsset(ByVal Descr As String, ByVal State As String) As frmAsset
+        Dim F As frmAsset = Shown(Of frmAsset)()
+        Ctl(Of ComboBox)(F, "cboState").Text = State
+        Ctl(Of ComboBox)(F, "cboSource").Text = "Αγορά"
+        Ctl(Of ComboBox)(F, "cboCategory").Text = "Εξοπλισμός γραφείου"
+        Ctl(Of TextBox)(F, "txtDescr").Text = Descr
+        Return F
+    End Function
+
+    Private Function SearchAssets(ByVal Index As frmAssetsIndex) As DataGridView
+        Ctl(Of Button)(Index, "btnSearch").PerformClick()
+        Pump()
+        Return Ctl(Of DataGridView)(Index, "grdAssets")
+    End Function
+
+    ''' <summary>J202: a new asset is registered with its labels and history; an edit of its state updates the list row and adds history.</summary>
+    <Test>
+    Public Sub AssetNewAndEdit()
+        NewDataFileWithYear()
+        Dim Index As frmAssetsIndex = Open(Of frmAssetsIndex)("mnuAssets")
+        Dim Id As Integer = NewAsset(Index, "Φωτοτυπικό")
+        Assert.AreEqual("Η καταχώρηση του παγίου ολοκληρώθηκε επιτυχώς.", Messages.Last())
+        Dim Row As DataRow = Query("SELECT A.Descr, S.Label FROM tblAssets A JOIN LookupAssetStates S ON A.idAssetState=S.ID WHERE idAsset=" & Id).Rows(0)
+        Assert.AreEqual("Φωτοτυπικό", Row(0))
+        Assert.AreEqual("Καλή", Row(1))
+        ' The asset window keeps the labels it was opened with: the user reopens it to edit.
+        fAsset.Close()
+        Dim Grid As DataGridView = SearchAssets(Index)
+        Grid.Rows(0).Selected = True
+        Invoke(Index, "mnuEdit_Click", Nothing, EventArgs.Empty)
+        Dim F As frmAsset = Shown(Of frmAsset)()
+        Assert.AreEqual("Φωτοτυπικό", Ctl(Of TextBox)(F, "txtDescr").Text)
+        Ctl(Of ComboBox)(F, "cboState").Text = "Χαλασμένο"
+        F.Save()
+        Pump()
+        Assert.AreEqual(1, Query("SELECT COUNT(*) FROM tblAssets").Rows(0)(0))
+        Assert.AreEqual("Χαλασμένο", Grid.Rows(0).Cells("State").Value)
+        Assert.AreEqual(2, Query("SELECT COUNT(*) FROM tblAssetHistory WHERE idAsset=" & Id).Rows(0)(0))
+    End Sub
+
+    ''' <summary>J201: the register's search by keyword in the description and by state.</summary>
+    <Test>
+    Public Sub AssetSearch()
+        NewDataFileWithYear()
+        Dim Index As frmAssetsIndex = Open(Of frmAssetsIndex)("mnuAssets")
+        NewAsset(Index, "Φωτοτυπικό")
+        NewAsset(Index, "Γραφείο", "Μεταχειρισμένο")
+        fAsset.Close()
+        Index.Close()
+        Index = Open(Of frmAssetsIndex)("mnuAssets")
+        Assert.AreEqual(2, SearchAssets(Index).Rows.Count)
+        Ctl(Of TextBox)(Index, "txtKeyword").Text = "Φωτο*"
+        Assert.AreEqual("Φωτοτυπικό", SearchAssets(Index).Rows.Cast(Of DataGridViewRow).Single().Cells("Description").Value)
+        Ctl(Of TextBox)(Index, "txtKeyword").Text = ""
+        Dim States As ComboBox = Ctl(Of ComboBox)(Index, "cboAssetStates")
+        States.SelectedItem = States.Items.Cast(Of cComboItem).First(Function(I) I.Text = "Μεταχειρισμένο")
+        Assert.AreEqual("Γραφείο", SearchAssets(Index).Rows.Cast(Of DataGridViewRow).Single().Cells("Description").Value)
+    End Sub
+
+    ''' <summary>J203: assets added to the draft, the draft saved, then all registered in one go.</summary>
+    <Test>
+    Public Sub AssetDraftRegistered()
+        NewDataFileWithYear()
+        Dim Index As frmAssetsIndex = Open(Of frmAssetsIndex)("mnuAssets")
+        Index.CreateNew()
+        Dim F As frmAsset = FillAsset("Καρέκλα", "Καλή")
+        Ctl(Of Button)(F, "btnAddToTemp").PerformClick()
+        FillAsset("Τραπέζι", "Καλή")
+        Ctl(Of Button)(F, "btnAddToTemp").PerformClick()
+        Assert.AreEqual(2, Ctl(Of DataGridView)(F, "grdAssets").Rows.Count)
+        Invoke(F, "mnuSave_Click", Nothing, EventArgs.Empty)
+        Assert.AreEqual(2, Query("SELECT COUNT(*) FROM AssetsTemp").Rows(0)(0))
+        Invoke(F, "mnuCreateAssets_Click", Nothing, EventArgs.Empty)
+        WaitFor(Function() Messages.Contains("Όλα τα πάγια καταχωρήθηκαν με επιτυχία."), 30, "posting the draft")
+        Assert.AreEqual(2, Query("SELECT COUNT(*) FROM tblAssets").Rows(0)(0))
+        Assert.AreEqual(1, Query("SELECT COUNT(*) FROM tblAssets WHERE Descr='Τραπέζι'").Rows(0)(0))
+    End Sub
+
+    ''' <summary>J204: the last asset is deleted with its history.</summary>
+    <Test>
+    Public Sub AssetDeleteLast()
+        NewDataFileWithYear()
+        Dim Index As frmAssetsIndex = Open(Of frmAssetsIndex)("mnuAssets")
+        NewAsset(Index, "Φωτοτυπικό")
+        fAsset.Close()
+        SearchAssets(Index).Rows(0).Selected = True
+        Index.Delete()
+        Pump()
+        Assert.AreEqual(0, Query("SELECT COUNT(*) FROM tblAssets").Rows(0)(0))
+        Assert.AreEqual(0, Query("SELECT COUNT(*) FROM tblAssetHistory").Rows(0)(0))
+        Assert.AreEqual(0, Ctl(Of DataGridView)(Index, "grdAssets").Rows.Count)
+    End Sub
+
+    ''' <summary>J207 and J208: the register report and the change-history report show the searched assets.</summary>
+    <Test>
+    Public Sub AssetReports()
+        NewDataFileWithYear()
+        Dim Index As frmAssetsIndex = Open(Of frmAssetsIndex)("mnuAssets")
+        NewAsset(Index, "Φωτοτυπικό")
+        SearchAssets(Index)
+        Invoke(Index, "mnuPrint_Click", Nothing, EventArgs.Empty)
+        StringAssert.Contains("Φωτοτυπικό", ViewerText(Shown(Of frmAssetsReport)()))
+        Invoke(Index, "mnuPrintHistory_Click", Nothing, EventArgs.Empty)
+        StringAssert.Contains("Καλή", ViewerText(Shown(Of frmAssetsHistoryReport)()))
+    End Sub
+
+    ''' <summary>
+    ''' Asset numbering and refusals: numbers start at the organisation's idAssetStart (set in
+    ''' frmOrganization) and go up by one; an asset with no description is refused; an asset that is
+    ''' not the last cannot be deleted.
+    ''' </summary>
+    <Test>
+    Public Sub AssetNumberingAndRefusals()
+        NewDataFileWithYear()
+        Dim Org As frmOrganization = Open(Of frmOrganization)("mnuOrganization")
+        Ctl(Of NumericUpDown)(Org, "IdAsset").Value = 100
+        Org.Save()
+        Pump()
+        Org.Close()
+        Dim Index As frmAssetsIndex = Open(Of frmAssetsIndex)("mnuAssets")
+        Assert.AreEqual(100, NewAsset(Index, "Φωτοτυπικό"))
+        Assert.AreEqual(101, NewAsset(Index, "Γραφείο"))
+        FillAsset("", "Καλή").Save()
+        StringAssert.Contains("Δεν έχετε πληκτρολογήσει περιγραφή.", Messages.Last())
+        Assert.AreEqual(2, Query("SELECT COUNT(*) FROM tblAssets").Rows(0)(0))
+        fAsset.Close()
+        Pick(SearchAssets(Index), "idAsset", 100)
+        Index.Delete()
+        StringAssert.Contains("Δεν είναι το τελευταίο κατά αύξοντα αριθμό", Messages.Last())
+        Assert.AreEqual(2, Query("SELECT COUNT(*) FROM tblAssets").Rows(0)(0))
+    End Sub
+#End Region
+#Region "P. Deposits and withdrawals"
+
+    ''' <summary>Fills frmDeposit (as the index's New opens it) and saves.</summary>
+    Private Sub NewDeposit(ByVal Index As frmDeposits, ByVal Account As String, ByVal Amount As String)
+        Index.CreateNew()
+        Dim F As frmDeposit = Shown(Of frmDeposit)()
+        Ctl(Of ComboBox)(F, "cboAccount").Text = Account
+        Ctl(Of ComboBox)(F, "cboDepositor").Text = "Ταμίας"
+        Ctl(Of ComboBox)(F, "cboReason").Text = "Συνδρομές"
+        Ctl(Of TextBox)(F, "txtAmount").Text = Amount
+        F.Save()
+        Pump()
+    End Sub
+
+    ''' <summary>Fills frmWithdrawal, picking member 1 through its "…." button when Member is set, and saves.</summary>
+    Private Sub NewWithdrawal(ByVal Index As frmWithdrawals, ByVal Account As String, ByVal Amount As String, Optional ByVal Member As Boolean = True)
+        Index.CreateNew()
+        Dim F As frmWithdrawal = Shown(Of frmWithdrawal)()
+        Ctl(Of ComboBox)(F, "cboAccount").Text = Account
+        Ctl(Of ComboBox)(F, "cboReason").Text = "Έξοδα εκδρομής"
+        Ctl(Of TextBox)(F, "txtAmount").Text = Amount
+        If Member Then PickMember(Ctl(Of Button)(F, "btnMember"))
+        F.Save()
+        Pump()
+    End Sub
+
+    Private Function SearchGrid(ByVal Index As Form, ByVal Grid As String) As DataGridView
+        Ctl(Of Button)(Index, "btnSearch").PerformClick()
+        Pump()
+        Return Ctl(Of DataGridView)(Index, Grid)
+    End Function
+
+    ''' <summary>J137 and J136: a deposit to a new account is saved and found by a search with its total; an edit refreshes its row.</summary>
+    <Test>
+    Public Sub DepositRecordAndSearch()
+        NewDataFileWithYear()
+        Dim Index As frmDeposits = Open(Of frmDeposits)("mnuDeposits")
+        NewDeposit(Index, "Εθνική 123", "100")
+        Assert.AreEqual("Η καταχώρηση της κατάθεσης ολοκληρώθηκε επιτυχώς.", Messages.Last())
+        Assert.AreEqual(100D, CDec(Query("SELECT D.Amount FROM Deposits D JOIN BankAccounts B ON D.idAccount=B.idAccount WHERE B.BankAccount='Εθνική 123'").Rows(0)(0)))
+        Assert.AreEqual("", Ctl(Of TextBox)(fDeposit, "txtAmount").Text)
+        Dim Grid As DataGridView = SearchGrid(Index, "grdDeposits")
+        Assert.AreEqual(1, Grid.Rows.Count)
+        StringAssert.StartsWith("Καταθέσεις: 1 ", Ctl(Of Label)(Index, "lblDeposits").Text)
+        Pick(Grid, "Amount", Grid.Rows(0).Cells("Amount").Value)
+        Invoke(Index, "mnuEdit_Click", Nothing, EventArgs.Empty)
+        Ctl(Of TextBox)(fDeposit, "txtAmount").Text = "120"
+        fDeposit.Save()
+        Pump()
+        Assert.AreEqual(120D, CDec(Grid.Rows(0).Cells("Amount").Value))
+        Assert.AreEqual(1, Query("SELECT COUNT(*) FROM Deposits").Rows(0)(0))
+    End Sub
+
+    ''' <summary>J138: the selected deposits are deleted and the count recalculated.</summary>
+    <Test>
+    Public Sub DepositDelete()
+        NewDataFileWithYear()
+        Dim Index As frmDeposits = Open(Of frmDeposits)("mnuDeposits")
+        NewDeposit(Index, "Εθνική 123", "100")
+        Pick(SearchGrid(Index, "grdDeposits"), "Amount", 100D)
+        Invoke(Index, "mnuDelete_Click", Nothing, EventArgs.Empty)
+        Pump()
+        Assert.AreEqual(0, Query("SELECT COUNT(*) FROM Deposits").Rows(0)(0))
+        StringAssert.StartsWith("Καταθέσεις: 0 ", Ctl(Of Label)(Index, "lblDeposits").Text)
+    End Sub
+
+    ''' <summary>J139: the deposits report shows the last search.</summary>
+    <Test>
+    Public Sub DepositsReport()
+        NewDataFileWithYear()
+        Dim Index As frmDeposits = Open(Of frmDeposits)("mnuDeposits")
+        NewDeposit(Index, "Εθνική 123", "100")
+        SearchGrid(Index, "grdDeposits")
+        Invoke(Index, "mnuView_Click", Nothing, EventArgs.Empty)
+        StringAssert.Contains("Εθνική 123", ViewerText(Shown(Of frmDepositsReport)()))
+    End Sub
+
+    ''' <summary>J142 and J141: a withdrawal by a member chosen in the members index, found by a search.</summary>
+    <Test>
+    Public Sub WithdrawalRecordAndSearch()
+        NewDataFileWithYear()
+        AddMember()
+        Dim Index As frmWithdrawals = Open(Of frmWithdrawals)("mnuWithdraws")
+        NewWithdrawal(Index, "Εθνική 123", "50")
+        Assert.AreEqual("Η καταχώρηση της ανάληψης ολοκληρώθηκε επιτυχώς.", Messages.Last())
+        Assert.AreEqual(1, Query("SELECT COUNT(*) FROM WithDrawals WHERE idMember=1 AND Amount=50").Rows(0)(0))
+        Assert.AreEqual(1, SearchGrid(Index, "grdWithdraws").Rows.Count)
+        StringAssert.StartsWith("Αναλήψεις: 1 ", Ctl(Of Label)(Index, "lblWithdraws").Text)
+    End Sub
+
+    ''' <summary>J143: the selected withdrawals are deleted.</summary>
+    <Test>
+    Public Sub WithdrawalDelete()
+        NewDataFileWithYear()
+        AddMember()
+        Dim Index As frmWithdrawals = Open(Of frmWithdrawals)("mnuWithdraws")
+        NewWithdrawal(Index, "Εθνική 123", "50")
+        Pick(SearchGrid(Index, "grdWithdraws"), "Amount", 50D)
+        Invoke(Index, "mnuDelete_Click", Nothing, EventArgs.Empty)
+        Pump()
+        Assert.AreEqual(0, Query("SELECT COUNT(*) FROM WithDrawals").Rows(0)(0))
+    End Sub
+
+    ''' <summary>J144: the withdrawals report shows the last search with the member.</summary>
+    <Test>
+    Public Sub WithdrawalsReport()
+        NewDataFileWithYear()
+        AddMember()
+        Dim Index As frmWithdrawals = Open(Of frmWithdrawals)("mnuWithdraws")
+        NewWithdrawal(Index, "Εθνική 123", "50")
+        SearchGrid(Index, "grdWithdraws")
+        Invoke(Index, "mnuView_Click", Nothing, EventArgs.Empty)
+        StringAssert.Contains("Παππάς", ViewerText(Shown(Of frmWithdrawalsReport)()))
+    End Sub
+
+    ''' <summary>
+    ''' Accounts and refusals: deposits and withdrawals typed on the same account text share one
+    ''' account, and a search by account counts and totals only its own; a deposit dated outside the
+    ''' year or of zero amount and a withdrawal with no member are refused.
+    ''' </summary>
+    <Test>
+    Public Sub DepositsWithdrawalsPerAccount()
+        NewDataFileWithYear()
+        AddMember()
+        Dim Deposits As frmDeposits = Open(Of frmDeposits)("mnuDeposits")
+        NewDeposit(Deposits, "Εθνική 123", "100")
+        NewDeposit(Deposits, "Εθνική 123", "50")
+        NewDeposit(Deposits, "Πειραιώς 9", "30")
+        NewDeposit(Deposits, "Πειραιώς 9", "0")
+        StringAssert.Contains("Το ποσό της κατάθεσης είναι ίσο ή μικρότερο του μηδενός.", Messages.Last())
+        Ctl(Of DateTimePicker)(fDeposit, "DateDeposit").Value = New Date(Date.Today.Year - 1, 6, 1)
+        Ctl(Of TextBox)(fDeposit, "txtAmount").Text = "10"
+        fDeposit.Save()
+        StringAssert.Contains("Η ημερομηνία της κατάθεσης είναι εκτός οικονομικής χρήσης", Messages.Last())
+        Assert.AreEqual(3, Query("SELECT COUNT(*) FROM Deposits").Rows(0)(0))
+        Dim Withdrawals As frmWithdrawals = Open(Of frmWithdrawals)("mnuWithdraws")
+        NewWithdrawal(Withdrawals, "Εθνική 123", "40")
+        NewWithdrawal(Withdrawals, "Εθνική 123", "20", False)
+        StringAssert.Contains("Δεν έχετε επιλέξει το μέλος που έκανε την ανάληψη.", Messages.Last())
+        Assert.AreEqual(2, Query("SELECT COUNT(*) FROM BankAccounts WHERE BankAccount IN ('Εθνική 123','Πειραιώς 9')").Rows(0)(0))
+        Dim Balance As DataRow = Query("SELECT (SELECT SUM(Amount) FROM Deposits D WHERE D.idAccount=B.idAccount) - (SELECT SUM(Amount) FROM WithDrawals W WHERE W.idAccount=B.idAccount) FROM BankAccounts B WHERE BankAccount='Εθνική 123'").Rows(0)
+        Assert.AreEqual(110D, CDec(Balance(0)))
+        fDeposit.Close()
+        Deposits.Close()
+        Deposits = Open(Of frmDeposits)("mnuDeposits")
+        Dim Account As ComboBox = Ctl(Of ComboBox)(Deposits, "cboAccount")
+        Account.SelectedItem = Account.Items.Cast(Of cComboItem).First(Function(I) I.Text = "Εθνική 123")
+        Assert.AreEqual(2, SearchGrid(Deposits, "grdDeposits").Rows.Count)
+        StringAssert.Contains(150D.ToString("C"), Ctl(Of Label)(Deposits, "lblDeposits").Text)
+    End Sub
+#End Region
+End Class
