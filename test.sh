@@ -10,7 +10,7 @@ eval "$(stubs/services/start.sh 2120)"
 trap 'pkill -f "ZenraLiaServices.exe 2120" || true' EXIT
 RUNNER="${NUGET_PACKAGES:-$HOME/.nuget/packages}/nunit.consolerunner/3.16.3/tools/nunit3-console.exe"
 set +e
-xvfb-run -a mono "$RUNNER" tests/bin/Debug/Tests.exe --noresult --labels=Before 2>&1 | tee /tmp/zenralia-tests.log
+timeout 3600 xvfb-run -a mono "$RUNNER" tests/bin/Debug/Tests.exe --noresult --labels=Before 2>&1 | tee /tmp/zenralia-tests.log
 STATUS=${PIPESTATUS[0]}
 set -e
 SUMMARY=$(grep -m1 "Test Count:" /tmp/zenralia-tests.log || true)

@@ -4,13 +4,14 @@ Public Class CashTests
     <SetUp>
     Public Sub Start()
         StartProgram()
-        GreekCulture()
         Reset()
     End Sub
 
     <TearDown>
     Public Sub Stop_()
+        Dim Seen As String = String.Join(" | ", Errors)
         Disconnect()
+        Assert.AreEqual("", Seen, "exceptions reached the message loop")
     End Sub
 
     ''' <summary>Διαχείριση → Καταλόγου → Συναλλασσομένων (opened once).</summary>
@@ -559,5 +560,74 @@ Public Class CashTests
         F.Save()
         StringAssert.StartsWith("Η ενέργεια ακυρώθηκε επειδή", Messages.Last())
         Assert.AreEqual(1, Query("SELECT COUNT(*) FROM tblIncomes").Rows(0)(0))
+    End Sub
+
+    ''' <summary>
+    ''' J92: a bill (Ταμείο → Παραστατικό, its supplier made meanwhile in frmSupplier, which tells the
+    ''' open bill) paid in part from the bills draft; the next voucher for it shows the payment history.
+    ''' </summary>
+    <Test>
+    Public Sub BillHistoryFromVoucher()
+        NewDataFileWithYear()
+        Menu("mnuBill")
+        WaitFor(Function() fBill IsNot Nothing AndAlso fBill.Visible, 10, "frmBill")
+        AddSupplier("Ηλεκτρική Α.Ε.")
+        fSupplier.Close()
+        fSuppliers.Close()
+        StringAssert.Contains("Ηλεκτρική Α.Ε.", Ctl(Of Label)(fBill, "lblSupplier").Text)
+        Ctl(Of ComboBox)(fBill, "cboInvoiceType").Text = "Τιμολόγιο παροχής υπηρεσιών"
+        Ctl(Of TextBox)(fBill, "txtReceipt").Text = "Τ-1"
+        Ctl(Of TextBox)(fBill, "txtFPA").Text = "0"
+        TypeAmount(fBill, "100")
+        fBill.Save()
+        Assert.AreEqual("Η καταχώρηση του παραστατικού ολοκληρώθηκε επιτυχώς.", Messages.Last())
+        fBill.Close()
+        For Each Part As String In {"40", "60"}
+            If fBills Is Nothing Then Menu("mnuBills")
+            WaitFor(Function() fBills IsNot Nothing AndAlso fBills.Visible, 10, "frmBills")
+            Ctl(Of Button)(fBills, "btnSearch").PerformClick()
+            Dim Bills As DataGridView = Ctl(Of DataGridView)(fBills, "grdBills")
+            Bills.ClearSelection()
+            Bills.Rows(0).Selected = True
+            Pump(50)
+            CType(Field(fBills, "mnuOutcome"), ToolStripMenuItem).PerformClick()
+            WaitFor(Function() fOutcome IsNot Nothing AndAlso fOutcome.Visible, 10, "frmOutcome")
+            ChooseCode(fOutcome)
+            Ctl(Of ComboBox)(fOutcome, "cboOutcomeType").Text = "Αμοιβή ηλεκτρολόγου"
+            TypeAmount(fOutcome, Part)
+            If Part = "60" Then Exit For
+            Answer(DialogResult.Yes, DialogResult.No)
+            fOutcome.Save()
+            Pump()
+        Next
+        Ctl(Of Button)(fOutcome, "btnBillHistory").PerformClick()
+        WaitFor(Function() fBillHistory IsNot Nothing AndAlso fBillHistory.Visible, 10, "frmBillHistory")
+        Dim Text As String = Ctl(Of TextBox)(fBillHistory, "lblBill").Text
+        StringAssert.Contains("ΕΝΤΑΛΜΑ " & Query("SELECT idOutcome FROM tblOutcomes").Rows(0)(0).ToString(), Text)
+        StringAssert.Contains("ΟΦΕΙΛΟΜΕΝΑ: " & 60D.ToString("C"), Text)
+    End Sub
+
+    ''' <summary>
+    ''' Lookup changes reach the open voucher windows: with only a bill open, an invoice type added,
+    ''' renamed and deleted in Ειδών παραστατικού follows in the bill's combo.
+    ''' </summary>
+    <Test>
+    Public Sub LookupChangesReachOpenBill()
+        NewDataFileWithYear()
+        Menu("mnuBill")
+        WaitFor(Function() fBill IsNot Nothing AndAlso fBill.Visible, 10, "frmBill")
+        Dim Types As ComboBox = Ctl(Of ComboBox)(fBill, "cboInvoiceType")
+        Dim F As frmLookups = OpenLookup("mnuInvoiceTypes")
+        Dim Item As cLookupItem = NewLookupItem(F, "Δελτίο Α")
+        Assert.IsTrue(Types.Items.Cast(Of Object).Any(Function(I) I.ToString() = "Δελτίο Α"))
+        Item.Selected = True
+        CType(Field(F, "mnuEdit"), ToolStripMenuItem).PerformClick()
+        TypeLabel(F, "Δελτίο Β")
+        Assert.IsTrue(Types.Items.Cast(Of Object).Any(Function(I) I.ToString() = "Δελτίο Β"))
+        Answer(DialogResult.Yes)
+        CType(Field(F, "mnuDelete"), ToolStripMenuItem).PerformClick()
+        Pump()
+        Assert.IsFalse(Types.Items.Cast(Of Object).Any(Function(I) I.ToString().StartsWith("Δελτίο")))
+        Assert.AreEqual(0, Errors.Count, String.Join("|", Errors))
     End Sub
 End Class

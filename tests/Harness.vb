@@ -15,6 +15,9 @@ Public Module Harness
     Private ReadOnly Seen As New HashSet(Of Form)
     Private WithEvents Ticker As Timer
     Private LastAFM As Integer = 10000000
+    Private TestStarted As Date = Now
+    ''' <summary>A test still running after this long has its modal dialogs closed, so that it fails instead of hanging.</summary>
+    Const Watchdog As Integer = 180
 
     ''' <summary>The main window, made once per run as the program's start makes it.</summary>
     Public Sub StartProgram()
@@ -43,6 +46,7 @@ Public Module Harness
     Public Sub Reset()
         Messages.Clear()
         Errors.Clear()
+        TestStarted = Now
         Answers.Clear()
         Pending.Clear()
     End Sub
@@ -61,6 +65,11 @@ Public Module Harness
 
     Private Sub Ticker_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles Ticker.Tick
         For Each F As Form In Application.OpenForms.Cast(Of Form).ToList()
+            If F.Modal AndAlso Now > TestStarted.AddSeconds(Watchdog) Then
+                Errors.Add("Watchdog: closed the dialog left open: " & F.Text)
+                F.DialogResult = DialogResult.Cancel
+                Continue For
+            End If
             If Not F.Visible OrElse Seen.Contains(F) Then Continue For
             If F.GetType().Name = "MessageBoxForm" Then
                 Seen.Add(F)
@@ -161,6 +170,8 @@ Public Module Harness
     End Function
 
     Public Sub OpenClientsList()
+        ' Closing the list does not clear fClientsList (Connect does).
+        If fClientsList IsNot Nothing AndAlso fClientsList.IsDisposed Then fClientsList = Nothing
         If fClientsList Is Nothing Then
             Menu("mnuConnect")
             WaitFor(Function() fClientsList IsNot Nothing AndAlso fClientsList.Visible, 10, "frmClientsList")

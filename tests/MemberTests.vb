@@ -151,6 +151,8 @@ Public Class MemberTests
         CType(Field(Index, "mnuEdit"), ToolStripMenuItem).PerformClick()
         Pump()
         Assert.IsTrue(Ctl(Of LinkLabel)(fMemberPhoto, "lnkRemovePhoto").Enabled)
+        Dim Box As PictureBox = Ctl(Of PictureBox)(fMemberPhoto, "memPhoto")
+        Assert.AreEqual(CInt(300 * Box.Width / 200), Box.Image.Width)
         Invoke(fMemberPhoto, "lnkRemovePhoto_LinkClicked", Nothing, Nothing)
         Assert.IsFalse(File.Exists(Stored))
     End Sub
@@ -244,6 +246,7 @@ Public Class MemberTests
                                        Ctl(Of CheckBox)(P, "chkUnpredictable").Checked = Unpredict
                                        If Not Unpredict Then Ctl(Of NumericUpDown)(P, "NumMonths").Value = 12
                                        Ctl(Of TextBox)(P, "txtAmount").Text = Amount.ToString()
+                                       Ctl(Of DateTimePicker)(P, "DateStart").Value = New Date(Organization.Budget.BudgetYear, 1, 1)
                                        Ctl(Of Button)(P, "btnSave").PerformClick()
                                    End Sub)
         Toolbar(fPriceList, "btnNew")
@@ -283,11 +286,24 @@ Public Class MemberTests
         Return fMemberRecord
     End Function
 
+    ''' <summary>Ticks the member form's first fee on its "Εισφορές" tab.</summary>
+    Private Function TickFee(ByVal F As frmMember) As ListViewItem
+        Dim Fees As ListView = Ctl(Of ListView)(F, "lstIncomes")
+        Dim Tab As Control = Fees.Parent
+        While Not TypeOf Tab Is TabPage
+            Tab = Tab.Parent
+        End While
+        CType(Tab.Parent, TabControl).SelectedTab = CType(Tab, TabPage)
+        Pump()
+        Fees.Items(0).Checked = True
+        Return Fees.Items(0)
+    End Function
+
     ''' <summary>A member with an unpredictable fee charged once, the register left open.</summary>
     Private Function ChargedMember(ByVal LastName As String, ByVal Amount As String) As frmMembersIndex
         NewFee("Έκτακτη εισφορά", 0, 2, True)
         Dim Index As frmMembersIndex = OpenIndex()
-        NewPerson(Index, "Μέλος", LastName)
+        NewPerson(Index, "Μέλος", LastName, Sub(F) TickFee(F))
         fMember.Close()
         Charge(OpenRecord(Index, LastName), Amount)
         Return Index
@@ -384,8 +400,7 @@ Public Class MemberTests
         NewFee("Ετήσια συνδρομή", 30)
         Dim Start As New Date(Organization.Budget.BudgetYear, 3, 1)
         NewPerson(OpenIndex(), "Λίνα", "Εισφοράς", Sub(F)
-                                                       Dim Fee As ListViewItem = Ctl(Of ListView)(F, "lstIncomes").Items(0)
-                                                       Fee.Checked = True
+                                                       Dim Fee As ListViewItem = TickFee(F)
                                                        Fee.Selected = True
                                                        WhenShown(Of frmMemberPriceSttings)(Sub(S)
                                                                                                Ctl(Of DateTimePicker)(S, "DateStart").Value = Start
@@ -398,20 +413,31 @@ Public Class MemberTests
         Assert.AreEqual(Organization.Budget.IdBudget, CInt(Row("idBudget")))
     End Sub
 
-    ''' <summary>J43/J44: charges of an unpredictable fee (twice) show on the card and raise the due amount; one is deleted; the card prints.</summary>
+    ''' <summary>J43/J44: charges of an unpredictable fee (once, then twice) show on the card and raise the due amount; one is deleted, one edited; the card prints.</summary>
     <Test, Category("Year")>
     Public Sub ChargesOnMemberRecord()
-        Dim Index As frmMembersIndex = ChargedMember("Χρεώσεων", "10")
+        ChargedMember("Χρεώσεων", "10")
         Dim Card As frmMemberRecord = fMemberRecord
         Charge(Card, "10", 2)
         Assert.AreEqual(3, Query("SELECT COUNT(*) FROM Charges WHERE isMember=1 AND Amount=10").Rows(0)(0))
         StringAssert.Contains("30,00", Ctl(Of Label)(Card, "lblDue").Text)
         Dim Charges As DataGridView = Ctl(Of DataGridView)(Card, "grdCharges")
-        Charges.ClearSelection()
-        Charges.Rows.Cast(Of DataGridViewRow).First(Function(R) Not IsDBNull(R.Cells("idCharge").Value) AndAlso CInt(R.Cells("idCharge").Value) > 0).Selected = True
+        Dim SelectCharge As Action = Sub()
+                                         Charges.ClearSelection()
+                                         Charges.Rows.Cast(Of DataGridViewRow).First(Function(R) Not IsDBNull(R.Cells("idCharge").Value) AndAlso CInt(R.Cells("idCharge").Value) > 0).Selected = True
+                                     End Sub
+        SelectCharge()
         Toolbar(Card, "btnDelete")
         Assert.AreEqual(2, Query("SELECT COUNT(*) FROM Charges").Rows(0)(0))
         StringAssert.Contains("20,00", Ctl(Of Label)(Card, "lblDue").Text)
+        SelectCharge()
+        WhenShown(Of frmCharge)(Sub(C)
+                                    Ctl(Of TextBox)(C, "txtAmount").Text = "15"
+                                    Ctl(Of Button)(C, "btnCharge").PerformClick()
+                                End Sub)
+        Click(Card, "mnuEdit")
+        Assert.AreEqual(1, Query("SELECT COUNT(*) FROM Charges WHERE Amount=15").Rows(0)(0))
+        StringAssert.Contains("25,00", Ctl(Of Label)(Card, "lblDue").Text)
         Toolbar(Card, "btnPrint")
         WaitFor(Function() fMemberRecordReport IsNot Nothing AndAlso fMemberRecordReport.ReportRendered, 10, "member record report")
         StringAssert.Contains("Έκτακτη εισφορά", ReportText(fMemberRecordReport, "vwStatement"))
@@ -448,9 +474,10 @@ Public Class MemberTests
         Menu("mnuCashMems")
         Ctl(Of Button)(fCashReportMems, "btnRunReport").PerformClick()
         WaitFor(Function() fCashReportMems.ReportRendered, 10, "contributions")
+        ' The member's obligation line for the fee of the year.
         Dim Text As String = ReportText(fCashReportMems)
-        StringAssert.Contains("Εισφορών", Text)
-        StringAssert.Contains("Ετήσια συνδρομή", Text)
+        StringAssert.Contains("ΓΙΑ ΤΟ ΟΙΚ. ΕΤΟΣ " & Organization.Budget.BudgetYear, Text)
+        StringAssert.Contains("| Ετήσια συνδρομή", Text)
     End Sub
 
     ''' <summary>Rules of a fee (code, reason, amount, dates; a reason serves one fee) and of a charge (a fee and an amount).</summary>
@@ -486,5 +513,139 @@ Public Class MemberTests
         StringAssert.Contains("Δεν έχετε επιλέξει εισφορά.", String.Join("|", Messages))
         Assert.AreEqual("Το ποσό πρέπει να είναι μεγαλύτερο του μηδενός.", Messages.Last())
         Assert.AreEqual(1, Query("SELECT COUNT(*) FROM Charges").Rows(0)(0))
+    End Sub
+
+    ''' <summary>Rules of the member form: names, e-mail, date, deactivation reason, and the designed fields' required, IBAN and unique checks.</summary>
+    <Test>
+    Public Sub MemberFieldRulesRefuse()
+        DesignFields(False, Sub(F)
+                                TextField(F, "001", "IBAN", 5, True)
+                                TextField(F, "002", "Κάρτα")
+                                Dim Unique As ComboBox = Ctl(Of ComboBox)(F, "cboUniqueField")
+                                Unique.SelectedItem = Unique.Items.Cast(Of cComboItem).First(Function(I) CStr(I.Tag) = "TXT002")
+                            End Sub)
+        Dim Index As frmMembersIndex = OpenIndex()
+        NewPerson(Index, "", "", Sub(F)
+                                     Ctl(Of TextBox)(F, "txtEmail").Text = "όχι-email"
+                                     Ctl(Of DateTimePicker)(F, "DateInsert").Value = Date.Today.AddDays(1)
+                                     Ctl(Of CheckBox)(F, "chkIsActive").Checked = False
+                                 End Sub)
+        For Each Reason As String In {"Το όνομα είναι κενό.", "Το επώνυμο είναι κενό.", "Το Email δεν είναι έγκυρο.", "Η ημερομηνία εγγραφής είναι μεταγενέστερη της σημερινής.",
+                                      "Δεν ορίσατε την αιτιολογία απενεργοποίησης.", "Το πεδίο IBAN είναι κενό."}
+            StringAssert.Contains(Reason, Messages.Last())
+        Next
+        fMember.ClearFields()
+        NewPerson(Index, "Ηλίας", "Πρώτος", Sub(F)
+                                                Ctl(Of TextBox)(F, "TXT001").Text = "GR00 1234"
+                                                Ctl(Of TextBox)(F, "TXT002").Text = "Κ-1"
+                                            End Sub)
+        StringAssert.Contains("Η τιμή στο πεδίο IBAN δεν είναι έγκυρη.", Messages.Last())
+        Ctl(Of TextBox)(fMember, "TXT001").Text = "GR1601101250000000012300695"
+        Toolbar(fMember, "btnSave")
+        NewPerson(Index, "Ηλίας", "Δεύτερος", Sub(F)
+                                                  Ctl(Of TextBox)(F, "TXT001").Text = "GR1601101250000000012300695"
+                                                  Ctl(Of TextBox)(F, "TXT002").Text = "Κ-1"
+                                              End Sub)
+        StringAssert.Contains("Η τιμή στο πεδίο Κάρτα έχει ήδη χρησιμοποιηθεί.", Messages.Last())
+        Assert.AreEqual(1, Query("SELECT COUNT(*) FROM tblMembers").Rows(0)(0))
+    End Sub
+
+    ''' <summary>Numbering: the first member takes the organisation's start number (Στοιχεία οργανισμού), the next one +1.</summary>
+    <Test>
+    Public Sub MemberNumbersFromStart()
+        Menu("mnuOrganization")
+        Ctl(Of NumericUpDown)(fOrganization, "IdMember").Value = 100
+        Toolbar(fOrganization, "btnSave")
+        fOrganization.Close()
+        Dim Index As frmMembersIndex = OpenIndex()
+        NewPerson(Index, "Άλφα", "Εκατό")
+        NewPerson(Index, "Βήτα", "Εκατόν Ένα")
+        Assert.AreEqual({100, 101}, Query("SELECT idMember FROM tblMembers ORDER BY idMember").Rows.Cast(Of DataRow).Select(Function(R) CInt(R(0))).ToArray())
+    End Sub
+
+    ''' <summary>J51/J52: a friend is saved from the friends list's New (usp_CreateFriend), found and edited.</summary>
+    <Test>
+    Public Sub CreateSearchAndEditFriend()
+        Dim Index As frmMembersIndex = OpenIndex(True)
+        NewPerson(Index, "Ρένα", "Φιλική")
+        StringAssert.Contains("Η καταχώρηση νέου φίλου ολοκληρώθηκε με επιτυχία.", Messages.Last())
+        SelectRow(Search(Index, "Φιλ*"), "Φιλική")
+        Click(Index, "mnuEdit")
+        Ctl(Of TextBox)(fFriend, "txtPhone").Text = "2107654321"
+        Toolbar(fFriend, "btnSave")
+        StringAssert.Contains("Η ενημέρωση των στοιχείων του επιλεγμένου φίλου ολοκληρώθηκε", Messages.Last())
+        Assert.AreEqual("2107654321", Query("SELECT Phone FROM tblFriends WHERE LastName='Φιλική'").Rows(0)(0))
+        Assert.AreEqual(0, Query("SELECT COUNT(*) FROM tblMembers").Rows(0)(0))
+    End Sub
+
+    ''' <summary>J53: any friend without payments can be deleted (no last-number rule).</summary>
+    <Test>
+    Public Sub DeleteFriend()
+        Dim Index As frmMembersIndex = OpenIndex(True)
+        NewPerson(Index, "Άννα", "Πρώτη")
+        NewPerson(Index, "Άννα", "Δεύτερη")
+        fFriend.Close()
+        SelectRow(Search(Index, "*"), "Πρώτη")
+        Click(Index, "mnuDelete")
+        Assert.AreEqual(0, Query("SELECT COUNT(*) FROM tblFriends WHERE LastName='Πρώτη'").Rows(0)(0))
+        Assert.AreEqual(1, Query("SELECT COUNT(*) FROM tblFriends").Rows(0)(0))
+    End Sub
+
+    ''' <summary>J68: the friends list's own fields (FriendFields) with e-mail validation on the friend form.</summary>
+    <Test>
+    Public Sub DesignFriendFields()
+        DesignFields(True, Sub(F) TextField(F, "003", "Δεύτερο email", 2))
+        Assert.AreEqual(0, Query("SELECT COUNT(*) FROM MemberFields").Rows(0)(0))
+        NewPerson(OpenIndex(True), "Ζωή", "Πεδίων", Sub(F) Ctl(Of TextBox)(F, "TXT003").Text = "λάθος")
+        StringAssert.Contains("Η τιμή στο πεδίο Δεύτερο email δεν είναι έγκυρη.", Messages.Last())
+        Ctl(Of TextBox)(fFriend, "TXT003").Text = "zoi@example.gr"
+        Toolbar(fFriend, "btnSave")
+        Assert.AreEqual("zoi@example.gr", Query("SELECT TXT003 FROM tblFriends").Rows(0)(0))
+    End Sub
+
+    ''' <summary>Charges–credits balance: a member's income voucher for the fee (Ταμείο → Ένταλμα είσπραξης, payer from the register) is a credit that lowers the due amount on the card.</summary>
+    <Test, Category("Year")>
+    Public Sub IncomeVoucherCreditsTheCard()
+        Dim Index As frmMembersIndex = ChargedMember("Πιστώσεων", "10")
+        Index.Close()
+        Dim Fee As DataRow = Query("SELECT D.Title AS Code, T.Title AS Reason FROM PriceList P JOIN tblBudgetDrawing D ON D.idDrawingBudget=P.idDrawingBudget JOIN LookupIncomeTypes T ON T.ID=P.idIncomeType").Rows(0)
+        Menu("mnuCashTake")
+        WaitFor(Function() fIncome IsNot Nothing AndAlso fIncome.Visible, 10, "frmIncome")
+        Dim Codes As ComboBox = Ctl(Of ComboBox)(fIncome, "cboBudgetCodes"), Child As ComboBox = Ctl(Of ComboBox)(fIncome, "cboChild")
+        For i As Integer = 1 To Codes.Items.Count - 1
+            Codes.SelectedIndex = i
+            Pump(20)
+            Dim Found As Object = If(Child.Enabled, Child.Items.Cast(Of Object).FirstOrDefault(Function(C) C.ToString().Contains(CStr(Fee("Code")))), Nothing)
+            If Found IsNot Nothing Then Child.SelectedItem = Found
+            If Found IsNot Nothing OrElse (Not Child.Enabled AndAlso Codes.Text.Contains(CStr(Fee("Code")))) Then Exit For
+        Next
+        Pump()
+        Dim Reasons As ComboBox = Ctl(Of ComboBox)(fIncome, "cboIncomeType")
+        Reasons.SelectedItem = Reasons.Items.Cast(Of Object).First(Function(I) I.ToString() = CStr(Fee("Reason")))
+        Pump()
+        Ctl(Of TextBox)(fIncome, "txtAmount").Text = "4"
+        Ctl(Of Button)(fIncome, "btnPayer").PerformClick()
+        Pump()
+        Dim Grid As DataGridView = Search(fMembersIndex, "*")
+        SelectRow(Grid, "Πιστώσεων")
+        Invoke(fMembersIndex, "grdMembers_DoubleClick", Grid, EventArgs.Empty)
+        Pump()
+        Answer(DialogResult.Yes, DialogResult.No)
+        fIncome.Save()
+        Pump()
+        Assert.AreEqual(1, Query("SELECT COUNT(*) FROM tblIncomes WHERE idMember=1").Rows(0)(0))
+        Ctl(Of Button)(fMemberRecord, "btnCalculate").PerformClick()
+        Assert.AreEqual(4D, Ctl(Of DataGridView)(fMemberRecord, "grdCredits").Rows.Cast(Of DataGridViewRow).Where(Function(R) Not IsDBNull(R.Cells("idIncome").Value) AndAlso CLng(R.Cells("idIncome").Value) > 0).Sum(Function(R) CDec(R.Cells("Amount").Value)))
+        StringAssert.Contains("6,00", Ctl(Of Label)(fMemberRecord, "lblDue").Text)
+    End Sub
+
+    ''' <summary>J67: the friends' contributions index runs for the friends (Εργαλεία → Ευρετήριο → Εισφορών φίλων).</summary>
+    <Test, Category("Year")>
+    Public Sub FriendsContributionsIndex()
+        NewPerson(OpenIndex(True), "Ρένα", "Φιλική")
+        Menu("mnuCashFriends")
+        Ctl(Of Button)(fCashReportFriends, "btnRunReport").PerformClick()
+        WaitFor(Function() fCashReportFriends.ReportRendered, 10, "friends' contributions")
+        StringAssert.Contains("ΕΙΣΦΟΡΕΣ ΦΙΛΩΝ", ReportText(fCashReportFriends))
     End Sub
 End Class

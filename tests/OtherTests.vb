@@ -559,4 +559,150 @@ Public Class OtherTests
         StringAssert.Contains(150D.ToString("C"), Ctl(Of Label)(Deposits, "lblDeposits").Text)
     End Sub
 #End Region
+#Region "Z. Workflow with external units"
+
+    ''' <summary>Adds a unit through frmWFAssignments' New (the modal frmWFLabor).</summary>
+    Private Sub NewUnit(ByVal Assignments As frmWFAssignments, ByVal Title As String, ByVal Code As String, Optional ByVal PSW As String = "secret1")
+        WhenShown(Of frmWFLabor)(Sub(F)
+                                     Ctl(Of TextBox)(F, "txtTitle").Text = Title
+                                     Ctl(Of TextBox)(F, "txtCode").Text = Code
+                                     Ctl(Of TextBox)(F, "txtPSW").Text = PSW
+                                     Ctl(Of TextBox)(F, "txtRepresentative").Text = "Γ. Δημητρίου"
+                                     Ctl(Of Button)(F, "btnSave").PerformClick()
+                                     If F.Visible Then F.Close()
+                                 End Sub)
+        Assignments.CreateNew()
+        Pump()
+    End Sub
+
+    ''' <summary>A unit with two outcome codes copied from the list and pasted on it.</summary>
+    Private Function UnitWithCodes() As frmWFAssignments
+        Dim F As frmWFAssignments = Open(Of frmWFAssignments)("mnuAssignments")
+        NewUnit(F, "Τμήμα Α", "TA01")
+        Dim Codes As ListView = Ctl(Of ListView)(F, "lstBudgetCodes")
+        Codes.Items(0).Selected = True
+        Codes.Items(1).Selected = True
+        Invoke(F, "mnuCopy_Click", Nothing, EventArgs.Empty)
+        Dim Tree As TreeView = Ctl(Of TreeView)(F, "trAssignments")
+        Tree.SelectedNode = Tree.Nodes.Cast(Of TreeNode).First(Function(N) N.Text.Contains("Τμήμα Α"))
+        Invoke(F, "mnuPaste_Click", Nothing, EventArgs.Empty)
+        Pump()
+        Return F
+    End Function
+
+    ''' <summary>J216: a new unit is saved and appears in the tree.</summary>
+    <Test>
+    Public Sub WorkflowUnitCreated()
+        NewDataFileWithYear()
+        Dim F As frmWFAssignments = Open(Of frmWFAssignments)("mnuAssignments")
+        NewUnit(F, "Τμήμα Α", "TA01")
+        Assert.AreEqual("Η αποθήκευση ολοκληρώθηκε με επιτυχία.", Messages.Last())
+        Assert.AreEqual(1, Query("SELECT COUNT(*) FROM WorkFlowLabors WHERE Code='TA01' AND hasChanges=1").Rows(0)(0))
+        Assert.IsTrue(Ctl(Of TreeView)(F, "trAssignments").Nodes.Cast(Of TreeNode).Any(Function(N) N.Text.Contains("Τμήμα Α")))
+    End Sub
+
+    ''' <summary>J217: two codes copied and pasted on a unit become its assignments.</summary>
+    <Test>
+    Public Sub WorkflowCodesAssigned()
+        NewDataFileWithYear()
+        Dim F As frmWFAssignments = UnitWithCodes()
+        Assert.AreEqual(2, Query("SELECT COUNT(*) FROM WorkFlowItems I JOIN WorkFlowLabors L ON I.idLabor=L.idLabor WHERE L.Code='TA01'").Rows(0)(0))
+        Dim Unit As TreeNode = Ctl(Of TreeView)(F, "trAssignments").Nodes.Cast(Of TreeNode).First(Function(N) N.Text.Contains("Τμήμα Α"))
+        Assert.AreEqual(2, Unit.Nodes.Count)
+    End Sub
+
+    ''' <summary>J220: the units and assignments are uploaded to the workflow service and marked uploaded.</summary>
+    <Test>
+    Public Sub WorkflowUploaded()
+        NewDataFileWithYear()
+        Dim F As frmWFAssignments = UnitWithCodes()
+        Invoke(F, "mnuSendChanges_Click", Nothing, EventArgs.Empty)
+        WaitFor(Function() Messages.Contains("Η αποστολή των δεδομένων ολοκληρώθηκε με επιτυχία."), 30, "upload")
+        Assert.AreEqual(0, Query("SELECT COUNT(*) FROM WorkFlowLabors WHERE isUploaded=0 OR hasChanges=1").Rows(0)(0))
+        Assert.AreEqual(0, Query("SELECT COUNT(*) FROM WorkFlowItems WHERE isUploaded=0").Rows(0)(0))
+    End Sub
+
+    ''' <summary>A unit submits an outcome to the workflow service (through its UploadOutcome), as the unit's own program does.</summary>
+    Private Sub UnitSubmits(ByVal Amount As Decimal)
+        Dim Unit As DataRow = Query("SELECT L.idLabor, I.idDrawingBudget FROM WorkFlowLabors L JOIN WorkFlowItems I ON I.idLabor=L.idLabor").Rows(0)
+        Dim DS As New DataSet
+        Dim Outcomes As DataTable = DS.Tables.Add("Outcomes")
+        For Each C As String In {"idOutcome", "idLabor", "idBudget", "idDrawingBudget", "idOutcomeType", "idInvoiceType", "DateBill", "Amount", "FPA", "SupAFM", "Receipt", "Comments"}
+            Outcomes.Columns.Add(C, If(C = "SupAFM" OrElse C = "Receipt" OrElse C = "Comments", GetType(String), If(C = "Amount" OrElse C = "FPA", GetType(Decimal), GetType(Long))))
+        Next
+        Dim OutcomeType As Object = Query("SELECT MIN(ID) FROM LookupOutcomeTypes").Rows(0)(0)
+        Outcomes.Rows.Add(1, Unit(0), Organization.Budget.IdBudget, Unit(1), OutcomeType, 0, Date.Today.ToFileTime, Amount, 0, "094014201", "Τιμ. 15", "Χαρτί")
+        Dim Suppliers As DataTable = DS.Tables.Add("Suppliers")
+        For Each C As String In {"AFM", "Representative", "Category", "Supplier", "Email", "WebSite", "Address", "DOY", "CompanyType", "Phone", "Fax", "Mobile"}
+            Suppliers.Columns.Add(C, GetType(String))
+        Next
+        Suppliers.Rows.Add("094014201", "", "Χαρτοπωλεία", "Χαρτικά ΑΕ", "", "", "Οδός 2", "Α' Αθηνών", "ΑΕ", "", "", "")
+        ' The program's own workflow proxy (WFlow.workflow), late bound.
+        Dim Service As Object = Activator.CreateInstance(GetType(frmMain).Assembly.GetType("ZenraLia.WFlow.workflow"))
+        Service.UploadOutcome(Organization.AFM, CInt(Unit(0)), DS, Organization.WFAccessCode, WFPassword)
+    End Sub
+
+    ''' <summary>Receives the units' submissions in frmWFSendReceive (Έλεγχος και παραλαβή) and searches them.</summary>
+    Private Function Receive() As frmWFSendReceive
+        Dim F As frmWFSendReceive = Open(Of frmWFSendReceive)("mnuSendReceive")
+        Ctl(Of Button)(F, "btnReceive").PerformClick()
+        WaitFor(Function() Messages.Any(Function(M) M.StartsWith("Η λήψη των κινήσεων ολοκληρώθηκε με επιτυχία.")), 30, "receive")
+        Ctl(Of Button)(F, "btnSearch").PerformClick()
+        Pump()
+        Return F
+    End Function
+
+    ''' <summary>J224: an outcome submitted by a unit is received, stored with its supplier and shown in the list.</summary>
+    <Test>
+    Public Sub WorkflowSubmissionReceived()
+        NewDataFileWithYear()
+        Dim A As frmWFAssignments = UnitWithCodes()
+        Invoke(A, "mnuSendChanges_Click", Nothing, EventArgs.Empty)
+        WaitFor(Function() Messages.Contains("Η αποστολή των δεδομένων ολοκληρώθηκε με επιτυχία."), 30, "upload")
+        UnitSubmits(80D)
+        Dim F As frmWFSendReceive = Receive()
+        Assert.AreEqual(80D, CDec(Query("SELECT Amount FROM LaborOutcomes").Rows(0)(0)))
+        Assert.AreEqual(1, Query("SELECT COUNT(*) FROM LookupSuppliers WHERE AFM='094014201'").Rows(0)(0))
+        Assert.AreEqual(1, Ctl(Of DataGridView)(F, "grdItems").Rows.Count)
+    End Sub
+
+    ''' <summary>J229: a received submission's state (here rejected) is sent back to the service.</summary>
+    <Test>
+    Public Sub WorkflowStateSentBack()
+        NewDataFileWithYear()
+        Dim A As frmWFAssignments = UnitWithCodes()
+        Invoke(A, "mnuSendChanges_Click", Nothing, EventArgs.Empty)
+        WaitFor(Function() Messages.Contains("Η αποστολή των δεδομένων ολοκληρώθηκε με επιτυχία."), 30, "upload")
+        UnitSubmits(80D)
+        Dim F As frmWFSendReceive = Receive()
+        Pick(Ctl(Of DataGridView)(F, "grdItems"), "Amount", Ctl(Of DataGridView)(F, "grdItems").Rows(0).Cells("Amount").Value)
+        WhenShown(Of frmRejectReason)(Sub(R)
+                                          Ctl(Of TextBox)(R, "txtReason").Text = "Λείπει το τιμολόγιο"
+                                          Ctl(Of Button)(R, "btnAccept").PerformClick()
+                                      End Sub)
+        Answer(DialogResult.Yes, DialogResult.No)
+        F.Reject()
+        Pump()
+        Assert.AreEqual(1, Query("SELECT COUNT(*) FROM LaborOutcomes WHERE isRejected=1 AND hasChanges=1").Rows(0)(0))
+        Ctl(Of Button)(F, "btnSendAll").PerformClick()
+        WaitFor(Function() Messages.Contains("Η αποστολή των κινήσεων ολοκληρώθηκε με επιτυχία."), 30, "send back")
+        Assert.AreEqual(1, Query("SELECT COUNT(*) FROM LaborOutcomes WHERE hasChanges=0 AND requestSatisfied=1").Rows(0)(0))
+    End Sub
+
+    ''' <summary>
+    ''' A unit's details are refused when its password is shorter than 6 characters or its code is
+    ''' already used by another unit.
+    ''' </summary>
+    <Test>
+    Public Sub WorkflowUnitRefusals()
+        NewDataFileWithYear()
+        Dim F As frmWFAssignments = Open(Of frmWFAssignments)("mnuAssignments")
+        NewUnit(F, "Τμήμα Α", "TA01", "12345")
+        StringAssert.Contains("Το συνθηματικό πρέπει να περιλαμβάνει τουλάχιστον 6 χαρακτήρες.", Messages.Last())
+        NewUnit(F, "Τμήμα Α", "TA01")
+        NewUnit(F, "Τμήμα Β", "TA01", "other22")
+        StringAssert.Contains("Το αναγνωριστικό χρησιμοποιείται ήδη.", Messages.Last())
+        Assert.AreEqual(1, Query("SELECT COUNT(*) FROM WorkFlowLabors").Rows(0)(0))
+    End Sub
+#End Region
 End Class

@@ -149,12 +149,17 @@ Public Class StartTests
     <Test>
     Public Sub UserTemplateMakesNewDataFile()
         Dim AFM As String = NewDataFile("empsyllog")
+        ' A file in use: opened once (which brings it up to date).
+        Connect(AFM)
+        Disconnect()
+        fClientsList = Nothing
         Dim Name As String = "Υπόδειγμα " & AFM
         SelectClient(AFM)
         WhenShown(Of frmTemplate)(Sub(F)
                                       Ctl(Of TextBox)(F, "txtTemplate").Text = Name
                                       Ctl(Of TextBox)(F, "txtDescription").Text = "Από δοκιμή"
                                       Ctl(Of Button)(F, "btnSave").PerformClick()
+                                      If Not F.IsDisposed Then F.Close()
                                   End Sub)
         CType(Field(fClientsList, "mnuCreateTemplate"), ToolStripItem).PerformClick()
         StringAssert.Contains("δημιουργήθηκε με επιτυχία", Messages.Last())
@@ -237,6 +242,7 @@ Public Class StartTests
         AddUser("Δοκιμαστής Χρήστης", "abcdef1", True)
         Assert.AreEqual(1, Query("SELECT COUNT(*) FROM tblUsers WHERE FullName='Δοκιμαστής Χρήστης' AND isAdmin=1").Rows(0)(0))
         Disconnect()
+        Reset()
         WhenShown(Of frmPassword)(Sub(F)
                                       Ctl(Of TextBox)(F, "txtPSW").Text = "λάθος"
                                       Ctl(Of Button)(F, "btnLogin").PerformClick()
@@ -377,7 +383,8 @@ Public Class StartTests
         Kept.ReadXml(Globals.clsSettings.AppDataPath & "\ErrorLog.xsd", XmlReadMode.ReadSchema)
         Assert.AreEqual(0, Kept.Tables("tblErrors").Select("ErrorSent=false").Length)
         Assert.AreEqual(1, Kept.Tables("tblErrors").Select("MSG LIKE '" & Mark & "*'").Length)
-        StringAssert.Contains(Mark & " 2", File.ReadAllText(Path.Combine(Environment.GetEnvironmentVariable("ZENRALIA_SERVICES_DATA"), "errors.xml")))
+        ' The support service's stand-in keeps the one sent.
+        Assert.AreEqual(1, Text.RegularExpressions.Regex.Matches(File.ReadAllText(Path.Combine(Environment.GetEnvironmentVariable("ZENRALIA_SERVICES_DATA"), "errors.xml")), Mark).Count)
         fErrorLog.Close()
     End Sub
 
@@ -398,9 +405,11 @@ Public Class StartTests
     <Test>
     Public Sub UpdateCheckOffersNothingToUnlicensedCopy()
         Menu("mnuCheckForUpdates")
-        WaitFor(Function() fUpdates IsNot Nothing AndAlso Ctl(Of Label)(fUpdates, "lblExpiration").Text.Length > 0, 30, "the update service's answer")
+        WaitFor(Function() Field(fUpdates, "UpdateAction").ToString() = "FetchUpdatesInfo" AndAlso Not CType(Field(fUpdates, "BWG"), ComponentModel.BackgroundWorker).IsBusy, 30, "the update service's answer")
+        Assert.AreEqual("", Exc)
+        ' No service error or closed service is reported (Mono's WebBrowser keeps no page to read).
+        Assert.AreEqual("", Ctl(Of Label)(fUpdates, "lblExpiration").Text)
         Assert.IsFalse(Ctl(Of Button)(fUpdates, "btnCheckNow").Enabled)
-        StringAssert.DoesNotContain("Σφάλμα", Ctl(Of Label)(fUpdates, "lblExpiration").Text)
         fUpdates.Close()
     End Sub
 

@@ -243,6 +243,26 @@ Public Class VoucherTests
         StringAssert.Contains(CStr(Id), Text)
     End Sub
 
+    ''' <summary>J105 (edit, from J106's Επεξεργασία): the ΑΠ.Δ. changed to 120 € is stored with new withholdings.</summary>
+    <Test>
+    Public Sub APDEdited()
+        Dim Id As Integer = NewAPD("100")
+        fAPD.Close()
+        SelectRow(OpenAPDs(), "idAPD", Id)
+        ContextClick(fPDAs, "mnuEdit")
+        WaitFor(Function() fAPD IsNot Nothing AndAlso fAPD.Visible, 10, "frmAPD")
+        Ctl(Of TextBox)(fAPD, "txtAmount").Text = "120"
+        Invoke(fAPD, "CalculateTaxes")
+        Answer(DialogResult.Yes, DialogResult.No)
+        fAPD.Save()
+        Pump()
+        Assert.AreEqual(0, Errors.Count, String.Join("|", Errors))
+        Dim R As DataRow = Query("SELECT * FROM tblAPDs WHERE idAPD=" & Id).Rows(0)
+        Assert.AreEqual(120D, R("Amount"), String.Join("|", Messages))
+        Assert.AreEqual(24D, R("TaxAmount"))
+        Assert.AreEqual(91.68D, R("PureAmount"))
+    End Sub
+
     ''' <summary>J111: only the last ΑΠ.Δ. can be deleted; then it is gone.</summary>
     <Test>
     Public Sub APDDeleteOnlyTheLast()
@@ -311,7 +331,7 @@ Public Class VoucherTests
         Assert.AreEqual(0, Errors.Count, String.Join("|", Errors))
     End Sub
 
-    ''' <summary>J94: Επεξεργασία opens an ΑΠ.Δ. voucher in frmOutcomeAPD in edit mode.</summary>
+    ''' <summary>J94: Επεξεργασία opens an ΑΠ.Δ. voucher in frmOutcomeAPD in edit mode, and it saves again.</summary>
     <Test>
     Public Sub VoucherOpenedForEdit()
         Dim IdOutcome As Long = PayAPD(NewAPD("60"))
@@ -320,6 +340,10 @@ Public Class VoucherTests
         WaitFor(Function() fOutcomeAPD IsNot Nothing AndAlso fOutcomeAPD.Visible, 10, "frmOutcomeAPD")
         StringAssert.Contains("Μεταφορές Δοκιμής", Ctl(Of Label)(fOutcomeAPD, "lblSupplier").Text)
         Assert.AreEqual(FormStates.Edit, Field(fOutcomeAPD, "mFormState"))
+        Answer(DialogResult.Yes, DialogResult.No)
+        fOutcomeAPD.Save()
+        Pump()
+        StringAssert.Contains("Η καταχώρηση του εντάλματος πληρωμής ολοκληρώθηκε επιτυχώς.", String.Join("|", Messages))
     End Sub
 
     ''' <summary>J95: Επισκόπηση shows the voucher with its net amount (gross less withholdings).</summary>

@@ -162,6 +162,8 @@ Public Class frmExporter
         lstItems.Columns.Add("Εργασία", 230, HorizontalAlignment.Left)
         Folder.Description = "Παρακαλούμε επιλέξτε το φάκελο όπου θα αποθηκευτούν τα αρχεία PDF"
         LoadVouchers()
+        ' Mono raises no ItemChecked for the items LoadVouchers adds already checked.
+        btnExecute.Enabled = lstItems.CheckedItems.Count > 0
     End Sub
     ''' <summary>
     ''' Called from the worker thread. Invoke moves the row update onto the UI thread and waits for

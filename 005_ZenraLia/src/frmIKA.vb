@@ -265,6 +265,7 @@ Public Class frmIKA
     Private Sub InitiateStatement()
         fOutcomeIKA = New frmOutcomeIKA(AmountForPay)
         fOutcomeIKA.StartPosition = FormStartPosition.CenterScreen
+        fOutcomeIKA.MdiParent = fMain
         fOutcomeIKA.Show()
     End Sub
 
@@ -318,6 +319,7 @@ Public Class frmIKA
         If fIKAStatementReport Is Nothing Then
             fIKAStatementReport = New frmIKAStatementReport(grdHistory.SelectedRows(0).Cells("idStatement").Value)
             fIKAStatementReport.StartPosition = FormStartPosition.CenterScreen
+            fIKAStatementReport.MdiParent = fMain
             fIKAStatementReport.Show()
         End If
     End Sub

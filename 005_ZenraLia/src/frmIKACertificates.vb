@@ -192,6 +192,7 @@ Public Class frmIKACertificates
                 If fIKACertifReport Is Nothing Then
                     fIKACertifReport = New frmCertifReport(RetVal, False)
                     fIKACertifReport.StartPosition = FormStartPosition.CenterScreen
+                    fIKACertifReport.MdiParent = fMain
                     fIKACertifReport.Show()
                 End If
             End If
@@ -266,6 +267,7 @@ Public Class frmIKACertificates
         If fIKACertifReport Is Nothing Then
             fIKACertifReport = New frmCertifReport(CInt(grdCompleted.SelectedRows(0).Cells("idCertif").Value), False)
             fIKACertifReport.StartPosition = FormStartPosition.CenterScreen
+            fIKACertifReport.MdiParent = fMain
             fIKACertifReport.Show()
         End If
     End Sub

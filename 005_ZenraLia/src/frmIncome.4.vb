@@ -212,6 +212,7 @@ Partial Public Class frmIncome
                         ' If a report window is already open, answering Yes opens nothing new.
                         fReportView = New frmReportView(NewID, frmReportView.ReportTypes.Income)
                         fReportView.StartPosition = FormStartPosition.CenterScreen
+                        fReportView.MdiParent = fMain
                         fReportView.Show()
                     End If
                 End If

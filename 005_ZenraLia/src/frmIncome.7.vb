@@ -543,6 +543,7 @@ Partial Public Class frmIncome
                 If fMembersIndex Is Nothing Then
                     fMembersIndex = New frmMembersIndex(frmMembersIndex.IndexPurposes.Members, Me)
                     fMembersIndex.StartPosition = FormStartPosition.CenterScreen
+                    fMembersIndex.MdiParent = fMain
                     fMembersIndex.Show()
                 Else
                     fMembersIndex.Opener = Me
@@ -552,6 +553,7 @@ Partial Public Class frmIncome
                 If fFriendsIndex Is Nothing Then
                     fFriendsIndex = New frmMembersIndex(frmMembersIndex.IndexPurposes.Friends, Me)
                     fFriendsIndex.StartPosition = FormStartPosition.CenterScreen
+                    fFriendsIndex.MdiParent = fMain
                     fFriendsIndex.Show()
                 Else
                     fFriendsIndex.Opener = Me

@@ -431,7 +431,7 @@ Public Class frmLookups
                 If Not fOutcome Is Nothing Then fOutcome.RemoveComboItem(fOutcome.cboOutcomeType, ID)
             ElseIf mLookupUse = LookupUses.InvoiceTypes Then
                 If Not fOutcome Is Nothing Then fOutcome.RemoveComboItem(fOutcome.cboInvoiceType, ID)
-                If Not fBill Is Nothing Then fBill.RemoveComboItem(fOutcome.cboInvoiceType, ID)
+                If Not fBill Is Nothing Then fBill.RemoveComboItem(fBill.cboInvoiceType, ID)
             End If
         End If
     End Sub
@@ -505,7 +505,7 @@ Public Class frmLookups
                 If Not fOutcome Is Nothing Then fOutcome.SetComboItem(fOutcome.cboOutcomeType, SelItem.Text, SelItem.Tag, IsNew)
             ElseIf mLookupUse = LookupUses.InvoiceTypes Then
                 If Not fOutcome Is Nothing Then fOutcome.SetComboItem(fOutcome.cboInvoiceType, SelItem.Text, SelItem.Tag, IsNew)
-                If Not fBill Is Nothing Then fBill.SetComboItem(fOutcome.cboInvoiceType, SelItem.Text, SelItem.Tag, IsNew)
+                If Not fBill Is Nothing Then fBill.SetComboItem(fBill.cboInvoiceType, SelItem.Text, SelItem.Tag, IsNew)
             End If
         End If
     End Sub

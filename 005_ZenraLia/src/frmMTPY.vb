@@ -211,6 +211,7 @@ Public Class frmMTPY
     Private Sub InitiateStatement()
         fOutcomeMTPY = New frmOutcomeMTPY(AmountForPay)
         fOutcomeMTPY.StartPosition = FormStartPosition.CenterScreen
+        fOutcomeMTPY.MdiParent = fMain
         fOutcomeMTPY.Show()
     End Sub
     Private Sub MNU_Opening(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MNU.Opening
@@ -249,6 +250,7 @@ Public Class frmMTPY
         If fMTPYStatementReport Is Nothing Then
             fMTPYStatementReport = New frmMTPYStatementReport(CInt(grdHistory.SelectedRows(0).Cells("idStatement").Value))
             fMTPYStatementReport.StartPosition = FormStartPosition.CenterScreen
+            fMTPYStatementReport.MdiParent = fMain
             fMTPYStatementReport.Show()
         End If
     End Sub

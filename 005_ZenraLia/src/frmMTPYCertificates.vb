@@ -198,6 +198,7 @@ Public Class frmMTPYCertificates
                 If fMTPYCertifReport Is Nothing Then
                     fMTPYCertifReport = New frmCertifReport(NewCertif, True)
                     fMTPYCertifReport.StartPosition = FormStartPosition.CenterScreen
+                    fMTPYCertifReport.MdiParent = fMain
                     fMTPYCertifReport.Show()
                 End If
             End If
@@ -274,6 +275,7 @@ Public Class frmMTPYCertificates
         If fMTPYCertifReport Is Nothing Then
             fMTPYCertifReport = New frmCertifReport(grdCompleted.SelectedRows(0).Cells("idCertif").Value, True)
             fMTPYCertifReport.StartPosition = FormStartPosition.CenterScreen
+            fMTPYCertifReport.MdiParent = fMain
             fMTPYCertifReport.Show()
         End If
     End Sub

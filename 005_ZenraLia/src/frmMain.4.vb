@@ -634,7 +634,6 @@ Partial Public Class frmMain
 
             fInfo = New frmInfo()
             fInfo.StartPosition = FormStartPosition.CenterScreen
-            fInfo.MdiParent = fMain
             fInfo.Show()
 
         End If
@@ -701,6 +700,7 @@ Partial Public Class frmMain
 
             fSQLScript = New frmSQLScript()
             fSQLScript.StartPosition = FormStartPosition.CenterScreen
+            fSQLScript.MdiParent = fMain
             fSQLScript.Show()
 
         End If
@@ -923,6 +923,7 @@ Partial Public Class frmMain
 
         fReceipTemplates = New frmReceipTemplates()
         fReceipTemplates.StartPosition = FormStartPosition.CenterScreen
+        fReceipTemplates.MdiParent = fMain
         fReceipTemplates.Show()
 
     End Sub
@@ -934,6 +935,7 @@ Partial Public Class frmMain
 
         fReceiptIndex = New frmReceiptIndex()
         fReceiptIndex.StartPosition = FormStartPosition.CenterScreen
+        fReceiptIndex.MdiParent = fMain
         fReceiptIndex.Show()
 
     End Sub
@@ -958,6 +960,7 @@ Partial Public Class frmMain
         ' A new receipt form opens in CreateNew state with id 0.
         fReceipt = New frmReceipt(FormStates.CreateNew, 0)
         fReceipt.StartPosition = FormStartPosition.CenterScreen
+        fReceipt.MdiParent = fMain
         fReceipt.Show()
         ' Top is set after Show, so it overrides the vertical part of CenterScreen. The 20 pixels
         ' scale with DPIFactor, so a factor of 1.5 gives 30.

@@ -41,18 +41,21 @@ Partial Public Class frmMain
     Private Sub mnuCertifs_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuCertifs.Click
         fTaxCertificates = New frmTaxCertificates
         fTaxCertificates.StartPosition = FormStartPosition.CenterScreen
+        fTaxCertificates.MdiParent = fMain
         fTaxCertificates.Show()
     End Sub
 
     Private Sub mnuStatements_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuStatements.Click
         fTaxStatements = New frmTaxStatements
         fTaxStatements.StartPosition = FormStartPosition.CenterScreen
+        fTaxStatements.MdiParent = fMain
         fTaxStatements.Show()
     End Sub
 
     Private Sub mnuTempStatements_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuTempStatements.Click
         fTaxTempStatements = New frmTaxTempStatements
         fTaxTempStatements.StartPosition = FormStartPosition.CenterScreen
+        fTaxTempStatements.MdiParent = fMain
         fTaxTempStatements.Show()
     End Sub
 
@@ -150,24 +153,28 @@ Partial Public Class frmMain
     Private Sub mnuMTPY_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuMTPY.Click
         fMTPY = New frmMTPY
         fMTPY.StartPosition = FormStartPosition.CenterScreen
+        fMTPY.MdiParent = fMain
         fMTPY.Show()
     End Sub
 
     Private Sub mnuIKA_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuIKA.Click
         fIKA = New frmIKA
         fIKA.StartPosition = FormStartPosition.CenterScreen
+        fIKA.MdiParent = fMain
         fIKA.Show()
     End Sub
 
     Private Sub mnuMTPYCertifs_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuMTPYCertifs.Click
         fMTPYCertificates = New frmMTPYCertificates
         fMTPYCertificates.StartPosition = FormStartPosition.CenterScreen
+        fMTPYCertificates.MdiParent = fMain
         fMTPYCertificates.Show()
     End Sub
 
     Private Sub mnuIKACertifs_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuIKACertifs.Click
         fIKACertificates = New frmIKACertificates
         fIKACertificates.StartPosition = FormStartPosition.CenterScreen
+        fIKACertificates.MdiParent = fMain
         fIKACertificates.Show()
     End Sub
 

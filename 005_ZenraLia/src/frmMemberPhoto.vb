@@ -125,7 +125,7 @@ Public Class frmMemberPhoto
         Dim NewHeight As Integer
 
         Try
-            NImage = Image.FromFile(PhotoFile)
+            NImage = Image.FromStream(New MemoryStream(File.ReadAllBytes(PhotoFile)))
 
             ' The photo is scaled by the picture box's current size relative to the 200-pixel
             ' design size, so proportions are kept. At design size the factor is 1; if the box is
@@ -141,7 +141,7 @@ Public Class frmMemberPhoto
             g.DrawImage(NImage, 0, 0, NewWidth, NewHeight)
             memPhoto.Image = bmLarge
             g = Nothing
-            ' Image.FromFile keeps the file locked until disposed. Only the copied bitmap stays in
+            ' The image is read from a copy in memory (GDI+ on Mono cannot open the backslash path), so the file stays unlocked. Only the copied bitmap stays in
             ' the picture box, so the file can later be deleted or replaced.
             NImage.Dispose()
 

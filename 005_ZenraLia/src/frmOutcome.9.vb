@@ -301,6 +301,7 @@ Partial Public Class frmOutcome
                     If fReportView Is Nothing Then
                         fReportView = New frmReportView(IdOutcome, frmReportView.ReportTypes.Outcome)
                         fReportView.StartPosition = Windows.Forms.FormStartPosition.CenterScreen
+                        fReportView.MdiParent = fMain
                         fReportView.Show()
                     End If
                 End If

@@ -573,11 +573,13 @@ Public Class frmOutcomeIKA
                 If fReportView Is Nothing Then
                     fReportView = New frmReportView(lOutcome, frmReportView.ReportTypes.Outcome)
                     fReportView.StartPosition = FormStartPosition.CenterScreen
+                    fReportView.MdiParent = fMain
                     fReportView.Show()
                 End If
                 If fIKAStatementReport Is Nothing Then
                     fIKAStatementReport = New frmIKAStatementReport(IkaStatementID)
                     fIKAStatementReport.StartPosition = FormStartPosition.CenterScreen
+                    fIKAStatementReport.MdiParent = fMain
                     fIKAStatementReport.Show()
                 End If
             End If
@@ -646,6 +648,7 @@ Public Class frmOutcomeIKA
         If fSuppliers Is Nothing Then
             fSuppliers = New frmSuppliers(Me)
             fSuppliers.StartPosition = FormStartPosition.CenterScreen
+            fSuppliers.MdiParent = fMain
             fSuppliers.Show()
         Else
             ' Reuses the one suppliers form and points its Opener at this form rather than opening

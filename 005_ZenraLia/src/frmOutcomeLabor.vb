@@ -770,6 +770,7 @@ Public Class frmOutcomeLabor
                     If (fReportView Is Nothing) Then
                         fReportView = New frmReportView(Result, frmReportView.ReportTypes.Outcome)
                         fReportView.StartPosition = FormStartPosition.CenterScreen
+                        fReportView.MdiParent = fMain
                         fReportView.Show()
                     End If
                 End If
@@ -1013,6 +1014,7 @@ Public Class frmOutcomeLabor
                             If (fReportView Is Nothing) Then
                                 fReportView = New frmReportView(Result, frmReportView.ReportTypes.Outcome)
                                 fReportView.StartPosition = FormStartPosition.CenterScreen
+                                fReportView.MdiParent = fMain
                                 fReportView.Show()
                             End If
                         End If

@@ -884,6 +884,7 @@ Public Class frmOutcomeMTPY
                     ' A report form that is already open is left as it is and not reloaded with
                     ' this order.
                     myMod.fReportView.StartPosition = FormStartPosition.CenterScreen
+                    myMod.fReportView.MdiParent = myMod.fMain
                     myMod.fReportView.Show()
                 End If
 
@@ -892,6 +893,7 @@ Public Class frmOutcomeMTPY
                     'Instantiate and display the form
                     myMod.fMTPYStatementReport = New frmMTPYStatementReport(idStatement)
                     myMod.fMTPYStatementReport.StartPosition = FormStartPosition.CenterScreen
+                    myMod.fMTPYStatementReport.MdiParent = myMod.fMain
                     myMod.fMTPYStatementReport.Show()
                 End If
 
@@ -1030,6 +1032,7 @@ Public Class frmOutcomeMTPY
             myMod.fSuppliers.StartPosition = FormStartPosition.CenterScreen
 
             'Εμφάνιση φόρμας
+            myMod.fSuppliers.MdiParent = myMod.fMain
             myMod.fSuppliers.Show()
 
         Else

@@ -643,11 +643,13 @@ Public Class frmOutcomeTax
                 If fReportView Is Nothing Then
                     fReportView = New frmReportView(IdOutcome, frmReportView.ReportTypes.Outcome)
                     fReportView.StartPosition = FormStartPosition.CenterScreen
+                    fReportView.MdiParent = fMain
                     fReportView.Show()
                 End If
                 If fStatementReport Is Nothing Then
                     fStatementReport = New frmStatementReport(i0)
                     fStatementReport.StartPosition = FormStartPosition.CenterScreen
+                    fStatementReport.MdiParent = fMain
                     fStatementReport.Show()
                 End If
 
@@ -720,6 +722,7 @@ Public Class frmOutcomeTax
         If fSuppliers Is Nothing Then
             fSuppliers = New frmSuppliers(Me)
             fSuppliers.StartPosition = FormStartPosition.CenterScreen
+            fSuppliers.MdiParent = fMain
             fSuppliers.Show()
         Else
             fSuppliers.Opener = Me

@@ -537,6 +537,7 @@ Public Class frmOutcomeTaxTemp
         If fSuppliers Is Nothing Then
             fSuppliers = New frmSuppliers(Me)
             fSuppliers.StartPosition = FormStartPosition.CenterScreen
+            fSuppliers.MdiParent = fMain
             fSuppliers.Show()
         Else
             fSuppliers.Opener = Me

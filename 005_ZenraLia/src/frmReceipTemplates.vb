@@ -73,6 +73,7 @@ Public Class frmReceipTemplates
         If fReceptDesigner Is Nothing Then
             fReceptDesigner = New frmReceptDesigner(FormStates.CreateNew,0)
             fReceptDesigner.StartPosition = FormStartPosition.CenterScreen
+            fReceptDesigner.MdiParent = fMain
             fReceptDesigner.Show()
         Else
             fReceptDesigner.CreateNew()
@@ -189,6 +190,7 @@ Public Class frmReceipTemplates
             ' mnuEdit is enabled only with one selected item, so SelectedItems(0) exists.
             fReceptDesigner = New frmReceptDesigner(FormStates.Edit,CInt(lstTemplates.SelectedItems(0).Tag))
             fReceptDesigner.StartPosition = FormStartPosition.CenterScreen
+            fReceptDesigner.MdiParent = fMain
             fReceptDesigner.Show()
         Else
             fReceptDesigner.LoadTemplate(CInt(lstTemplates.SelectedItems(0).Tag))

@@ -743,6 +743,7 @@ Public Class frmReceipt
                 If fReportView Is Nothing Then
                     fReportView = New frmReportView(idReceiptTz, frmReportView.ReportTypes.Receipt)
                     fReportView.StartPosition = FormStartPosition.CenterScreen
+                    fReportView.MdiParent = fMain
                     fReportView.Show()
                 End If
             End If
@@ -1114,6 +1115,7 @@ Public Class frmReceipt
             If fMembersIndex Is Nothing Then
                 fMembersIndex = New frmMembersIndex(frmMembersIndex.IndexPurposes.Members, Me)
                 fMembersIndex.StartPosition = FormStartPosition.CenterScreen
+                fMembersIndex.MdiParent = fMain
                 fMembersIndex.Show()
             Else
                 fMembersIndex.Opener = Me
@@ -1123,6 +1125,7 @@ Public Class frmReceipt
             If fFriendsIndex Is Nothing Then
                 fFriendsIndex = New frmMembersIndex(frmMembersIndex.IndexPurposes.Friends, Me)
                 fFriendsIndex.StartPosition = FormStartPosition.CenterScreen
+                fFriendsIndex.MdiParent = fMain
                 fFriendsIndex.Show()
             Else
                 fFriendsIndex.Opener = Me

@@ -714,6 +714,7 @@ Public Class frmReceiptIndex
             ' One editor is reused: an already open fReceipt just loads the newly chosen receipt.
             fReceipt = New ZenraLia.frmReceipt(FormStates.Edit, CInt(SelReceipt.Cells("idReceipt").Value))
             fReceipt.Top = 20 * DPIFactor
+            fReceipt.MdiParent = fMain
             fReceipt.Show()
         Else
             fReceipt.LoadReceipt(CInt(SelReceipt.Cells("idReceipt").Value))
@@ -724,6 +725,7 @@ Public Class frmReceiptIndex
         If fReportView Is Nothing Then
             fReportView = New ZenraLia.frmReportView(CLng(SelReceipt.Cells("idReceipt").Value), frmReportView.ReportTypes.Receipt)
             fReportView.StartPosition = FormStartPosition.CenterScreen
+            fReportView.MdiParent = fMain
             fReportView.Show()
         Else
             fReportView.LoadInvoice(CInt(SelReceipt.Cells("idReceipt").Value), frmReportView.ReportTypes.Receipt)
@@ -750,6 +752,7 @@ Public Class frmReceiptIndex
                 ' current row order.
                 fExporter = New ZenraLia.frmExporter(True, frmExporter.ReportTypes.Receipt, RowList)
                 fExporter.StartPosition = FormStartPosition.CenterScreen
+                fExporter.MdiParent = fMain
                 fExporter.Show()
             Catch ex As Exception
                 Exc = ex.Message
@@ -776,6 +779,7 @@ Public Class frmReceiptIndex
                 Next
                 fExporter = New ZenraLia.frmExporter(False, frmExporter.ReportTypes.Receipt, RowList)
                 fExporter.StartPosition = FormStartPosition.CenterScreen
+                fExporter.MdiParent = fMain
                 fExporter.Show()
             Catch ex As Exception
                 Exc = ex.Message
@@ -801,6 +805,7 @@ Public Class frmReceiptIndex
                 RowList.Add(CInt(SelReceipt.Cells("idReceipt").Value))
                 fExporter = New ZenraLia.frmExporter(False, frmExporter.ReportTypes.ReceiptIncomes, RowList)
                 fExporter.StartPosition = FormStartPosition.CenterScreen
+                fExporter.MdiParent = fMain
                 fExporter.Show()
             Catch ex As Exception
                 Exc = ex.Message
@@ -826,6 +831,7 @@ Public Class frmReceiptIndex
                 RowList.Add(CInt(SelReceipt.Cells("idReceipt").Value))
                 fExporter = New ZenraLia.frmExporter(True, frmExporter.ReportTypes.ReceiptIncomes, RowList)
                 fExporter.StartPosition = FormStartPosition.CenterScreen
+                fExporter.MdiParent = fMain
                 fExporter.Show()
             Catch ex As Exception
                 Exc = ex.Message
@@ -842,6 +848,7 @@ Public Class frmReceiptIndex
         If fMembersIndex Is Nothing Then
             fMembersIndex = New ZenraLia.frmMembersIndex(frmMembersIndex.IndexPurposes.Members, Me)
             fMembersIndex.StartPosition = FormStartPosition.CenterScreen
+            fMembersIndex.MdiParent = fMain
             fMembersIndex.Show()
         Else
             fMembersIndex.Opener = Me
@@ -869,6 +876,7 @@ Public Class frmReceiptIndex
             ' grid has rows, which takes a search.
             fReceiptsReport = New ZenraLia.frmReceiptsReport(SearchQuery)
             fReceiptsReport.StartPosition = FormStartPosition.CenterScreen
+            fReceiptsReport.MdiParent = fMain
             fReceiptsReport.Show()
         End If
     End Sub
@@ -877,6 +885,7 @@ Public Class frmReceiptIndex
         If fFriendsIndex Is Nothing Then
             fFriendsIndex = New ZenraLia.frmMembersIndex(frmMembersIndex.IndexPurposes.Friends, Me)
             fFriendsIndex.StartPosition = FormStartPosition.CenterScreen
+            fFriendsIndex.MdiParent = fMain
             fFriendsIndex.Show()
         Else
             fFriendsIndex.Opener = Me
@@ -903,6 +912,7 @@ Public Class frmReceiptIndex
                 RowList.Add(CInt(SelReceipt.Cells("idReceipt").Value))
                 fExporter = New ZenraLia.frmExporter(False, frmExporter.ReportTypes.ReceiptCancellation, RowList)
                 fExporter.StartPosition = FormStartPosition.CenterScreen
+                fExporter.MdiParent = fMain
                 fExporter.Show()
             Catch ex As Exception
                 Exc = ex.Message
@@ -925,6 +935,7 @@ Public Class frmReceiptIndex
                 RowList.Add(CInt(SelReceipt.Cells("idReceipt").Value))
                 fExporter = New ZenraLia.frmExporter(True, frmExporter.ReportTypes.ReceiptCancellation, RowList)
                 fExporter.StartPosition = FormStartPosition.CenterScreen
+                fExporter.MdiParent = fMain
                 fExporter.Show()
             Catch ex As Exception
                 Exc = ex.Message
@@ -956,6 +967,7 @@ Public Class frmReceiptIndex
             If fReportView Is Nothing Then
                 fReportView = New ZenraLia.frmReportView(IdCancel, frmReportView.ReportTypes.ReceiptCancellation)
                 fReportView.StartPosition = FormStartPosition.CenterScreen
+                fReportView.MdiParent = fMain
                 fReportView.Show()
             End If
         Else

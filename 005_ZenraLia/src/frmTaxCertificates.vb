@@ -230,6 +230,7 @@ Public Class frmTaxCertificates
                 If fTaxCertifReport Is Nothing Then
                     fTaxCertifReport = New frmTaxCertifReport(i)
                     fTaxCertifReport.StartPosition = FormStartPosition.CenterScreen
+                    fTaxCertifReport.MdiParent = fMain
                     fTaxCertifReport.Show()
                 End If
             End If
@@ -334,6 +335,7 @@ Public Class frmTaxCertificates
         If fTaxCertifReport Is Nothing Then
             fTaxCertifReport = New frmTaxCertifReport(grdCompleted.SelectedRows(0).Cells("idCertif").Value)
             fTaxCertifReport.StartPosition = FormStartPosition.CenterScreen
+            fTaxCertifReport.MdiParent = fMain
             fTaxCertifReport.Show()
         End If
     End Sub

@@ -354,6 +354,7 @@ Public Class frmTaxStatements
     fOutcomeTax = New frmOutcomeTax(mTaxTotal, CType(Me.cboMonth.SelectedItem, cComboItem).ID)
 
     fOutcomeTax.StartPosition = FormStartPosition.CenterScreen
+    fOutcomeTax.MdiParent = fMain
     fOutcomeTax.Show()
   End Sub
 
@@ -414,6 +415,7 @@ Public Class frmTaxStatements
     If fStatementReport Is Nothing Then
       fStatementReport = New frmStatementReport(grdHistory.SelectedRows(0).Cells("idStatement").Value)
       fStatementReport.StartPosition = FormStartPosition.CenterScreen
+      fStatementReport.MdiParent = fMain
       fStatementReport.Show()
     End If
   End Sub

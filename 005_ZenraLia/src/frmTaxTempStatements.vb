@@ -708,8 +708,8 @@ Public Class frmTaxTempStatements
 
         Try
 
-            'Open connection
-            Conn.Open()
+            ' The caller (frmOutcomeTaxTemp.Save) still holds the connection open.
+            If Conn.State <> ConnectionState.Open Then Conn.Open()
 
             'Add parameters at once
             cmdSP.Parameters.Clear()
@@ -794,11 +794,13 @@ Public Class frmTaxTempStatements
                 If fReportView Is Nothing Then
                     fReportView = New frmReportView(IdOutcome, frmReportView.ReportTypes.Outcome)
                     fReportView.StartPosition = FormStartPosition.CenterScreen
+                    fReportView.MdiParent = fMain
                     fReportView.Show()
                 End If
                 If fStatementTempReport Is Nothing Then
                     fStatementTempReport = New frmStatementTempReport(IdStatement)
                     fStatementTempReport.StartPosition = FormStartPosition.CenterScreen
+                    fStatementTempReport.MdiParent = fMain
                     fStatementTempReport.Show()
                 End If
         End Select
@@ -856,6 +858,7 @@ Public Class frmTaxTempStatements
         'Open outcome form for registration
         fOutcomeTaxTemp = New frmOutcomeTaxTemp(mTaxTotal)
         fOutcomeTaxTemp.StartPosition = FormStartPosition.CenterScreen
+        fOutcomeTaxTemp.MdiParent = fMain
         fOutcomeTaxTemp.Show()
 
     End Sub
@@ -1088,6 +1091,7 @@ Public Class frmTaxTempStatements
         If fStatementTempReport Is Nothing Then
             fStatementTempReport = New frmStatementTempReport(grdHistory.SelectedRows(0).Cells("idStatement").Value)
             fStatementTempReport.StartPosition = FormStartPosition.CenterScreen
+            fStatementTempReport.MdiParent = fMain
             fStatementTempReport.Show()
         End If
     End Sub
@@ -1146,6 +1150,7 @@ Public Class frmTaxTempStatements
             ' Single edit form; a request while one is open is ignored.
             fTempTaxStatement = New frmTempTaxStatement(grdHistory.SelectedRows(0).Cells("idStatement").Value)
             fTempTaxStatement.StartPosition = FormStartPosition.CenterScreen
+            fTempTaxStatement.MdiParent = fMain
             fTempTaxStatement.Show()
         End If
     End Sub

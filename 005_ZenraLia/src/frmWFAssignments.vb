@@ -208,6 +208,7 @@ Public Class frmWFAssignments
                   NodeVert.Tag = drLaborItem("idItem")
                   NodeVert.IdDrawingBudget = drLaborItem("idDrawingBudget")
                   NodeVert.ToMonitor = drLaborItem("toMonitor")
+                  NodeVert.IsOutcome = drCode("isOutcome")
                   NodeVert.Text = drCode("BudgetCode") & ": " & drCode("Title")
                   If drLaborItem("hasChanges") Then HasChanges = True
                   Node.Nodes.Add(NodeVert)

@@ -661,6 +661,7 @@ Public Class frmWFSendReceive
                 fOutcomeLabor = New frmOutcomeLabor(FormStates.Edit, ROW.Cells("idOutcome").Value, ROW.Cells("idLabor").Value, ROW)
             End If
             fOutcomeLabor.StartPosition = FormStartPosition.CenterScreen
+            fOutcomeLabor.MdiParent = fMain
             fOutcomeLabor.Show()
         End If
     End Sub
@@ -830,7 +831,7 @@ Public Class frmWFSendReceive
                 DateUPDRet = ""
                 isPopulating = True
                 ClearDataset()
-                Conn.Open()
+                ' Each step below opens and closes the connection itself (an open here made them fail).
                 If Not SelectedRows Is Nothing Then
                     UpdateProgress("Σύνδεση με ηλεκτρονική υπηρεσία...")
                     Thread.Sleep(500)

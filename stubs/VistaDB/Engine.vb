@@ -92,7 +92,8 @@ Friend Class SqlEngine
         Current = Me
         Try
             Dim ctx As New Ctx With {.Results = New List(Of DataTable)}
-            If type = CommandType.StoredProcedure Then
+            ' A stored-procedure command whose text is a statement (frmLogger's DELETE) runs it as a batch.
+            If type = CommandType.StoredProcedure AndAlso Text.RegularExpressions.Regex.IsMatch(sql.Trim(), "^[\w\.\[\]]+$") Then
                 Dim args As New Dictionary(Of String, Object)(StringComparer.OrdinalIgnoreCase)
                 If params IsNot Nothing Then
                     For Each p As VistaDBParameter In params
@@ -844,7 +845,9 @@ Friend Class SqlEngine
                     Else
                         sb.Append(t.Text).Append(" ")
                     End If
-                    If u = "ON" OrElse u = "JOIN" OrElse u = "WHERE" OrElse u = "SELECT" Then lastClause = u
+                    ' A select item "T.col" is output column "col", which ORDER BY col names (SQLite finds it ambiguous without AS).
+                    If lastClause = "SELECT" AndAlso i >= 3 AndAlso TokAt(nodes, i - 1) IsNot Nothing AndAlso TokAt(nodes, i - 1).Kind = "."c AndAlso TokAt(nodes, i - 3) IsNot Nothing AndAlso (TokAt(nodes, i - 3).Kind = ","c OrElse TokAt(nodes, i - 3).Isw("SELECT", "DISTINCT")) AndAlso (i + 1 = nodes.Count OrElse IsWord(nodes, i + 1, "FROM") OrElse (TokAt(nodes, i + 1) IsNot Nothing AndAlso TokAt(nodes, i + 1).Kind = ","c)) Then sb.Append("AS ").Append(t.Text).Append(" ")
+                    If u = "ON" OrElse u = "JOIN" OrElse u = "WHERE" OrElse u = "SELECT" OrElse u = "FROM" Then lastClause = u
                 Case Else
                     If sb.Length > 0 AndAlso sb(sb.Length - 1) = " "c AndAlso t.Kind <> ","c Then sb.Length -= 1
                     sb.Append(t.Text).Append(" ")

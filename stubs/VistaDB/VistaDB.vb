@@ -186,7 +186,7 @@ Namespace VistaDB.Provider
         Default Public ReadOnly Property Item(ByVal parameterName As String) As VistaDBParameter
             Get
                 Dim i As Integer = IndexOf(parameterName)
-                If i < 0 Then Throw New IndexOutOfRangeException("No parameter " & parameterName & " in the collection.")
+                If i < 0 Then Return Nothing ' callers test a name with Is Nothing (frmWFSendReceive.vb:800)
                 Return m_List(i)
             End Get
         End Property

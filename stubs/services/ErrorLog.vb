@@ -15,6 +15,9 @@ Public Class logerr
     Public Function ResendNewErrors(ByVal Customer As String, ByVal Phone As String, ByVal AFM As String, ByVal MachineID As String, ByVal DSERRORS As DataSet, ByVal AppName As String, ByVal Built As String, ByVal Password As String) As Boolean
         Return Change("errors", Function(DS)
                                     For Each Table As DataTable In DSERRORS.Tables
+                                        ' The sender's own numbering would clash with the rows kept: the store numbers them.
+                                        Table.Constraints.Clear()
+                                        If Table.Columns.Contains("idError") Then Table.Columns.Remove("idError")
                                         If Not Table.Columns.Contains("Customer") Then Table.Columns.Add("Customer", GetType(String), "'" & Customer.Replace("'", "''") & "'")
                                         If Not Table.Columns.Contains("AFM") Then Table.Columns.Add("AFM", GetType(String), "'" & AFM.Replace("'", "''") & "'")
                                         Table.TableName = "Errors"

@@ -6,7 +6,7 @@ AS
 BEGIN
     SELECT CAST(SUM(Amount) AS MONEY) AS Gross, CAST(TaxPercent AS FLOAT) AS TaxPercent, CAST(SUM(TaxAmount) AS MONEY) AS Tax
     FROM tblOutcomes
-    WHERE idBudget = @idBudget AND isCancelled = 0 AND idAPD = 0 AND TaxAmount > 0
+    WHERE idBudget = @idBudget AND isCancelled = 0 AND idAPD = 0 AND TaxPurpose = 1 AND TaxAmount > 0
       AND DateOutcome >= @DateFrom AND DateOutcome < DATEADD(DAY, 1, @DateTo)
     GROUP BY TaxPercent
     ORDER BY TaxPercent DESC;

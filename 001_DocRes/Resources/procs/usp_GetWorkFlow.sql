@@ -2,7 +2,7 @@ CREATE PROCEDURE usp_GetWorkFlow
 AS
 BEGIN
     -- 0: the outcome codes a unit may be given (cumulators only group them)
-    SELECT idDrawingBudget, BudgetCode, Title
+    SELECT idDrawingBudget, BudgetCode, Title, isOutcome
     FROM tblBudgetDrawing
     WHERE isOutcome = 1 AND isCumulator = 0
     ORDER BY BudgetCode;
