@@ -1,4 +1,3 @@
-Imports System.Reflection
 
 ''' <summary>
 ''' Drives the program in the test's process, behind the licence check: it does what the start does

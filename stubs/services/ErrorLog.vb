@@ -1,7 +1,5 @@
 ' Stand-in for the vendor's error-log service (logerr): it keeps every error it receives, with the
 ' sender's details, in the store "errors".
-Imports System.Data
-Imports System.Web.Services
 
 <WebService(Namespace:="http://www.errorlog.example/")>
 Public Class logerr

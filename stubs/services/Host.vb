@@ -2,10 +2,6 @@
 ' SOAP 1.1 (document/literal, wrapped), as the program's generated proxies speak it, on
 ' http://localhost:<port>/<service>.asmx. Mono's own ASP.NET host (xsp4) does not start on this
 ' machine, so this small host takes its place.
-Imports System.Data
-Imports System.Net
-Imports System.Reflection
-Imports System.Xml
 
 Module Host
     Const Soap As String = "http://schemas.xmlsoap.org/soap/envelope/"

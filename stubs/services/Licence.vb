@@ -1,7 +1,5 @@
 ' Stand-ins for the vendor's licence server: the time service (webtime) and the registration
 ' service (regist). They always refuse: no trial is granted and no registration succeeds.
-Imports System.Data
-Imports System.Web.Services
 
 <WebService(Namespace:="http://www.jalsaren.gr/")>
 Public Class webtime

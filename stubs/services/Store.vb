@@ -1,7 +1,5 @@
 ' Part of the stand-ins for the vendor's web services: where they keep what they receive. Each
 ' service keeps a DataSet as XML in the folder ZENRALIA_SERVICES_DATA (default: data beside the host).
-Imports System.Data
-Imports System.IO
 
 Public Module Store
     Private ReadOnly Lock As New Object

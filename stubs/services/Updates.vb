@@ -2,9 +2,6 @@
 ' default stubs/services/updates) holding <AssemblyName>.version, <ProductName>.html (the notes of
 ' that version) and the published files. It never lets a copy download: an unregistered copy has
 ' no trial left here, and no registration number is known to it.
-Imports System.Data
-Imports System.IO
-Imports System.Web.Services
 
 <WebService(Namespace:="http://www.vendor.example/")>
 Public Class upd

@@ -2,8 +2,6 @@
 ' external units. It keeps what an organisation uploads (store "uploads"), the outcomes its units
 ' submit through UploadOutcome until the organisation downloads them, and the states the
 ' organisation sends back (store "workflow").
-Imports System.Data
-Imports System.Web.Services
 
 <WebService(Namespace:="http://www.service-host.example/")>
 Public Class workflow
