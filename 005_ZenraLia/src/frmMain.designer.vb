@@ -949,6 +949,8 @@ Partial Class frmMain
         Me.Controls.Add(Me.mnuMain)
         Me.Controls.Add(Me.STS)
         Me.IsMdiContainer = True
+        ' Mono fills the Παράθυρο list (MdiWindowListItem) only from the form's MainMenuStrip.
+        Me.MainMenuStrip = Me.mnuMain
         Me.Name = "frmMain"
         Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
         Me.Text = "frmMain"

@@ -311,13 +311,13 @@ Public Class frmOrganization
 
         Dim myBitMap As Image = Nothing
 
-        imgLogo = Image.FromFile(ClientsPath & Organization.LogoImage)
+        ' Read through a stream: Mono's GDI+ cannot open the path's backslashes.
+        imgLogo = Image.FromStream(New MemoryStream(File.ReadAllBytes(ClientsPath & Organization.LogoImage)))
 
         intWidth = imgLogo.Width
         intHeight = imgLogo.Height
 
-        ' The image is drawn into a new bitmap so imgLogo can be disposed. Image.FromFile holds
-        ' the file open until disposal, which would block the delete and copy in Save.
+        ' The image is drawn into a new bitmap so imgLogo can be disposed.
         myBitMap = New Bitmap(intWidth, intHeight)
         objGraphics = Graphics.FromImage(myBitMap)
         objGraphics.InterpolationMode = InterpolationMode.HighQualityBicubic
