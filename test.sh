@@ -1,5 +1,6 @@
 #!/bin/bash
-# Builds every part and runs the tests under Mono and Xvfb (see README).
+# Builds every part and runs the tests under Mono and Xvfb (see README). Each test class runs in a
+# process of its own, so that what one area leaves behind in the program cannot reach another.
 set -euo pipefail
 cd "$(dirname "$0")"
 dotnet build ZenraLia.sln -nologo -v q -clp:ErrorsOnly
@@ -9,12 +10,18 @@ export ZENRALIA_SERVICES_DATA="${ZENRALIA_ROOT}services"
 eval "$(stubs/services/start.sh 2120)"
 trap 'pkill -f "ZenraLiaServices.exe 2120" || true' EXIT
 RUNNER="${NUGET_PACKAGES:-$HOME/.nuget/packages}/nunit.consolerunner/3.16.3/tools/nunit3-console.exe"
-set +e
-timeout 3600 xvfb-run -a mono "$RUNNER" tests/bin/Debug/Tests.exe --noresult --labels=Before 2>&1 | tee /tmp/zenralia-tests.log
-STATUS=${PIPESTATUS[0]}
-set -e
-SUMMARY=$(grep -m1 "Test Count:" /tmp/zenralia-tests.log || true)
-PASSED=$(echo "$SUMMARY" | sed -n 's/.*Passed: \([0-9]*\).*/\1/p')
-FAILED=$(echo "$SUMMARY" | sed -n 's/.*Failed: \([0-9]*\).*/\1/p')
-echo "Tests: ${PASSED:-0} passed, ${FAILED:-0} failed"
+PASSED=0; FAILED=0; STATUS=0
+for CLASS in $(sed -n 's/^Public Class \([A-Za-z]*Tests\)$/\1/p' tests/*.vb | sort); do
+    set +e
+    timeout 1800 xvfb-run -a mono "$RUNNER" tests/bin/Debug/Tests.exe --noresult --labels=Before --where "class == Tests.$CLASS" > /tmp/zenralia-tests.log 2>&1
+    RC=$?
+    set -e
+    grep -E "^=> |^[0-9]+\) |^  (Expected|But was)|Test Count:" /tmp/zenralia-tests.log || true
+    SUMMARY=$(grep -m1 "Test Count:" /tmp/zenralia-tests.log || true)
+    P=$(echo "$SUMMARY" | sed -n 's/.*Passed: \([0-9]*\).*/\1/p'); F=$(echo "$SUMMARY" | sed -n 's/.*Failed: \([0-9]*\).*/\1/p')
+    if [ -z "$SUMMARY" ]; then echo "$CLASS: the test run ended without a summary (exit $RC)"; tail -40 /tmp/zenralia-tests.log; F=1; fi
+    PASSED=$((PASSED + ${P:-0})); FAILED=$((FAILED + ${F:-0}))
+    [ "$RC" -eq 0 ] || STATUS=1
+done
+echo "Tests: $PASSED passed, $FAILED failed"
 exit $STATUS
