@@ -80,9 +80,11 @@ Namespace VistaDB.Provider
         End Sub
 
         Public Sub Close()
-            If Sqlite IsNot Nothing Then Sqlite.Close() : Sqlite.Dispose()
-            Sqlite = Nothing
+            ' The program closes its shared connection from worker threads too: only one caller may
+            ' close the SQLite handle, or it is freed twice.
+            Dim Open As SqliteConnection = Threading.Interlocked.Exchange(Sqlite, Nothing)
             Engine = Nothing
+            If Open IsNot Nothing Then Open.Close() : Open.Dispose()
         End Sub
 
         Public Sub Dispose() Implements IDisposable.Dispose
