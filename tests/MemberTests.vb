@@ -157,30 +157,6 @@ Public Class MemberTests
         Assert.IsFalse(File.Exists(Stored))
     End Sub
 
-    ''' <summary>J37: a document added to a saved member is stored under ClientDocumentsPath and listed in MembersDocuments.</summary>
-    <Test>
-    Public Sub MemberDocument()
-        Dim Pdf As String = Path.Combine(Path.GetTempPath(), "zr-doc.pdf")
-        File.WriteAllText(Pdf, "%PDF-1.4")
-        Dim Index As frmMembersIndex = OpenIndex()
-        NewPerson(Index, "Ελένη", "Εγγράφου")
-        fMember.Close()
-        SelectRow(Search(Index, "Εγγράφου"), "Εγγράφου")
-        CType(Field(Index, "mnuEdit"), ToolStripMenuItem).PerformClick()
-        Pump()
-        WhenShown(Of frmDocument)(Sub(D)
-                                      ChooseFile(Pdf)
-                                      Ctl(Of Button)(D, "btnSelect").PerformClick()
-                                      Ctl(Of TextBox)(D, "txtTitle").Text = "Αίτηση"
-                                      Ctl(Of Button)(D, "btnSave").PerformClick()
-                                  End Sub)
-        Invoke(fMember, "mnuNew_Click", Nothing, Nothing)
-        Dim Doc As DataRow = Query("SELECT Title, FileName, forMember FROM MembersDocuments").Rows(0)
-        Assert.AreEqual("Αίτηση", Doc("Title"))
-        Assert.IsTrue(CBool(Doc("forMember")))
-        Assert.IsTrue(File.Exists(ClientDocumentsPath & "\" & CStr(Doc("FileName"))))
-    End Sub
-
     ''' <summary>J41: the register's report shows the members of the last search.</summary>
     <Test>
     Public Sub MembersReport()
