@@ -14,11 +14,11 @@ PASSED=0; FAILED=0; STATUS=0
 for CLASS in $(sed -n 's/^Public Class \([A-Za-z]*Tests\)$/\1/p' tests/*.vb | sort); do
     for TRY in 1 2; do
         set +e
-        timeout 1800 xvfb-run -a mono "$RUNNER" tests/bin/Debug/Tests.exe --noresult --labels=Before --where "class == Tests.$CLASS" > /tmp/zenralia-tests.log 2>&1
+        timeout 900 xvfb-run -a mono "$RUNNER" tests/bin/Debug/Tests.exe --noresult --labels=Before --where "class == Tests.$CLASS" > /tmp/zenralia-tests.log 2>&1
         RC=$?
         set -e
         # Mono itself sometimes dies in native code (seen: free() in libsqlite3 on closing a file):
-        # a class whose process ended without a summary runs once more.
+        # a class whose process ended without a summary (or hung past 15 minutes) runs once more.
         grep -q "Test Count:" /tmp/zenralia-tests.log && break
         echo "$CLASS: the process ended without a summary (exit $RC); running the class again"
         grep -m3 -E "free\(\)|Native Crash|SIGABRT" /tmp/zenralia-tests.log || true
