@@ -44,6 +44,38 @@ Public Class BudgetTests
         fIncome.Close()
     End Sub
 
+    ''' <summary>Ταμείο → Ένταλμα πληρωμής of Amount on the first outcome code, to a supplier entered (Συναλλασσομένων → Νέο...) while it is open; saved.</summary>
+    Private Sub NewOutcome(ByVal Amount As Decimal)
+        Menu("mnuCashPay")
+        WaitFor(Function() fOutcome IsNot Nothing AndAlso fOutcome.Visible, 10, "frmOutcome")
+        Menu("mnuSuppliers")
+        WaitFor(Function() fSuppliers IsNot Nothing AndAlso fSuppliers.Visible, 10, "frmSuppliers")
+        ActivatedForm = fSuppliers
+        Menu("btnNew")
+        WaitFor(Function() fSupplier IsNot Nothing AndAlso fSupplier.Visible, 10, "frmSupplier")
+        Ctl(Of TextBox)(fSupplier, "txtTitle").Text = "Ηλεκτρική Α.Ε."
+        Ctl(Of ComboBox)(fSupplier, "cboCategory").Text = "Ηλεκτρολόγος"
+        Ctl(Of TextBox)(fSupplier, "txtAddress").Text = "Οδός 3"
+        Ctl(Of TextBox)(fSupplier, "txtAFM").Text = NewAFM()
+        fSupplier.Save()
+        fSupplier.Close()
+        fSuppliers.Close()
+        Dim Codes As ComboBox = Ctl(Of ComboBox)(fOutcome, "cboBudgetCodes")
+        Codes.SelectedIndex = 1
+        If CType(Codes.SelectedItem, cComboItem).IsCumulator Then Ctl(Of ComboBox)(fOutcome, "cboChild").SelectedIndex = 1
+        Ctl(Of ComboBox)(fOutcome, "cboOutcomeType").Text = "Αμοιβή"
+        Ctl(Of ComboBox)(fOutcome, "cboInvoiceType").Text = "Τιμολόγιο"
+        Ctl(Of TextBox)(fOutcome, "txtReceipt").Text = "7"
+        Ctl(Of TextBox)(fOutcome, "txtFPA").Text = "0"
+        Ctl(Of TextBox)(fOutcome, "txtAmount").Text = Amount.ToString()
+        Invoke(fOutcome, "txtAmount_Leave", Nothing, EventArgs.Empty)
+        Answer(DialogResult.Yes, DialogResult.No)
+        fOutcome.Save()
+        Pump()
+        Assert.AreEqual(1, Scalar("SELECT COUNT(*) FROM tblOutcomes"), String.Join(" | ", Messages))
+        fOutcome.Close()
+    End Sub
+
     Private Function Scalar(ByVal Sql As String) As Object
         Return Query(Sql).Rows(0)(0)
     End Function
@@ -334,25 +366,40 @@ Public Class BudgetTests
         Assert.AreEqual(2, Scalar("SELECT COUNT(*) FROM tblBudgetDrawing WHERE isOutcome=1 AND UsedInSums=1"))
     End Sub
 
-    ''' <summary>J169: two income codes copied in Ομαδοποίηση εσόδων - εξόδων are pasted onto a label and grouped under it.</summary>
+    ''' <summary>Ομαδοποίηση: every code of the list (Kind Income or Outcome) copied, right click → Επικόλληση (offered) on the label Label.</summary>
+    Private Sub Group(ByVal F As Form, ByVal Kind As String, ByVal Label As String)
+        Ctl(Of TabControl)(F, "tbBindings").SelectedTab = Ctl(Of TabPage)(F, "tb" & Kind)
+        Pump(50)
+        Dim Codes As ListView = Ctl(Of ListView)(F, "lst" & Kind & "Codes")
+        Invoke(F, "lst" & Kind & "Codes_GotFocus", Nothing, EventArgs.Empty)
+        For Each Item As ListViewItem In Codes.Items
+            Item.Selected = True
+        Next
+        Dim Count As Integer = Codes.SelectedItems.Count
+        Invoke(F, "mnuCopy_Click", Nothing, EventArgs.Empty)
+        Dim Tree As TreeView = Ctl(Of TreeView)(F, "tr" & Kind & "Labels")
+        Invoke(F, "tr" & Kind & "Labels_GotFocus", Nothing, EventArgs.Empty)
+        Tree.SelectedNode = Tree.Nodes.Cast(Of TreeNode).First(Function(N) N.Text = Label)
+        Invoke(F, "MNU_Opening", Nothing, New System.ComponentModel.CancelEventArgs)
+        Assert.IsTrue(CType(Field(F, "mnuPaste"), ToolStripMenuItem).Enabled, "Επικόλληση on " & Label)
+        Invoke(F, "mnuPaste_Click", Nothing, EventArgs.Empty)
+        NoErrors()
+        Assert.AreEqual(Count, Tree.SelectedNode.Nodes.Count)
+    End Sub
+
+    ''' <summary>J169, J177: all income codes pasted onto "Συνδρομές μελών" and all outcome codes onto "Λειτουργικά έξοδα"; Κατάσταση εσόδων - εξόδων shows the vouchers' sums on those rows.</summary>
     <Test>
     Public Sub CodesAreGroupedUnderALabel()
         OpenShared()
+        NewOutcome(30)
         Dim F As Form = Open(Of frmGroupInOut)("mnuGroupInOut")
-        Dim Codes As ListView = Ctl(Of ListView)(F, "lstIncomeCodes")
-        Invoke(F, "lstIncomeCodes_GotFocus", Nothing, EventArgs.Empty)
-        Codes.Items(0).Selected = True
-        Codes.Items(1).Selected = True
-        Invoke(F, "mnuCopy_Click", Nothing, EventArgs.Empty)
-        Dim Tree As TreeView = Ctl(Of TreeView)(F, "trIncomeLabels")
-        Invoke(F, "trIncomeLabels_GotFocus", Nothing, EventArgs.Empty)
-        Dim Label As cGroupNode = Tree.Nodes.Cast(Of TreeNode).OfType(Of cGroupNode).First(Function(N) N.IsGroup)
-        Tree.SelectedNode = Label
-        Dim Before As Integer = Label.Nodes.Count
-        Invoke(F, "mnuPaste_Click", Nothing, EventArgs.Empty)
+        Group(F, "Income", "Συνδρομές μελών")
+        Group(F, "Outcome", "Λειτουργικά έξοδα")
+        F.Close()
+        Dim Text As String = Shown(Open(Of frmInOutReport)("mnuInOutReport")).Replace(vbCr, "")
         NoErrors()
-        Assert.AreEqual(2, Scalar("SELECT COUNT(*) FROM tblInOutGroups WHERE idBudget=" & Organization.Budget.IdBudget & " AND idGroup=" & CInt(Label.Tag)))
-        Assert.AreEqual(Before + 2, Label.Nodes.Count)
+        StringAssert.Contains("1." & ChrW(160) & "Συνδρομές μελών" & vbLf & "50,00 €", Text)
+        StringAssert.Contains("1." & ChrW(160) & "Λειτουργικά έξοδα" & vbLf & "30,00 €", Text)
     End Sub
 
     ' ---- S. Cash book and financial reports ----
