@@ -309,10 +309,20 @@ Public Class BudgetTests
         StringAssert.Contains("31/12/" & (Now.Year - 1), Rest)
     End Sub
 
-    ''' <summary>J165 (and the rule of J164): activation marks the year active and opens the cash desk; the current year cannot be closed.</summary>
+    ''' <summary>
+    ''' J165 (and the rule of J164): Εργαλεία → Ενεργοποίηση, offered for a draft year only, marks the
+    ''' year active and opens the cash desk; the current year cannot be closed.
+    ''' </summary>
     <Test>
     Public Sub YearIsActivated()
-        OpenShared()
+        Dim AFM As String = NewDataFileWithYear(Activate:=False)
+        Dim Activate As ToolStripMenuItem = CType(Field(fMain, "mnuActivateBudget"), ToolStripMenuItem)
+        Assert.IsTrue(Activate.Available AndAlso Activate.Enabled)
+        ActivateYear()
+        Assert.IsFalse(Activate.Enabled)
+        Disconnect()
+        ConnectYear(AFM, Now.Year)
+        Assert.IsFalse(Activate.Enabled)
         Assert.AreEqual(True, CBool(Scalar("SELECT isActive FROM tblBudgets")))
         Assert.IsTrue(CType(Field(fMain, "mnuCashDesk"), ToolStripMenuItem).Enabled)
         Assert.AreEqual("Εκτέλεση προϋπολογισμού", CType(Field(fMain, "mnuBudget"), ToolStripMenuItem).Text)

@@ -91,18 +91,21 @@ Public Class StartTests
         fRegistrationInfo.Close()
     End Sub
 
-    ''' <summary>J04: Help → Θέση αρχείων δεδομένων saves the chosen folder in dsParams.xsd.</summary>
+    ''' <summary>J04: Help → Θέση αρχείων δεδομένων refuses a missing folder (naming it) and saves the chosen folder in dsParams.xsd.</summary>
     <Test>
     Public Sub DataFolderIsSaved()
-        Dim Folder As String = ClientsPath
+        Dim Folder As String = ClientsPath, Missing As String = Folder & "missing\"
         WhenShown(Of frmClientsPath)(Sub(F)
                                          ' What the folder dialog leaves after the user picks a folder.
+                                         Ctl(Of Label)(F, "lblFolder").Tag = Missing
+                                         Invoke(F, "lnkSave_LinkClicked", F, Nothing)
                                          Ctl(Of Label)(F, "lblFolder").Tag = Folder
                                          Ctl(Of LinkLabel)(F, "lnkSave").Enabled = True
                                          Invoke(F, "lnkSave_LinkClicked", F, Nothing)
                                      End Sub)
         Menu("mnuClientsPath")
         WaitFor(Function() fClientsPath Is Nothing, 10, "frmClientsPath closing")
+        StringAssert.Contains(Missing, Messages.First(Function(M) M.Contains("δεν ήταν δυνατό να βρεθεί")))
         StringAssert.Contains("ολοκληρώθηκε με επιτυχία", Messages.Last())
         Dim Params As New dsParams
         Params.ReadXml(Globals.clsSettings.AppDataPath & "\dsParams.xsd")
@@ -126,6 +129,7 @@ Public Class StartTests
     <Test>
     Public Sub NewDataFileFromEmptyTemplateConnects()
         Dim AFM As String = NewDataFile()
+        Reset()
         Connect(AFM)
         Assert.IsNotNull(Organization)
         Assert.AreEqual(AFM, Organization.AFM)
@@ -134,6 +138,7 @@ Public Class StartTests
         Assert.AreEqual({"Σύλλογος Δοκιμής", "Α' Αθηνών", "Οδός Δοκιμής 1", 20D, 1.2D}, {Org(0), Org(1), Org(2), CDec(Org(3)), CDec(Org(4))})
         Assert.AreEqual(19, Query("SELECT COUNT(*) FROM LookupInOutGroups").Rows(0)(0))
         Assert.IsTrue(Item("mnuDisconnect").Enabled)
+        Assert.IsEmpty(Messages)
     End Sub
 
     ''' <summary>J06: a new data file from a built-in chart (Εμπορικός σύλλογος) holds its rows.</summary>

@@ -1,7 +1,7 @@
 ''' <summary>
 ''' A working financial year made through the program's own forms: the chart's codes copied in
 ''' frmBudgetDrawing, the year created in frmBudget, the codes pasted and balanced forecasts saved in
-''' frmBudgetCodes, the year activated by frmMain.ActivateBudget, and a connection choosing it.
+''' frmBudgetCodes, the year activated from its menu item, and a connection choosing it.
 ''' </summary>
 Public Module YearSetup
     ''' <summary>
@@ -75,12 +75,9 @@ Public Module YearSetup
         Assert.AreEqual(Year, Organization.Budget.BudgetYear)
     End Sub
 
-    ''' <summary>
-    ''' Activates the session's year with the program's own handler (its menu item is hidden "FOR
-    ''' DEVELOPMENT PURPOSES").
-    ''' </summary>
+    ''' <summary>Activates the session's year as the user does: Εργαλεία → Ενεργοποίηση οικονομικής χρήσης.</summary>
     Public Sub ActivateYear()
-        Invoke(fMain, "ActivateBudget")
+        Menu("mnuActivateBudget")
         Expect("Η ενεργοποίηση ολοκληρώθηκε επιτυχώς.")
     End Sub
 

@@ -82,7 +82,7 @@ Public Class frmClientsPath
     Private Sub SaveClientsPath()
 
         If Not IO.Directory.Exists(lblFolder.Tag) Then
-            MsgBox("Η θέση " & vbNewLine & ClientsPath & vbNewLine & "δεν ήταν δυνατό να βρεθεί!", MsgBoxStyle.Exclamation, MSGActCancel)
+            MsgBox("Η θέση " & vbNewLine & lblFolder.Tag & vbNewLine & "δεν ήταν δυνατό να βρεθεί!", MsgBoxStyle.Exclamation, MSGActCancel)
 
         Else
             Dim dSetParams As dsParams = Nothing

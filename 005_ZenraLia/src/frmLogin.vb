@@ -64,6 +64,7 @@ Public Class frmLogin
                 Else
 
                     fMain.mnuTools.Enabled = True
+                    fMain.mnuActivateBudget.Enabled = Not (Organization.Budget.IsActive Or Organization.Budget.IsClosed)
                     ' The selected year differs from the current calendar year; the other branch
                     ' handles the current year as active, closed or draft.
                     If Date.Now.Year <> Organization.Budget.BudgetYear Then
@@ -178,12 +179,11 @@ Public Class frmLogin
                 ComboItem.Text = "Οικονομική χρήση " & dr("BudgetYear")
                 cboBudgetYear.Items.Add(ComboItem)
                 ' When several rows are active, the last one becomes the default. With none, the
-                ' first item is selected. An empty table makes SelectedIndex = 0 throw, and the
-                ' exception is shown below.
+                ' first item is selected; an empty table leaves nothing selected.
                 If CBool(dr("isActive")) Then DefaultComboItem = ComboItem
             Next
             If DefaultComboItem Is Nothing Then
-                cboBudgetYear.SelectedIndex = 0
+                If cboBudgetYear.Items.Count > 0 Then cboBudgetYear.SelectedIndex = 0
             Else
                 cboBudgetYear.SelectedItem = DefaultComboItem
             End If

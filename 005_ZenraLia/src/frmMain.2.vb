@@ -38,10 +38,6 @@ Partial Public Class frmMain
 
     Private Sub frmMain_Load(sender As Object, e As EventArgs) Handles MyBase.Load
 
-        ' Hidden at every start, whatever the designer sets.
-        mnuActivateBudget.Visible = False ' FOR DEVELOPMENT PURPOSES....
-
-
         myMod.GreekCulture()
         ManualUpdatingCompleted = False
         Me.Text = My.Application.Info.Title & " (Έκδοση " & My.Application.Info.Version.ToString & ")"

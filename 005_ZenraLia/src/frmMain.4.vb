@@ -352,7 +352,7 @@ Partial Public Class frmMain
             cmdTXT.ExecuteNonQuery()
 
             ' These menu states mark the year as active: the cash desk, draft and modify are
-            ' enabled, and rest analysis and close are disabled.
+            ' enabled, and rest analysis, close and activate are disabled.
             Organization.Budget.IsActive = True
             fMain.mnuCashDesk.Enabled = True
             fMain.mnuBudgetImage.Text = "Πρόχειρος απολογισμός"
@@ -361,6 +361,7 @@ Partial Public Class frmMain
             fMain.mnuRestAnalysis.Enabled = False
             fMain.mnuModifyBudget.Enabled = True
             fMain.mnuCloseBudget.Enabled = False
+            fMain.mnuActivateBudget.Enabled = False
             fMain.mnuIndexes.Enabled = True
 
             fMain.stBudgetYear.Text = "Οικονομική χρήση: " & CStr(Organization.Budget.BudgetYear) & " (Ενεργό)"
