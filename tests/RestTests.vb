@@ -225,6 +225,8 @@ Public Class RestTests
         Dim Codes As ComboBox = Ctl(Of ComboBox)(F, "cboBudgetCodes")
         Dim Second As Integer = CInt(Query("SELECT idDrawingBudget FROM LaborOutcomes WHERE Amount=25").Rows(0)(0))
         Codes.SelectedItem = Codes.Items.Cast(Of cComboItem).First(Function(I) I.ID = Second)
+        ' Αιτιολογία offers the reasons of the chosen code.
+        Assert.AreEqual(Query("SELECT Title FROM LookupOutcomeTypes WHERE idDrawingBudget=" & Second & " ORDER BY Title").Rows(0)(0), Ctl(Of ComboBox)(F, "cboOutcomeTypes").Text)
         Search(F)
         Assert.AreEqual(25D, CDec(Grid.Rows.Cast(Of DataGridViewRow).Single().Cells("Amount").Value))
         Ctl(Of Button)(F, "btnClear").PerformClick()

@@ -344,6 +344,28 @@ Public Class VoucherTests
         fOutcomeAPD.Save()
         Pump()
         StringAssert.Contains("Η καταχώρηση του εντάλματος πληρωμής ολοκληρώθηκε επιτυχώς.", String.Join("|", Messages))
+        ' An income voucher on a sub-chapter opens with its chapter and reason, and saves again.
+        Menu("mnuCashTake")
+        WaitFor(Function() fIncome IsNot Nothing AndAlso fIncome.Visible, 10, "frmIncome")
+        PickCode(fIncome)
+        Ctl(Of ComboBox)(fIncome, "cboIncomeType").SelectedIndex = 1
+        Ctl(Of ComboBox)(fIncome, "cboIncomeSource").Text = "Εκδήλωση"
+        Ctl(Of TextBox)(fIncome, "txtAmount").Text = "150"
+        Answer(DialogResult.Yes, DialogResult.No)
+        fIncome.Save()
+        fIncome.Close()
+        Pump()
+        Dim IdIncome As Long = CLng(Scalar("SELECT MAX(idIncome) FROM tblIncomes"))
+        Ctl(Of RadioButton)(fVouchers, "rdoIncome").Checked = True
+        Ctl(Of Button)(fVouchers, "btnSearch").PerformClick()
+        Pump()
+        SelectRow(Ctl(Of DataGridView)(fVouchers, "grdVouchers"), "idIncome", IdIncome)
+        ContextClick(fVouchers, "mnuEdit")
+        Ctl(Of TextBox)(fIncome, "txtComments").Text = "Διόρθωση"
+        Answer(DialogResult.Yes, DialogResult.No)
+        fIncome.Save()
+        Pump()
+        Assert.AreEqual("Διόρθωση", Scalar("SELECT Comments FROM tblIncomes WHERE idIncome=" & IdIncome), String.Join("|", Messages))
     End Sub
 
     ''' <summary>J95: Επισκόπηση shows the voucher with its net amount (gross less withholdings).</summary>

@@ -313,13 +313,17 @@ Public Class WithholdingTests
         Assert.IsTrue(Has(Ctl(Of DataGridView)(fTaxTempStatements, "grdHistory"), "idStatement", Id))
     End Sub
 
-    ''' <summary>J185: Επισκόπηση of a provisional statement shows it.</summary>
+    ''' <summary>J185: Επισκόπηση of a provisional statement shows it, with the free-lance tax only (not the ordinary-rate one).</summary>
     <Test>
     Public Sub ViewTempStatement()
+        Pay(TaxSt, "Προμηθευτής Αγαθών", 500D, "4")
         Dim Id As Integer = IssueTempStatement("Προς προβολή")
         SelectRow(Ctl(Of DataGridView)(fTaxTempStatements, "grdHistory"), "idStatement", Id)
         ContextClick(fTaxTempStatements, "MNU_Opening", "mnuView")
-        StringAssert.Contains("Προς προβολή", ReportText(New Kind With {.Report = Function() fStatementTempReport, .Viewer = "vwStatement"}))
+        Dim Text As String = ReportText(New Kind With {.Report = Function() fStatementTempReport, .Viewer = "vwStatement"})
+        StringAssert.Contains("Προς προβολή", Text)
+        StringAssert.Contains("20,00%", Text)
+        StringAssert.Contains(CDec(Scalar("SELECT SUM(TaxAmount) FROM tblOutcomes WHERE isCancelled = 0 AND TaxPercent = 20")).ToString("N2"), Text)
     End Sub
 
     ''' <summary>J186: Επεξεργασία of a provisional statement saves its details; an empty subject is refused.</summary>

@@ -197,7 +197,12 @@ Partial Public Class frmIncome
             NextDate = cmdTXT.ExecuteScalar
 
             'Budget
-            SelectComboItem(cboBudgetCodes, CInt(DRI.Item("idDrawingBudget")))
+            If tblBudgetCodes.Select("idDrawingBudget=" & DRI.Item("idDrawingBudget"))(0)("CumulateTo") = 0 Then
+                SelectComboItem(cboBudgetCodes, CInt(DRI.Item("idDrawingBudget")))
+            Else
+                SelectComboItem(cboBudgetCodes, tblBudgetCodes.Select("idDrawingBudget=" & DRI.Item("idDrawingBudget"))(0)("CumulateTo"))
+                SelectComboItem(cboChild, DRI.Item("idDrawingBudget"))
+            End If
             SelectComboItem(cboIncomeType, CInt(DRI.Item("idIncomeType")))
             txtComments.Text = DRI.Item("Comments")
 

@@ -320,7 +320,7 @@ Partial Public Module myMod
     ''' </summary>
     Public ForceLoginClose As Boolean
     Public ManualUpdatingCompleted As Boolean
-    ''' <summary>Used by frmUpdates only; kept here as the census found it.</summary>
+    ''' <summary>True while frmUpdates checks for or downloads updates.</summary>
     Public IsUpdating As Boolean
     ''' <summary>Used by frmUpdates only.</summary>
     Public GlobalsUpdated As Boolean

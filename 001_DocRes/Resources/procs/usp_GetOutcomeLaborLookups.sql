@@ -9,7 +9,7 @@ BEGIN
     ORDER BY BD.BudgetCode;
     -- InvoiceTypes, OutcomeTypes
     SELECT ID, Title FROM LookupInvoiceTypes ORDER BY Title;
-    SELECT ID, Title FROM LookupOutcomeTypes ORDER BY Title;
+    SELECT ID, Title, idDrawingBudget FROM LookupOutcomeTypes ORDER BY Title;
     -- Cumulators: parents of the codes above
     SELECT idDrawingBudget, Title
     FROM tblBudgetDrawing

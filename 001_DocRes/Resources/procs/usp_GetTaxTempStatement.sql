@@ -27,7 +27,7 @@ BEGIN
         CAST(0 AS FLOAT) AS StampPercent, CAST(0 AS FLOAT) AS StampPercentTax, CAST(0 AS FLOAT) AS StampPercentOGA,
         CAST(0 AS MONEY) AS StampTax, CAST(0 AS MONEY) AS StampOGA
     FROM tblOutcomes
-    WHERE idBudget = @idBudget AND isCancelled = 0 AND idAPD = 0 AND TaxAmount > 0
+    WHERE idBudget = @idBudget AND isCancelled = 0 AND idAPD = 0 AND TaxPurpose = 1 AND TaxAmount > 0
       AND DateOutcome >= @DateFrom AND DateOutcome < DATEADD(DAY, 1, @DateTo)
     GROUP BY TaxPercent
     UNION ALL
