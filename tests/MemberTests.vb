@@ -561,10 +561,12 @@ Public Class MemberTests
         NewPerson(Index, "Άννα", "Πρώτη")
         NewPerson(Index, "Άννα", "Δεύτερη")
         fFriend.Close()
-        SelectRow(Search(Index, "*"), "Πρώτη")
+        Dim Grid As DataGridView = Search(Index, "*")
+        SelectRow(Grid, "Πρώτη")
         Click(Index, "mnuDelete")
         Assert.AreEqual(0, Query("SELECT COUNT(*) FROM tblFriends WHERE LastName='Πρώτη'").Rows(0)(0))
         Assert.AreEqual(1, Query("SELECT COUNT(*) FROM tblFriends").Rows(0)(0))
+        Assert.AreEqual("Δεύτερη", Grid.Rows.Cast(Of DataGridViewRow).Single().Cells("LastName").Value)
     End Sub
 
     ''' <summary>J68: the friends list's own fields (FriendFields) with e-mail validation on the friend form.</summary>

@@ -147,14 +147,15 @@ Public Class OtherTests
         Connected()
         Dim Index As frmBooksIndex = Open(Of frmBooksIndex)("mnuBooks")
         Dim Id As Integer = NewBook(Index, "Μήδεια", "Ευριπίδης")
+        NewBook(Index, "Ορέστεια", "Αισχύλος")
         fBook.Close()
         Search(Index).Rows(0).Selected = True
         Index.Delete()
         Pump()
-        Assert.AreEqual(0, Query("SELECT COUNT(*) FROM tblBooks").Rows(0)(0))
-        Assert.AreEqual(0, Query("SELECT COUNT(*) FROM BookAuthors").Rows(0)(0))
-        Assert.AreEqual(0, Query("SELECT COUNT(*) FROM BookTags").Rows(0)(0))
-        Assert.AreEqual(0, Ctl(Of DataGridView)(Index, "grdBooks").Rows.Count)
+        Assert.AreEqual(0, Query("SELECT COUNT(*) FROM tblBooks WHERE idBook=" & Id).Rows(0)(0))
+        Assert.AreEqual(0, Query("SELECT COUNT(*) FROM BookAuthors WHERE idBook=" & Id).Rows(0)(0))
+        Assert.AreEqual(0, Query("SELECT COUNT(*) FROM BookTags WHERE idBook=" & Id).Rows(0)(0))
+        Assert.AreEqual("Ορέστεια", Ctl(Of DataGridView)(Index, "grdBooks").Rows.Cast(Of DataGridViewRow).Single().Cells("Title").Value)
     End Sub
 
     ''' <summary>Opens lend/return for the index's first book; when lending, picks member 1 in the members index.</summary>
@@ -461,17 +462,21 @@ Public Class OtherTests
         Assert.AreEqual(1, Query("SELECT COUNT(*) FROM Deposits").Rows(0)(0))
     End Sub
 
-    ''' <summary>J138: the selected deposits are deleted and the count recalculated.</summary>
+    ''' <summary>J138: the selected deposits are deleted; the rows left, count and total recalculated.</summary>
     <Test>
     Public Sub DepositDelete()
         NewDataFileWithYear()
         Dim Index As frmDeposits = Open(Of frmDeposits)("mnuDeposits")
+        NewDeposit(Index, "Εθνική 123", "250,50")
         NewDeposit(Index, "Εθνική 123", "100")
-        Pick(SearchGrid(Index, "grdDeposits"), "Amount", 100D)
+        Dim Grid As DataGridView = SearchGrid(Index, "grdDeposits")
+        Pick(Grid, "Amount", 100D)
         Invoke(Index, "mnuDelete_Click", Nothing, EventArgs.Empty)
         Pump()
-        Assert.AreEqual(0, Query("SELECT COUNT(*) FROM Deposits").Rows(0)(0))
-        StringAssert.StartsWith("Καταθέσεις: 0 ", Ctl(Of Label)(Index, "lblDeposits").Text)
+        Assert.AreEqual(0, Query("SELECT COUNT(*) FROM Deposits WHERE Amount=100").Rows(0)(0))
+        Assert.AreEqual(250.5D, Grid.Rows.Cast(Of DataGridViewRow).Single().Cells("Amount").Value)
+        StringAssert.StartsWith("Καταθέσεις: 1 ", Ctl(Of Label)(Index, "lblDeposits").Text)
+        StringAssert.EndsWith(250.5D.ToString("C"), Ctl(Of Label)(Index, "lblDeposits").Text)
     End Sub
 
     ''' <summary>J139: the deposits report shows the last search.</summary>
@@ -498,17 +503,21 @@ Public Class OtherTests
         StringAssert.StartsWith("Αναλήψεις: 1 ", Ctl(Of Label)(Index, "lblWithdraws").Text)
     End Sub
 
-    ''' <summary>J143: the selected withdrawals are deleted.</summary>
+    ''' <summary>J143: the selected withdrawals are deleted; the rows left and the total recalculated.</summary>
     <Test>
     Public Sub WithdrawalDelete()
         NewDataFileWithYear()
         AddMember()
         Dim Index As frmWithdrawals = Open(Of frmWithdrawals)("mnuWithdraws")
+        NewWithdrawal(Index, "Εθνική 123", "30")
         NewWithdrawal(Index, "Εθνική 123", "50")
-        Pick(SearchGrid(Index, "grdWithdraws"), "Amount", 50D)
+        Dim Grid As DataGridView = SearchGrid(Index, "grdWithdraws")
+        Pick(Grid, "Amount", 50D)
         Invoke(Index, "mnuDelete_Click", Nothing, EventArgs.Empty)
         Pump()
-        Assert.AreEqual(0, Query("SELECT COUNT(*) FROM WithDrawals").Rows(0)(0))
+        Assert.AreEqual(0, Query("SELECT COUNT(*) FROM WithDrawals WHERE Amount=50").Rows(0)(0))
+        Assert.AreEqual(30D, Grid.Rows.Cast(Of DataGridViewRow).Single().Cells("Amount").Value)
+        StringAssert.EndsWith(30D.ToString("C"), Ctl(Of Label)(Index, "lblWithdraws").Text)
     End Sub
 
     ''' <summary>J144: the withdrawals report shows the last search with the member.</summary>

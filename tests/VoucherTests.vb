@@ -276,6 +276,7 @@ Public Class VoucherTests
         SelectRow(Grid, "idAPD", Last)
         fPDAs.Delete()
         Assert.AreEqual(0, Query("SELECT * FROM tblAPDs WHERE idAPD=" & Last).Rows.Count)
+        Assert.IsFalse(Grid.Rows.Cast(Of DataGridViewRow).Any(Function(R) CInt(R.Cells("idAPD").Value) = Last))
         Assert.AreEqual(1, Query("SELECT * FROM tblAPDs WHERE idAPD=" & First).Rows.Count)
     End Sub
 
@@ -358,7 +359,7 @@ Public Class VoucherTests
         Assert.AreEqual(0, Errors.Count, String.Join("|", Errors))
     End Sub
 
-    ''' <summary>J99: only the last voucher can be deleted; deleting it frees its ΑΠ.Δ. again.</summary>
+    ''' <summary>J99: only the last voucher can be deleted; deleting it takes its row off the list and frees its ΑΠ.Δ. again.</summary>
     <Test>
     Public Sub VoucherDeleteOnlyTheLast()
         Dim FirstAPD As Integer = NewAPD("21")
@@ -371,8 +372,11 @@ Public Class VoucherTests
         fVouchers.Delete()
         StringAssert.Contains("δεν είναι το τελευταίο εκδοθέν", String.Join("|", Messages))
         SelectRow(Grid, "idOutcome", Last)
+        Dim Left As Decimal = Grid.Rows.Cast(Of DataGridViewRow).Where(Function(R) CLng(R.Cells("idOutcome").Value) <> Last).Sum(Function(R) CDec(R.Cells("OutcomeAmount").Value))
         fVouchers.Delete()
         Assert.AreEqual(0, Query("SELECT * FROM tblOutcomes WHERE idOutcome=" & Last).Rows.Count)
+        Assert.IsFalse(Grid.Rows.Cast(Of DataGridViewRow).Any(Function(R) CLng(R.Cells("idOutcome").Value) = Last))
+        StringAssert.EndsWith(Left.ToString("C"), Ctl(Of Label)(fVouchers, "lblVouchers").Text)
         Assert.IsFalse(CBool(Scalar("SELECT isPaid FROM tblAPDs WHERE idAPD=" & LastAPD)))
     End Sub
 

@@ -586,7 +586,7 @@ Public Class frmAssetsIndex
                 cmdTXT.ExecuteNonQuery()
                 LogUserAction(UserActions.DeleteAsset, "ΠΑΓΙΟ: " & Row.Cells("idAsset").Value & ")", False)
                 'delete row from grid
-                grdAssets.Rows.Remove(Row)
+                CType(Row.DataBoundItem, DataRowView).Delete()
                 Row = Nothing
                 ' An asset form that is still open is switched back to a blank new asset, so it
                 ' does not keep showing the deleted record.

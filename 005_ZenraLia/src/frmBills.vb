@@ -585,7 +585,7 @@ Public Class frmBills
             For Each row In grdBills.Rows
                 If row.Cells("idBill").Value = IdBill Then
                     'remove row
-                    grdBills.Rows.Remove(row)
+                    CType(row.DataBoundItem, DataRowView).Delete()
                     ' Enumeration stops right after Remove, because the row collection has just
                     ' changed.
                     Exit For
@@ -657,7 +657,7 @@ Public Class frmBills
 
             'remove rows from grid
             For Each bRow In SelRows
-                grdBills.Rows.Remove(bRow)
+                CType(bRow.DataBoundItem, DataRowView).Delete()
             Next
 
             'calculate new sum

@@ -565,7 +565,7 @@ Public Class frmBooksIndex
                 cmdTXT.CommandText = "DELETE FROM BookTags WHERE idBook=" & Row.Cells("idBook").Value
                 cmdTXT.ExecuteNonQuery()
 
-                grdBooks.Rows.Remove(Row)
+                CType(Row.DataBoundItem, DataRowView).Delete()
             Next
 
             lblHint.Text = "Βιβλία: " & grdBooks.Rows.Count

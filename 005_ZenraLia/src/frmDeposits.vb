@@ -86,7 +86,7 @@ Public Class frmDeposits
             For Each row In grdDeposits.SelectedRows
                 cmdTXT.CommandText = "DELETE FROM Deposits WHERE idDeposit=" & row.Cells("idDeposit").Value
                 cmdTXT.ExecuteNonQuery()
-                grdDeposits.Rows.Remove(row)
+                CType(row.DataBoundItem, DataRowView).Delete()
             Next
 
             ' The count and total are recalculated from the rows that remain, e.g. 3 rows of 10,

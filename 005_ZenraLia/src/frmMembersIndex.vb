@@ -794,7 +794,7 @@ Public Class frmMembersIndex
                         Conn.Open()
                         cmdTXT.ExecuteNonQuery()
                         LogUserAction(UserActions.DeleteMember, "ΜΕΛΟΣ: " & SelectedRow.Cells("idMember").Value & ", " & SelectedRow.Cells("LastName").Value & " " & SelectedRow.Cells("FirstName").Value & " (" & SelectedRow.Cells("FatherName").Value & ")", False)
-                        grdMembers.Rows.Remove(SelectedRow)
+                        CType(SelectedRow.DataBoundItem, DataRowView).Delete()
                         SelectedRow = Nothing
                         ' Resets an open edit form so that it does not keep showing the deleted
                         ' entry.
@@ -822,7 +822,7 @@ Public Class frmMembersIndex
                         Conn.Open()
                         cmdTXT.ExecuteNonQuery()
                         LogUserAction(UserActions.DeleteMember, "ΦΙΛΟΣ: " & SelectedRow.Cells("idMember").Value & ", " & SelectedRow.Cells("LastName").Value & " " & SelectedRow.Cells("FirstName").Value & " (" & SelectedRow.Cells("FatherName").Value & ")", False)
-                        grdMembers.Rows.Remove(SelectedRow)
+                        CType(SelectedRow.DataBoundItem, DataRowView).Delete()
                         SelectedRow = Nothing
                         If Not fFriend Is Nothing Then
                             fFriend.CreateNew()

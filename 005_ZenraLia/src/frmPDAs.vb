@@ -478,7 +478,7 @@ Public Class frmPDAs
             cmdTXT.ExecuteNonQuery()
             LogUserAction(UserActions.DeleteAPD, "ΑΠ.Δ. " & SelPDA.Cells("idAPD").Value & ", " & CDate(SelPDA.Cells("DateAPD").Value).ToString(FormatDateSimple) & _
                 ", " & SelPDA.Cells("Supplier").Value & ", " & CDec(SelPDA.Cells("Amount").Value).ToString("C"), False)
-            grdAPDs.Rows.Remove(SelPDA)
+            CType(SelPDA.DataBoundItem, DataRowView).Delete()
             SelPDA = Nothing
             cmdTXT.CommandText = "SELECT SUM(TaxAmount) FROM tblTAX WHERE DatePaid IS NULL"
             AmountLeft = cmdTXT.ExecuteScalar

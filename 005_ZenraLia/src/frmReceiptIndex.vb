@@ -561,7 +561,7 @@ Public Class frmReceiptIndex
             ' Logged before the grid row is removed, because the log text is read from
             ' SelReceipt's cells.
             LogUserAction(UserActions.DeleteReceipt, SelReceipt.Cells("MainTitle").Value & " " & SelReceipt.Cells("idReceipt").Value & ", " & CDate(SelReceipt.Cells("DateReceipt").Value).ToString(FormatDateSimple) & ", " & CDec(SelReceipt.Cells("Sumary").Value).ToString("C"), False)
-            grdReceipts.Rows.Remove(SelReceipt)
+            CType(SelReceipt.DataBoundItem, DataRowView).Delete()
             SelReceipt = Nothing
             ' The total is recomputed from the rows left in the grid instead of being queried
             ' again.

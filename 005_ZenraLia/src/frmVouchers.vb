@@ -986,7 +986,7 @@ Public Class frmVouchers
                     For Each ID As Integer In IDs
                         For Each row1 As DataGridViewRow In grdVouchers.Rows
                             If row1.Cells("idIncome").Value = ID Then
-                                grdVouchers.Rows.Remove(row1)
+                                CType(row1.DataBoundItem, DataRowView).Delete()
                                 Exit For
                             End If
                         Next
@@ -1168,7 +1168,7 @@ Public Class frmVouchers
 
             ' The row is removed only after all database statements and the log entry have
             ' succeeded.
-            grdVouchers.Rows.Remove(SelVoucher)
+            CType(SelVoucher.DataBoundItem, DataRowView).Delete()
             SelVoucher = Nothing
 
             For Each row In grdVouchers.Rows 'υπολογίζεται το σύνολο του νέου grid μετά τη διαγραφή

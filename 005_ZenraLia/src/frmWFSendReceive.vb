@@ -404,7 +404,7 @@ Public Class frmWFSendReceive
                     CMDTXT.CommandText = "UPDATE LaborOutcomes SET isDeleted=1,hasChanges=1 WHERE idLabor=" & ROW.Cells("idLabor").Value & " AND idOutcome=" & ROW.Cells("idOutcome").Value
                     CMDTXT.ExecuteNonQuery()
                     If chkShowDeleted.Checked = False Then
-                        grdItems.Rows.Remove(ROW)
+                        CType(ROW.DataBoundItem, DataRowView).Delete()
                     Else
                         ROW.DefaultCellStyle.Font = New Font("Microsoft Sans Serif", 8, FontStyle.Strikeout)
                         ROW.DefaultCellStyle.ForeColor = Color.Gray

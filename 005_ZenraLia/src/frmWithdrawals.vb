@@ -460,7 +460,7 @@ Public Class frmWithdrawals
             For Each cel In grdWithdraws.SelectedRows
                 cmdTXT.CommandText = "DELETE FROM WithDrawals WHERE idWithdraw=" & cel.Cells("idWithdraw").Value
                 cmdTXT.ExecuteNonQuery()
-                grdWithdraws.Rows.Remove(cel)
+                CType(cel.DataBoundItem, DataRowView).Delete()
             Next
 
             ' The total and count are recalculated from the rows that remain.
