@@ -256,6 +256,22 @@ Public Class ReceiptTests
         StringAssert.Contains("Εισπράκτορας", ReportText(fReportView))
     End Sub
 
+    ''' <summary>J115/J114: Επεξεργασία from the index shows both amounts; a changed amount is saved to the receipt and its voucher.</summary>
+    <Test>
+    Public Sub EditReceiptFromIndex()
+        Dim Id As Integer = IssueReceipt(FeeTemplate(), {40D, 10D})
+        Click(FindReceipt(Id), "mnuEdit")
+        WaitFor(Function() fReceipt IsNot Nothing AndAlso fReceipt.Visible, 10, "frmReceipt")
+        Dim Values As DataTable = CType(Field(fReceipt, "MoneyValues"), DataTable)
+        Assert.AreEqual("40|10", String.Join("|", Values.Rows.Cast(Of DataRow).Select(Function(R) CDec(R("Amount")).ToString("0"))), String.Join(" | ", Messages))
+        Values.Rows(0)("Amount") = 45D
+        Answer(DialogResult.Yes, DialogResult.No)
+        fReceipt.Save()
+        Pump()
+        Assert.AreEqual(45D, CDec(Query("SELECT AMT001 FROM tblReceipts WHERE idReceipt = " & Id).Rows(0)(0)))
+        Assert.AreEqual(45D, CDec(Query("SELECT Amount FROM tblIncomes WHERE ReceptField = 'AMT001' AND idReceipt = " & Id).Rows(0)(0)))
+    End Sub
+
     ''' <summary>J122: the last receipt is deleted with its income vouchers.</summary>
     <Test>
     Public Sub DeleteLastReceipt()

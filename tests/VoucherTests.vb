@@ -263,6 +263,29 @@ Public Class VoucherTests
         Assert.AreEqual(91.68D, R("PureAmount"))
     End Sub
 
+    ''' <summary>J105 (edit of a paid ΑΠ.Δ., from J106): in a past year it and its voucher are dated 31/12, a day past the 12th.</summary>
+    <Test>
+    Public Sub APDPaidEdited()
+        Disconnect()
+        NewDataFileWithYear(Year:=Date.Now.Year - 1)
+        Dim Kept As Integer = IdSupplier
+        IdSupplier = NewSupplier()
+        Dim Id As Integer = NewAPD("100")
+        IdSupplier = Kept
+        fAPD.Close()
+        PayAPD(Id)
+        SelectRow(OpenAPDs(), "idAPD", Id)
+        ContextClick(fPDAs, "mnuEdit")
+        WaitFor(Function() fAPD IsNot Nothing AndAlso fAPD.Visible, 10, "frmAPD")
+        Ctl(Of TextBox)(fAPD, "txtAmount").Text = "90"
+        Invoke(fAPD, "CalculateTaxes")
+        Answer(DialogResult.Yes, DialogResult.No)
+        fAPD.Save()
+        Pump()
+        Assert.AreEqual(0, Errors.Count, String.Join("|", Errors))
+        Assert.AreEqual(90D, Scalar("SELECT Amount FROM tblAPDs WHERE idAPD=" & Id), String.Join("|", Messages))
+    End Sub
+
     ''' <summary>J111: only the last ΑΠ.Δ. can be deleted; then it is gone.</summary>
     <Test>
     Public Sub APDDeleteOnlyTheLast()

@@ -1087,6 +1087,8 @@ Friend Class SqlEngine
             End If
             Dim decl As String = r.GetDataTypeName(i)
             If item IsNot Nothing Then types(i) = InferExpr(StripAlias(item), scope, ctx, sc)
+            ' A bare NULL has no type of its own: as a date column, the date text the program puts in (frmPDAs' DateOutcome) reads back as a date.
+            If item IsNot Nothing AndAlso Flatten(StripAlias(item)).All(Function(x) x.Isw("NULL") OrElse x.Kind = "("c OrElse x.Kind = ")"c) Then types(i) = GetType(DateTime)
             If types(i) Is Nothing AndAlso Not String.IsNullOrEmpty(decl) Then types(i) = NetType(decl)
             names(i) = r.GetName(i)
             If item IsNot Nothing AndAlso StripAlias(item).Count = item.Count AndAlso Not item.All(Function(n) TypeOf n Is Tok AndAlso (CType(n, Tok).Kind = "W"c OrElse CType(n, Tok).Kind = "Q"c OrElse CType(n, Tok).Kind = "."c)) Then
