@@ -302,6 +302,7 @@ Public Class MemberTests
                                    End Sub)
         Click(fPriceList, "mnuEdit")
         Assert.AreEqual(40D, CDec(Query("SELECT Amount FROM PriceList").Rows(0)(0)))
+        StringAssert.DoesNotContain("already open", String.Join("|", Messages))
     End Sub
 
     ''' <summary>J147: a selected fee is deleted with the toolbar's Delete.</summary>

@@ -303,6 +303,8 @@ Public Class VoucherTests
         Ctl(Of TextBox)(fDefaultReason, "txtReason").Text = "Αποστολή δεμάτων"
         fDefaultReason.Save()
         Assert.AreEqual("Αποστολή δεμάτων", Scalar("SELECT Reason FROM tblAPDReasons WHERE Category='Ταχυμεταφορές'"))
+        Assert.AreEqual(1, Messages.Count, String.Join("|", Messages))
+        Assert.AreEqual("Αποστολή δεμάτων", Ctl(Of TextBox)(fDefaultReason, "txtReason").Text)
         Menu("mnuAPD")
         WaitFor(Function() fAPD IsNot Nothing AndAlso fAPD.Visible, 10, "frmAPD")
         Dim Categories As ComboBox = Ctl(Of ComboBox)(fAPD, "cboCategory")
@@ -517,6 +519,10 @@ Public Class VoucherTests
             fOutcome.Close()
         Next
         Assert.AreEqual(100D, Scalar("SELECT SUM(Amount) FROM tblOutcomes WHERE idBill=" & Id))
+        StringAssert.DoesNotContain("already open", String.Join("|", Messages))
+        Assert.AreEqual(2, Scalar("SELECT COUNT(*) FROM tblOutcomes WHERE idBill=" & Id & " AND idSupplier=" & IdSupplier))
+        Dim Ids As List(Of Long) = Query("SELECT idOutcome FROM tblOutcomes WHERE idBill=" & Id).Rows.Cast(Of DataRow).Select(Function(R) CLng(R(0))).ToList()
+        Assert.AreEqual(2, OpenVouchers().Rows.Cast(Of DataGridViewRow).Count(Function(R) Ids.Contains(CLng(R.Cells("idOutcome").Value))))
     End Sub
 
     ''' <summary>J131: two budgeted bills paid at once get a voucher each and are marked paid; an unbudgeted one is refused.</summary>

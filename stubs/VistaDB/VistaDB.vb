@@ -70,7 +70,8 @@ Namespace VistaDB.Provider
         End Property
 
         Public Sub Open()
-            If State = ConnectionState.Open Then Throw New InvalidOperationException("The connection is already open.")
+            ' As VistaDB's, an already open connection is left as it is: the program opens its shared one in nested calls.
+            If State = ConnectionState.Open Then Return
             Dim f As String = FileName
             If Not IO.File.Exists(f) Then Throw New VistaDBException("Database file not found: " & f)
             SqlEngine.Init()
