@@ -7,6 +7,7 @@ dotnet build ZenraLia.sln -nologo -v q -clp:ErrorsOnly
 export MONO_IOMAP=all
 export ZENRALIA_ROOT="${ZENRALIA_ROOT:-$(mktemp -d)/}"
 export ZENRALIA_SERVICES_DATA="${ZENRALIA_ROOT}services"
+bash install.sh
 eval "$(stubs/services/start.sh 2120)"
 trap 'pkill -f "ZenraLiaServices.exe 2120" || true' EXIT
 RUNNER="${NUGET_PACKAGES:-$HOME/.nuget/packages}/nunit.consolerunner/3.16.3/tools/nunit3-console.exe"

@@ -31,8 +31,6 @@ Public Module Harness
         fMain = New frmMain
         fMain.Show()
         Pump()
-        ' The program is installed in AppDataPath; new data files need its Ionic.Zip.dll there.
-        IO.File.Copy(GetType(Ionic.Zip.ZipFile).Assembly.Location, Globals.clsSettings.AppDataPath & "\Ionic.Zip.dll", True)
         ' What frmClientsPath does once the user has chosen the data folder.
         ClientsPath = Globals.clsSettings.AppDataPath & "\clients\"
         IO.Directory.CreateDirectory(ClientsPath)

@@ -500,7 +500,7 @@ Public Class StartTests
     End Sub
 
     ''' <summary>The X windows of this display: find by name, close as a window manager does, click.</summary>
-    Private NotInheritable Class X11
+    Friend NotInheritable Class X11
         <StructLayout(LayoutKind.Explicit, Size:=192)>
         Private Structure ClientMessage
             <FieldOffset(0)> Public Type As Integer

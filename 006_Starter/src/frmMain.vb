@@ -42,7 +42,8 @@ Public Class frmMain
                         IO.File.Delete(AppDataPath + "\" + FilesForRename(icntr))
                     End If
                 Next icntr
-                System.Diagnostics.Process.Start(AppDataPath + "\" + MainFile)
+                ' Mono takes the folder of the started program from the path: its separators, not backslashes.
+                System.Diagnostics.Process.Start((AppDataPath + "\" + MainFile).Replace("\", IO.Path.DirectorySeparatorChar))
             Else
                 MsgBox("Το πρόγραμμα " + My.Application.Info.Title + " βρίσκεται ήδη σε λειτουργία.", MsgBoxStyle.Exclamation, "Προειδοποίηση")
 
