@@ -23,20 +23,6 @@ Public Class FriendTests
         Return fFriendsIndex
     End Function
 
-    ''' <summary>Activates a child window and clicks a button of the main toolbar for it.</summary>
-    Private Sub Toolbar(ByVal F As Form, ByVal Button As String)
-        F.Activate()
-        Pump()
-        ActivatedForm = F
-        Menu(Button)
-    End Sub
-
-    ''' <summary>Clicks an item of a form's right-click menu.</summary>
-    Private Sub Click(ByVal F As Form, ByVal Item As String)
-        CType(Field(F, Item), ToolStripMenuItem).PerformClick()
-        Pump()
-    End Sub
-
     ''' <summary>New friend from the list's own New, filled by Fill and saved with the toolbar.</summary>
     Private Sub NewFriend(ByVal Index As frmMembersIndex, ByVal Last As String, Optional ByVal Fill As Action(Of frmMember) = Nothing)
         Index.CreateNew()
@@ -58,25 +44,6 @@ Public Class FriendTests
             Grid.Rows.Cast(Of DataGridViewRow).First(Function(R) CStr(R.Cells("LastName").Value) = LastName).Selected = True
         End If
         Return Grid
-    End Function
-
-    ''' <summary>Answers the next file dialog (Mono's own dialog form) with this file.</summary>
-    Private Sub ChooseFile(ByVal FileName As String)
-        Dim T As New Timer With {.Interval = 50}
-        AddHandler T.Tick, Sub()
-                               Dim D As Form = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(X) X.GetType().Name = "DialogForm" AndAlso X.Visible)
-                               If D Is Nothing Then Return
-                               T.Stop()
-                               Dim Dialog As Object = Field(D, "owner")
-                               CType(Field(Dialog, "fileNameComboBox"), ComboBox).Text = FileName
-                               CType(Field(Dialog, "openSaveButton"), Button).PerformClick()
-                           End Sub
-        T.Start()
-    End Sub
-
-    ''' <summary>The text a report window's viewer shows.</summary>
-    Private Function ReportText(ByVal F As Form, Optional ByVal Viewer As String = "VW1") As String
-        Return Ctl(Of Control)(F, Viewer).Controls.OfType(Of TextBoxBase).First().Text
     End Function
 
     ''' <summary>

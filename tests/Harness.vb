@@ -213,4 +213,37 @@ Public Module Harness
         If fMain IsNot Nothing Then myMod.Disconnect()
         Pump()
     End Sub
+
+    ''' <summary>Activates a child window and clicks a button of the main toolbar for it.</summary>
+    Public Sub Toolbar(ByVal F As Form, ByVal Button As String)
+        F.Activate()
+        Pump()
+        ActivatedForm = F
+        Menu(Button)
+    End Sub
+
+    ''' <summary>Clicks an item of a form's right-click menu.</summary>
+    Public Sub Click(ByVal F As Form, ByVal Item As String)
+        CType(Field(F, Item), ToolStripMenuItem).PerformClick()
+        Pump()
+    End Sub
+
+    ''' <summary>Answers the next file dialog (Mono's own dialog form) with this file.</summary>
+    Public Sub ChooseFile(ByVal FileName As String)
+        Dim T As New Timer With {.Interval = 50}
+        AddHandler T.Tick, Sub()
+                               Dim D As Form = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(X) X.GetType().Name = "DialogForm" AndAlso X.Visible)
+                               If D Is Nothing Then Return
+                               T.Stop()
+                               Dim Dialog As Object = Field(D, "owner")
+                               CType(Field(Dialog, "fileNameComboBox"), ComboBox).Text = FileName
+                               CType(Field(Dialog, "openSaveButton"), Button).PerformClick()
+                           End Sub
+        T.Start()
+    End Sub
+
+    ''' <summary>The text a report window's viewer shows.</summary>
+    Public Function ReportText(ByVal F As Form, Optional ByVal Viewer As String = "VW1") As String
+        Return Ctl(Of Control)(F, Viewer).Controls.OfType(Of TextBoxBase).First().Text
+    End Function
 End Module
