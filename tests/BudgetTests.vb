@@ -48,18 +48,7 @@ Public Class BudgetTests
     Private Sub NewOutcome(ByVal Amount As Decimal)
         Menu("mnuCashPay")
         WaitFor(Function() fOutcome IsNot Nothing AndAlso fOutcome.Visible, 10, "frmOutcome")
-        Menu("mnuSuppliers")
-        WaitFor(Function() fSuppliers IsNot Nothing AndAlso fSuppliers.Visible, 10, "frmSuppliers")
-        ActivatedForm = fSuppliers
-        Menu("btnNew")
-        WaitFor(Function() fSupplier IsNot Nothing AndAlso fSupplier.Visible, 10, "frmSupplier")
-        Ctl(Of TextBox)(fSupplier, "txtTitle").Text = "Ηλεκτρική Α.Ε."
-        Ctl(Of ComboBox)(fSupplier, "cboCategory").Text = "Ηλεκτρολόγος"
-        Ctl(Of TextBox)(fSupplier, "txtAddress").Text = "Οδός 3"
-        Ctl(Of TextBox)(fSupplier, "txtAFM").Text = NewAFM()
-        fSupplier.Save()
-        fSupplier.Close()
-        fSuppliers.Close()
+        EnsureSupplier("Ηλεκτρική Α.Ε.")
         Dim Codes As ComboBox = Ctl(Of ComboBox)(fOutcome, "cboBudgetCodes")
         Codes.SelectedIndex = 1
         If CType(Codes.SelectedItem, cComboItem).IsCumulator Then Ctl(Of ComboBox)(fOutcome, "cboChild").SelectedIndex = 1

@@ -246,4 +246,22 @@ Public Module Harness
     Public Function ReportText(ByVal F As Form, Optional ByVal Viewer As String = "VW1") As String
         Return Ctl(Of Control)(F, Viewer).Controls.OfType(Of TextBoxBase).First().Text
     End Function
+
+    ''' <summary>A supplier entered through Διαχείριση → Καταλόγου → Συναλλασσομένων (once per title).</summary>
+    Public Sub EnsureSupplier(ByVal Title As String)
+        If CInt(Query("SELECT COUNT(*) FROM LookupSuppliers WHERE Title = '" & Title & "'").Rows(0)(0)) > 0 Then Return
+        Menu("mnuSuppliers")
+        WaitFor(Function() fSuppliers IsNot Nothing AndAlso fSuppliers.Visible, 10, "frmSuppliers")
+        ActivatedForm = fSuppliers
+        Menu("btnNew")
+        WaitFor(Function() fSupplier IsNot Nothing AndAlso fSupplier.Visible, 10, "frmSupplier")
+        Ctl(Of TextBox)(fSupplier, "txtTitle").Text = Title
+        Ctl(Of ComboBox)(fSupplier, "cboCategory").Text = "Ηλεκτρολόγος"
+        Ctl(Of TextBox)(fSupplier, "txtAddress").Text = "Οδός 3"
+        Ctl(Of TextBox)(fSupplier, "txtAFM").Text = NewAFM()
+        fSupplier.Save()
+        fSupplier.Close()
+        fSuppliers.Close()
+        Pump()
+    End Sub
 End Module

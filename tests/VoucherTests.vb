@@ -243,20 +243,25 @@ Public Class VoucherTests
         StringAssert.Contains(CStr(Id), Text)
     End Sub
 
-    ''' <summary>J105 (edit, from J106's Επεξεργασία): the ΑΠ.Δ. changed to 120 € is stored with new withholdings.</summary>
-    <Test>
-    Public Sub APDEdited()
-        Dim Id As Integer = NewAPD("100")
-        fAPD.Close()
+    ''' <summary>J106's Επεξεργασία on this ΑΠ.Δ.: Amount typed, taxes worked out, saved (no print) with no error.</summary>
+    Private Sub EditAPD(ByVal Id As Integer, ByVal Amount As String)
         SelectRow(OpenAPDs(), "idAPD", Id)
         ContextClick(fPDAs, "mnuEdit")
         WaitFor(Function() fAPD IsNot Nothing AndAlso fAPD.Visible, 10, "frmAPD")
-        Ctl(Of TextBox)(fAPD, "txtAmount").Text = "120"
+        Ctl(Of TextBox)(fAPD, "txtAmount").Text = Amount
         Invoke(fAPD, "CalculateTaxes")
         Answer(DialogResult.Yes, DialogResult.No)
         fAPD.Save()
         Pump()
         Assert.AreEqual(0, Errors.Count, String.Join("|", Errors))
+    End Sub
+
+    ''' <summary>J105 (edit, from J106's Επεξεργασία): the ΑΠ.Δ. changed to 120 € is stored with new withholdings.</summary>
+    <Test>
+    Public Sub APDEdited()
+        Dim Id As Integer = NewAPD("100")
+        fAPD.Close()
+        EditAPD(Id, "120")
         Dim R As DataRow = Query("SELECT * FROM tblAPDs WHERE idAPD=" & Id).Rows(0)
         Assert.AreEqual(120D, R("Amount"), String.Join("|", Messages))
         Assert.AreEqual(24D, R("TaxAmount"))
@@ -274,15 +279,7 @@ Public Class VoucherTests
         IdSupplier = Kept
         fAPD.Close()
         PayAPD(Id)
-        SelectRow(OpenAPDs(), "idAPD", Id)
-        ContextClick(fPDAs, "mnuEdit")
-        WaitFor(Function() fAPD IsNot Nothing AndAlso fAPD.Visible, 10, "frmAPD")
-        Ctl(Of TextBox)(fAPD, "txtAmount").Text = "90"
-        Invoke(fAPD, "CalculateTaxes")
-        Answer(DialogResult.Yes, DialogResult.No)
-        fAPD.Save()
-        Pump()
-        Assert.AreEqual(0, Errors.Count, String.Join("|", Errors))
+        EditAPD(Id, "90")
         Assert.AreEqual(90D, Scalar("SELECT Amount FROM tblAPDs WHERE idAPD=" & Id), String.Join("|", Messages))
     End Sub
 

@@ -78,24 +78,6 @@ Public Class WithholdingTests
         Return CType(Field(Field(K.Report(), K.Viewer), "txtPage"), TextBox).Text
     End Function
 
-    ''' <summary>A supplier entered through Διαχείριση → Καταλόγου → Συναλλασσομένων (once per title).</summary>
-    Private Sub EnsureSupplier(ByVal Title As String)
-        If CInt(Query("SELECT COUNT(*) FROM LookupSuppliers WHERE Title = '" & Title & "'").Rows(0)(0)) > 0 Then Return
-        Menu("mnuSuppliers")
-        WaitFor(Function() fSuppliers IsNot Nothing AndAlso fSuppliers.Visible, 10, "frmSuppliers")
-        ActivatedForm = fSuppliers
-        Menu("btnNew")
-        WaitFor(Function() fSupplier IsNot Nothing AndAlso fSupplier.Visible, 10, "frmSupplier")
-        Ctl(Of TextBox)(fSupplier, "txtTitle").Text = Title
-        Ctl(Of ComboBox)(fSupplier, "cboCategory").Text = "Ηλεκτρολόγος"
-        Ctl(Of TextBox)(fSupplier, "txtAddress").Text = "Οδός 3"
-        Ctl(Of TextBox)(fSupplier, "txtAFM").Text = NewAFM()
-        fSupplier.Save()
-        fSupplier.Close()
-        fSuppliers.Close()
-        Pump()
-    End Sub
-
     ''' <summary>A voucher's common fields: an outcome chapter, reason, document type and number, and the supplier picked in the list (double click).</summary>
     Private Sub FillVoucher(ByVal F As Form, ByVal Supplier As String)
         EnsureSupplier(Supplier)
