@@ -37,8 +37,8 @@ Public Class clsSettings
     Public Shared HelpURL As String = "http://www.jalsaren.gr/help.aspx?assembly=zenralia"
     Public Shared Function GetTimeStamp() As String
         Dim Res As String = ""
-        Dim ts() As String = {DateTime.Now.Day, DateTime.Now.Month, DateTime.Now.Year, _
-                              DateTime.Now.Hour, DateTime.Now.Minute, DateTime.Now.Second}
+        Dim ts() As String = {DateTime.Now.Day.ToString("00"), DateTime.Now.Month.ToString("00"), DateTime.Now.Year.ToString("0000"), _
+                              DateTime.Now.Hour.ToString("00"), DateTime.Now.Minute.ToString("00"), DateTime.Now.Second.ToString("00")}
         Res = ts(0) & ts(1) & ts(2) & ts(3) & ts(4) & ts(5)
         Return Res
     End Function
