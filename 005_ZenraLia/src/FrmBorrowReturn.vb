@@ -258,6 +258,12 @@ Public Class frmBorrowReturn
     ''' was.
     ''' </summary>
     Public Sub SetMember(ByVal LST As cMember, ByVal IndexPurpose As IndexPurposes)
+        ' The radio follows the index window the person came from, so the flag matches the id.
+        If IndexPurpose = IndexPurposes.Members Then
+            rdoForMember.Checked = True
+        ElseIf IndexPurpose = IndexPurposes.Friends Then
+            rdoForFriend.Checked = True
+        End If
         Member = LST
         mIndexPurpose = IndexPurpose
         If mIndexPurpose = IndexPurposes.Members Then
