@@ -68,7 +68,9 @@ Public Class frmMembersReport
     Private Sub frmMembersReport_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ReportRendered = False
         Me.MdiParent = fMain
-        Stimulsoft.Report.StiConfig.LoadLocalization(System.Reflection.Assembly.GetExecutingAssembly().GetManifestResourceStream("ZenraLia.grk.xml"))
+        Using rs As System.IO.Stream = System.Reflection.Assembly.GetExecutingAssembly().GetManifestResourceStream("ZenraLia.grk.xml")
+            Stimulsoft.Report.StiConfig.LoadLocalization(rs)
+        End Using
         fMain.btnPrint.Enabled = False
         fMain.btnSave.Enabled = False
         If mIndexPurpose = IndexPurposes.Members Then
@@ -102,6 +104,7 @@ Public Class frmMembersReport
 
     Private Sub LoadData()
         Dim nr As DataRow = Nothing
+        Exc = ""
 
         Try
             ReportRendered = False
