@@ -101,6 +101,10 @@ Public Class cMember
             If dRow("DateDeactivate") IsNot DBNull.Value Then
                 DateDeactivate = dRow("DateDeactivate")
             End If
+        Else
+            MyBase.Font = Nothing
+            DeactivateReason = ""
+            DateDeactivate = Nothing
         End If
     End Sub
 End Class
