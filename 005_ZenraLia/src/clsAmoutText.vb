@@ -24,11 +24,11 @@ Public Class clsAmoutText
         ' The implicit conversion follows the current culture's number format, and the split below
         ' treats only a comma as the decimal separator. Decimal keeps its scale, so 12.5 gives
         ' "12,5" and 12.50 gives "12,50". The default format adds no group separators.
-        tempStr = AmountToConvert
+        tempStr = Math.Round(AmountToConvert, 2, MidpointRounding.AwayFromZero)
         If tempStr.IndexOf(",") >= 0 Then
             euro = tempStr.Substring(0, tempStr.IndexOf(","))
             cent = tempStr.Substring(tempStr.IndexOf(",") + 1)
-            ' A one-digit fraction is tenths, so "5" becomes 50 cents. Longer fractions are passed
+            ' A one-digit fraction is tenths, so "5" becomes 50 cents. Two-digit fractions are passed
             ' on unchanged.
             If cent.Length = 1 Then cent = cent & "0"
         Else
@@ -232,7 +232,7 @@ Public Class clsAmoutText
                 End If
             Case 3
                 If mTextFormat = EuroTextFormats.FirstPerson Then
-                    Return "τρια εκατομμύρια "
+                    Return "τρία εκατομμύρια "
                 Else
                     Return "τριών εκατομμυρίων "
                 End If
@@ -573,7 +573,7 @@ Public Class clsAmoutText
             End If
         End If
         ' Case 1 is left empty on purpose. The text for a leading 1 is already built above, and
-        ' without this arm Case Else would reset it to an empty string.
+        ' without this arm Case Else would replace it.
         Select Case th
             Case 1
             Case 2
@@ -793,7 +793,7 @@ Public Class clsAmoutText
                     End If
                 End If
             Case Else
-                str = ""
+                If dc = 0 Then str = getMillions(sn) Else str = ""
         End Select
         Return str
     End Function
@@ -832,7 +832,7 @@ Public Class clsAmoutText
             End If
         End If
         ' Case 1 is left empty on purpose. The text for a leading 1 is already built above, and
-        ' without this arm Case Else would reset it to an empty string.
+        ' without this arm Case Else would replace it.
         Select Case th
             Case 1
             Case 2
@@ -891,26 +891,26 @@ Public Class clsAmoutText
                 End If
             Case 4
                 If dc = 0 And sn = 0 Then
-                    str = "τερακόσιες " & str1
+                    str = "τετρακόσιες " & str1
                 Else
                     If dc = 0 And sn > 0 Then
                         Select Case sn
                             Case 1
                                 If mTextFormat = EuroTextFormats.FirstPerson Then
-                                    str = "τερακόσιες μία " & str1
+                                    str = "τετρακόσιες μία " & str1
                                 Else
                                     str = "τετρακοσίων μίας " & str1
                                 End If
                             Case 2, 3, 4, 5, 6, 7, 8, 9
                                 If mTextFormat = EuroTextFormats.FirstPerson Then
-                                    str = "τερακόσιες " & getThausands(sn)
+                                    str = "τετρακόσιες " & getThausands(sn)
                                 Else
                                     str = "τετρακοσίων " & getThausands(sn)
                                 End If
                         End Select
                     ElseIf dc > 0 Then
                         If mTextFormat = EuroTextFormats.FirstPerson Then
-                            str = "τερακόσιες "
+                            str = "τετρακόσιες "
                         Else
                             str = "τετρακοσίων "
                         End If
@@ -1052,7 +1052,7 @@ Public Class clsAmoutText
                     End If
                 End If
             Case Else
-                str = ""
+                If dc = 0 Then str = getThausands(sn) Else str = ""
         End Select
         Return str
     End Function
