@@ -110,14 +110,14 @@ Public Class clsCompareResult
             End If
             ' Editing the first document: the fiscal-year start takes the place of a previous
             ' date.
-            If cPrevDate Is Nothing And Not cNextDate Is Nothing Then
+            If cPrevDate Is Nothing Then
                 If cValue < CDate("1/1/" & myMod.Organization.Budget.BudgetYear) Then
                     cResult = False
                     cMessage &= "Η ημερομηνία είναι προγενέστερη από την 1/1 της τρέχουσας οικονομικής χρήσης." & vbCrLf
                 ElseIf Date.Now < cValue Then
                     cResult = False
                     cMessage &= "Η ημερομηνία είναι μεταγενέστερη από την σημερινή." & vbCrLf
-                ElseIf CDate(cNextDate) < cValue Then
+                ElseIf Not cNextDate Is Nothing AndAlso CDate(cNextDate) < cValue Then
                     cResult = False
                     cMessage &= "Η ημερομηνία είναι μεταγενέστερη από την ημερομηνία " & MessagesB(cPurpose) & vbCrLf
                 End If
