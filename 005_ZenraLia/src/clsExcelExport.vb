@@ -239,9 +239,13 @@ Public Class clsExcelExport
                         ColsVal &= "'" & r(Col.Name).ToString.Replace("'", "''") & "',"
                     End If
                 Else
-                    ' A DBNull value is written as an empty string. Every value is quoted, numbers
-                    ' included.
-                    ColsVal &= "'',"
+                    ' A DBNull value is written as NULL in number and currency columns and as an
+                    ' empty string otherwise. Every other value is quoted, numbers included.
+                    If Col.ValueType Is GetType(Int32) OrElse Col.ValueType Is GetType(Int64) OrElse Col.ValueType Is GetType(Decimal) Then
+                        ColsVal &= "NULL,"
+                    Else
+                        ColsVal &= "'',"
+                    End If
                 End If
             Next
 
