@@ -50,6 +50,7 @@ Public Class clsGridColumnOrder
     Public Sub SaveColumnOrder()
         Dim row As DataRow = Nothing
         Dim rows() As DataRow = Nothing
+        Exc = ""
         Try
             DSColumns = New DataSet
             tblColumns = New DataTable("order")
@@ -112,6 +113,7 @@ Public Class clsGridColumnOrder
         Dim newrow As DataRow = Nothing
         Dim tblOrderedColumns As DataTable = Nothing
         newrow = Nothing
+        Exc = ""
         Try
             DSColumns = New DataSet
             If System.IO.File.Exists(Datafile) Then
@@ -125,7 +127,9 @@ Public Class clsGridColumnOrder
                         row("ctg") = -1
                     Next
                     DSColumns.WriteXml(Datafile, XmlWriteMode.WriteSchema)
+                    DSColumns = New DataSet
                     DSColumns.ReadXml(Datafile, XmlReadMode.Auto)
+                    tblColumns = DSColumns.Tables("order")
                 End If
                 ' Matching rows are copied into their own table so that the view and its sort
                 ' cover only this grid.
