@@ -498,6 +498,12 @@ Public Class frmAPD
             Payable = drAPD.Item("PureAmount")
             tRate = drAPD.Item("TaxPercent")
             sRate = drAPD.Item("StampPercent")
+            For i = 0 To StampPercents.Length - 1
+                If sRate = StampPercents(i) Then
+                    LoadedAPDPurpose = StampPurposes(i)
+                    Exit For
+                End If
+            Next
 
             txtReason.Text = drAPD.Item("Reason")
             txtAmount.Text = drAPD.Item("Amount")
@@ -556,6 +562,7 @@ Public Class frmAPD
     Dim IsPopulating As Boolean
     Dim Supplier As ListViewItem
     Dim LoadedAPDAmount As Decimal
+    Dim LoadedAPDPurpose As StampTypes
     Dim RemAmount As Decimal
     Dim APDIsPaid As Boolean
 
@@ -694,16 +701,20 @@ Public Class frmAPD
 
                 Else
 
+                    ' The loaded amount is only in the total of the purpose it was stored under.
+                    Dim LoadedPart As Decimal = 0
+                    If St = LoadedAPDPurpose Then LoadedPart = LoadedAPDAmount
+
                     If St = StampTypes.Products Then
                         ' The supplier's yearly total is recomputed as if this receipt were
                         ' replaced. For example, total 2000 + new 600 - loaded 500 = 2100, which
                         ' is compared to the limit.
-                        If TotalAPDSales + CDec(txtAmount.Text) - LoadedAPDAmount > Organization.APDSalesLimit Then
+                        If TotalAPDSales + CDec(txtAmount.Text) - LoadedPart > Organization.APDSalesLimit Then
                             Result = False
                             Msg = Msg & "Το ποσό της απόδειξης δαπανών προκαλεί υπέρβαση του χρηματικού ορίου (" & Organization.APDSalesLimit.ToString("c") & ") " & stLabel & "." & vbCrLf
                         End If
                     ElseIf St = StampTypes.Services Then
-                        If TotalAPDServices + CDec(txtAmount.Text) - LoadedAPDAmount > Organization.APDServicesLimit Then
+                        If TotalAPDServices + CDec(txtAmount.Text) - LoadedPart > Organization.APDServicesLimit Then
                             Result = False
                             Msg = Msg & "Το ποσό της απόδειξης δαπανών προκαλεί υπέρβαση του χρηματικού ορίου (" & Organization.APDServicesLimit.ToString("c") & ") " & stLabel & "." & vbCrLf
                         End If
@@ -793,9 +804,11 @@ Public Class frmAPD
         Dim Purpose As StampTypes = StampTypes.Products
 
         ' Moving focus off the amount and rate boxes fires their Leave handlers, which run
-        ' CalculateTaxes and reformat the text. Only after that do Amount, Tax, Stamp and Payable
+        ' CalculateTaxes and reformat the text. CalculateTaxes is also run directly, since a
+        ' disabled date picker cannot take focus. Only after that do Amount, Tax, Stamp and Payable
         ' match what is on screen, including when Ctrl+S is pressed while typing.
         Me.DateAPD.Focus()
+        CalculateTaxes()
         Exc = ""
 
         ' Έλεγχος γνησιότητας πεδίων.
