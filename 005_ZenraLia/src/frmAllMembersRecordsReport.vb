@@ -55,7 +55,9 @@ Public Class frmAllMembersRecordsReport
 
         Text = "Επισκόπηση καθολικού χρεώσεων - πιστώσεων"
         MdiParent = fMain
-        StiConfig.LoadLocalization(System.Reflection.Assembly.GetExecutingAssembly.GetManifestResourceStream("ZenraLia.grk.xml"))
+        Using rs As System.IO.Stream = System.Reflection.Assembly.GetExecutingAssembly.GetManifestResourceStream("ZenraLia.grk.xml")
+            StiConfig.LoadLocalization(rs)
+        End Using
         ' Print and Save stay disabled until the report has been shown.
         fMain.btnPrint.Enabled = False
         fMain.btnSave.Enabled = False
@@ -268,10 +270,10 @@ Public Class frmAllMembersRecordsReport
                             Next
                             tblCredits.Rows.Add(newRow)
                         Next
-                        ' Adds blank credit rows, one fewer than the member's charge rows for this
-                        ' price item. For example, 3 charges and 1 credit give 2 blanks, 3 rows in
+                        ' Adds blank credit rows, as many as the member's charge rows for this
+                        ' price item exceed the credit rows. For example, 3 charges and 1 credit give 2 blanks, 3 rows in
                         ' all. The blanks have idPrice 0, so no sum counts them.
-                        emptyRows = tblCharges.Select("idPrice=" & idPrice & " AND idMember=" & memberRow("idMember")).Length - 1
+                        emptyRows = tblCharges.Select("idPrice=" & idPrice & " AND idMember=" & memberRow("idMember")).Length - rows.Length
                         If emptyRows > 0 Then
                             For i = 0 To emptyRows - 1
                                 newRow = tblCredits.NewRow
@@ -311,9 +313,8 @@ Public Class frmAllMembersRecordsReport
                 ' Οφειλή: 20,00 €" when charges are 50 and credits 30. The currency format follows
                 ' the current culture.
                 memberRow("LastName") = memberRow("idMember") & ": " & memberRow("LastName") & " " & memberRow("FirstName")
-                ' CStr throws on a DBNull FatherName, and that sends the whole report to the error
-                ' message.
-                If CStr(memberRow("FatherName")).Length > 0 Then
+                ' A DBNull FatherName is skipped in the same way as an empty one.
+                If Not IsDBNull(memberRow("FatherName")) AndAlso CStr(memberRow("FatherName")).Length > 0 Then
                     memberRow("LastName") = memberRow("LastName") & ", Όνομα πατέρα: " & CStr(memberRow("FatherName"))
                 End If
                 ' This balance needs both tblCharges and tblCredits to be complete, so it must
