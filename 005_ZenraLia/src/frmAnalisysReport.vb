@@ -62,7 +62,9 @@ Public Class frmAnalisysReport
 		ReportRendered = False
 		Me.MdiParent = fMain
 
-		StiConfig.LoadLocalization(System.Reflection.Assembly.GetExecutingAssembly().GetManifestResourceStream("ZenraLia.grk.xml"))
+		Using rs As System.IO.Stream = System.Reflection.Assembly.GetExecutingAssembly().GetManifestResourceStream("ZenraLia.grk.xml")
+			StiConfig.LoadLocalization(rs)
+		End Using
 
 		' Print and Save stay disabled until the report is shown. The Ctrl+P and Ctrl+S shortcuts
 		' check the same buttons.
@@ -164,6 +166,7 @@ Public Class frmAnalisysReport
 			If dsGen.Tables("InOutMonths").Rows.Count = 0 Then
 				For mMonth = mDateFrom.Month To mDateTo.Month
 					For Each aRow In dsGen.Tables("Groups").Rows
+						If dsGen.Tables("InOutMonths").Select("idGroup=" & aRow("idGroup") & " AND GroupMonth=" & mMonth).Length = 0 Then
 						oRow = dsGen.Tables("InOutMonths").NewRow
 						oRow("GroupSum") = aRow("GroupSum")
 						oRow("GroupPercent") = aRow("GroupPercent")
@@ -173,6 +176,7 @@ Public Class frmAnalisysReport
 						oRow("MonthName") = MonthNames(mMonth)
 
 						dsGen.Tables("InOutMonths").Rows.Add(oRow)
+						End If
 					Next
 				Next
 
