@@ -31,7 +31,7 @@ Public Class frmAsset
 
     ''' <summary>
     ''' IsPopulating starts True so that grid selection is ignored while the grid binds. Only
-    ''' LoadAsset, AddToTemp and CreateAssets set it back to False.
+    ''' form load, LoadAsset, AddToTemp and CreateAssets set it back to False.
     ''' </summary>
     Public Sub New(ByVal FormState As FormStates, Optional ByVal IdAsset As Integer = 0, Optional ByVal GridRow As DataRow = Nothing)
 
@@ -113,6 +113,7 @@ Public Class frmAsset
 
         If mFormState = FormStates.CreateNew Then
             ClearFields()
+            IsPopulating = False
         Else
             LoadAsset(mFormState, mIdAsset, mGridRow)
         End If
@@ -327,6 +328,10 @@ Public Class frmAsset
     End Sub
 
     Private Sub ShowTempSumary()
+        If Me.InvokeRequired Then
+            Me.Invoke(New MethodInvoker(AddressOf ShowTempSumary))
+            Exit Sub
+        End If
         Dim AssetReimbursements As Decimal
         AssetReimbursements = 0
 
@@ -498,6 +503,7 @@ Public Class frmAsset
     Public Sub ClearFields()
         mFormState = FormStates.CreateNew
         mIdAsset = 0
+        SelRow = Nothing
 
         txtComments.Text = ""
         txtDescr.Text = ""
@@ -728,6 +734,10 @@ Public Class frmAsset
             ' A draft row is always treated as a new asset, so FieldsValid checks its date against
             ' the latest registered date only.
             mFormState = FormStates.CreateNew
+            cmdTXT.CommandText = "SELECT MAX(DateAcquisition) FROM tblAssets"
+            Conn.Open()
+            PrevDate = cmdTXT.ExecuteScalar()
+            NextDate = Nothing
             Me.Text = "Μητρώο παγίων (νέα καταχώρηση)"
             btnAddToTemp.Text = "Ενημέρωση προχείρου"
             ClearDataset()
@@ -761,6 +771,8 @@ Public Class frmAsset
 
         Catch ex As Exception
             Exc = ex.Message
+        Finally
+            Conn.Close()
         End Try
 
         If Exc.Length > 0 Then
@@ -952,7 +964,9 @@ Public Class frmAsset
     ''' </summary>
     Private Sub BGW_RunWorkerCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles BGW.RunWorkerCompleted
         PROG.Hide()
-        Me.grdAssets.DataSource = Me.AssetsTemp
+        Dim WorkExc As String = Exc
+        BuildGrid()
+        Exc = WorkExc
 
         IsInserting = False
         fMain.btnNew.Enabled = True
@@ -1051,7 +1065,7 @@ Public Class frmAsset
 
         If Exc.Length > 0 Then
             LogError(New StackTrace, Me.Name, Exc, "")
-            MsgBox(Exc, MsgBoxStyle.Critical, MSGError)
+            If Not SupressDialog Then MsgBox(Exc, MsgBoxStyle.Critical, MSGError)
         Else
             If Not SupressDialog Then MsgBox("Το πρόχειρο αποθηκεύτηκε με επιτυχία.", MsgBoxStyle.Information, "Επιτυχία")
         End If
