@@ -31,8 +31,9 @@ Public Class frmAssetsReport
     Private Sub frmAssetsReport_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
         ReportRendered = False
         Me.MdiParent = fMain
-        Dim rs As System.IO.Stream = System.Reflection.Assembly.GetExecutingAssembly().GetManifestResourceStream("ZenraLia.grk.xml")
-        StiConfig.LoadLocalization(rs)
+        Using rs As System.IO.Stream = System.Reflection.Assembly.GetExecutingAssembly().GetManifestResourceStream("ZenraLia.grk.xml")
+            StiConfig.LoadLocalization(rs)
+        End Using
         fMain.btnPrint.Enabled = False
         fMain.btnSave.Enabled = False
         ReportRendered = False
