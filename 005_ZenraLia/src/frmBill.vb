@@ -135,6 +135,7 @@ Public Class frmBill
         Text = "Παραστατικό (επεξεργασία)"
 
         ClearFields()
+        chkPaid.Enabled = True
 
         Try
             cmdTXT.CommandText = "SELECT * FROM tblBills WHERE idBill=" & IdBill
@@ -208,6 +209,7 @@ Public Class frmBill
         mFormState = FormStates.CreateNew
         Text = "Παραστατικό (νέα καταχώρηση)"
         mGridRow = Nothing
+        mIdBill = 0
         ClearFields()
     End Sub
 
@@ -451,7 +453,7 @@ Public Class frmBill
                     cboInvoiceType.Items.Clear()
                     cboInvoiceType.Items.Add(New cComboItem("", 0))
                     For Each DRW In tblInvoiceTypes.Rows
-                        cboInvoiceType.Items.Add(New cComboItem(DRW))
+                        If IsDBNull(DRW("isForAPD")) OrElse Not DRW("isForAPD") Then cboInvoiceType.Items.Add(New cComboItem(DRW))
                     Next
                     For Each Item As cComboItem In cboInvoiceType.Items
                         If Item.ID = IDTemp Then
@@ -476,7 +478,7 @@ Public Class frmBill
                             cboInvoiceType.Items.Clear()
                             cboInvoiceType.Items.Add(New cComboItem("", 0))
                             For Each DRW In tblInvoiceTypes.Rows
-                                cboInvoiceType.Items.Add(New cComboItem(DRW))
+                                If IsDBNull(DRW("isForAPD")) OrElse Not DRW("isForAPD") Then cboInvoiceType.Items.Add(New cComboItem(DRW))
                             Next
                             cboInvoiceType.SelectedIndex = IDTemp
                         End If
