@@ -59,6 +59,7 @@ Public Class frmBillsReport
 
     Private Sub frmBillsReport_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         ReportRendered = False
+        Me.KeyPreview = True
         Me.MdiParent = fMain
         StiConfig.LoadLocalization(Assembly.GetExecutingAssembly.GetManifestResourceStream("ZenraLia.grk.xml"))
         fMain.btnPrint.Enabled = False
