@@ -163,6 +163,8 @@ Public Class frmBudgetCodes
         Dim tblParams As DataTable = Nothing
 
         Exc = ""
+        tblForecasts = Nothing
+        DataFile = ClientsPath & "FC" & Organization.AFM & "_" & mBudget.BudgetYear & ".xsd"
         Try
             If mBudget.IsActive Then
                 grpDone.Visible = True
@@ -183,7 +185,7 @@ Public Class frmBudgetCodes
                 End If
             End If
 
-            If Organization.Budget.IsModification Then Text = Text & " (Τροποποιημένος)"
+            If Organization.Budget.IsModification AndAlso Not Text.EndsWith(" (Τροποποιημένος)") Then Text = Text & " (Τροποποιημένος)"
             lblFunds.Text = mBudget.Funds.ToString("c")
             ' The grid is detached and cleared before reloading so it never shows stale rows from
             ' the previous table.
@@ -346,11 +348,11 @@ Public Class frmBudgetCodes
             ' Takes the id from the first grid column, so this depends on idDrawingBudget staying
             ' first in usp_GetBudgetCodes.
             idDrawingBudget = grdCodes.CurrentRow.Cells(0).Value
-            ' The row is removed from the table before the DELETE runs; if the DELETE fails, the
-            ' totals are not recalculated.
-            tblCodes.Rows.Remove(tblCodes.Select("idDrawingBudget=" & idDrawingBudget)(0))
+            ' The row is removed from the table only after the DELETE runs; if the DELETE fails,
+            ' the row stays and the totals are not recalculated.
             cmdTXT.CommandText = "DELETE FROM tblBudgetCodes WHERE idDrawingBudget=" & idDrawingBudget & " AND idBudget=" & mBudget.IdBudget
             cmdTXT.ExecuteNonQuery()
+            tblCodes.Rows.Remove(tblCodes.Select("idDrawingBudget=" & idDrawingBudget)(0))
 
         Catch Ex As Exception
             Exc = Ex.Message
@@ -402,6 +404,7 @@ Public Class frmBudgetCodes
             ' usp_GetBudgetCodes is then called with @idBudget alone; adGen.SelectCommand is still
             ' cmdSP.
             cmdSP.Parameters.Remove(idDrawingBudgetParam)
+            cmdSP.Parameters.Remove(AmountForeCastParam)
 
             cmdSP.CommandText = "usp_GetBudgetCodes"
             adGen.Fill(dsGen, "addedcodes")
@@ -536,8 +539,8 @@ Public Class frmBudgetCodes
     End Sub
 
     Private Sub grdCodes_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles grdCodes.KeyUp
-        ' Only active budgets block the Delete key here.
-        If mBudget.IsActive Then Exit Sub
+        ' Active or closed budgets, and users without edit rights, block the Delete key here.
+        If mBudget.IsActive Or mBudget.IsClosed Or Not (LoggedUser.IsAdmin Or LoggedUser.EditData) Then Exit Sub
         If e.KeyCode = Keys.Delete Then Delete()
     End Sub
 
@@ -587,6 +590,7 @@ Public Class frmBudgetCodes
     Private Sub ResetForeCasts()
         Dim rowView As DataRow = Nothing
 
+        Exc = ""
         Try
             For Each rowView In tblCodes.Rows
                 ' This changes memory only; the database is updated on Save.
