@@ -227,7 +227,7 @@ Public Class frmBudgetDraftReport
                     s = dt.Select("BudgetCode='" & BudgItem("BudgetCode") & "'")
                     If s.Length = 1 Then
                         BudgItem("ForecastCurr") = s(0)("ForeCast")
-                        IncomesTotal += s(0)("ForeCast")
+                        If Not CBool(BudgItem("isCumulator")) Then IncomesTotal += s(0)("ForeCast")
                     Else
                         BudgItem("ForecastCurr") = 0
                     End If
