@@ -291,16 +291,15 @@ Public Class frmBudgetImage
                 Next
                 newIncomes.Rows.Add(newRow)
             Next
-            ' Unlike ApplyCriteria, every cumulator is taken whatever its CumulateTo, and children
-            ' are matched on CumulateTo alone. A cumulator that cumulates to another one is
-            ' therefore listed twice: once here and once under its parent.
+            ' Unlike ApplyCriteria, every cumulator is taken whatever its CumulateTo, followed by
+            ' the plain chapters that cumulate to it. A cumulator is therefore listed only once.
             For Each row In tblIncomes.Select("isCumulator=1")
                 newRow = newIncomes.NewRow
                 For Each col In row.Table.Columns
                     newRow(col.ColumnName) = row(col.ColumnName)
                 Next
                 newIncomes.Rows.Add(newRow)
-                For Each drawing As DataRow In tblIncomes.Select("CumulateTo=" & row("idDrawingBudget"))
+                For Each drawing As DataRow In tblIncomes.Select("isCumulator=0 AND CumulateTo=" & row("idDrawingBudget"))
                     newRow = newIncomes.NewRow
                     For Each col In drawing.Table.Columns
                         newRow(col.ColumnName) = drawing(col.ColumnName)
@@ -321,7 +320,7 @@ Public Class frmBudgetImage
                     newRow(col.ColumnName) = row(col.ColumnName)
                 Next
                 newOutcomes.Rows.Add(newRow)
-                For Each drawing As DataRow In tblOutcomes.Select("CumulateTo=" & row("idDrawingBudget"))
+                For Each drawing As DataRow In tblOutcomes.Select("isCumulator=0 AND CumulateTo=" & row("idDrawingBudget"))
                     newRow = newOutcomes.NewRow
                     For Each col In drawing.Table.Columns
                         newRow(col.ColumnName) = drawing(col.ColumnName)
