@@ -247,10 +247,10 @@ Public Class frmCancellation
                 mSelectedRow.Cells("isCancelled").Value = True
 
                 ' Each dependent form is refreshed only if it is currently open.
-                If Not fOutcome Is Nothing Then
+                If CBool(mSelectedRow.Cells("isOutcome").Value) AndAlso Not fOutcome Is Nothing Then
                     fOutcome.SetOutcomeCancelled()
                 End If
-                If Not fOutcomeAPD Is Nothing Then
+                If CBool(mSelectedRow.Cells("isOutcome").Value) AndAlso Not fOutcomeAPD Is Nothing Then
                     fOutcomeAPD.SetOutcomeCancelled()
                 End If
 
