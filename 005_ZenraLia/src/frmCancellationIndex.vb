@@ -14,6 +14,8 @@ Public Class frmCancellationIndex
     Dim isPopulating As Boolean
     'Column Order
     Dim DVColumns As DataView
+    'Cancellation type of the columns now shown in the grid
+    Dim ShownCancelType As CancelTypes
 
 
     Public Enum CancelTypes As Integer
@@ -94,7 +96,7 @@ Public Class frmCancellationIndex
         ' number column depends on the type: idInvoice for payment and collection orders,
         ' ReceiptNum for receipts.
         If Trim(txtIDFrom.Text).Length > 0 Then
-            If IsNumeric(Trim(txtIDFrom.Text)) Then
+            If Long.TryParse(Trim(txtIDFrom.Text), Nothing) Then
                 If CancelType = CancelTypes.Outcomes Or CancelType = CancelTypes.Incomes Then
                     If StrCriteria.Length = 0 Then
                         StrCriteria.Append("idInvoice >= " & Trim(txtIDFrom.Text))
@@ -114,7 +116,7 @@ Public Class frmCancellationIndex
         End If
 
         If Trim(txtIDTo.Text).Length > 0 Then
-            If IsNumeric(Trim(txtIDTo.Text)) Then
+            If Long.TryParse(Trim(txtIDTo.Text), Nothing) Then
                 If CancelType = CancelTypes.Outcomes Or CancelType = CancelTypes.Incomes Then
                     If StrCriteria.Length = 0 Then
                         StrCriteria.Append("idInvoice <= " & Trim(txtIDTo.Text))
@@ -223,12 +225,12 @@ Public Class frmCancellationIndex
     End Sub
 
     ''' <summary>
-    ''' Uses the same key as LoadColumnOrder, taken from the type selected now.
+    ''' Uses the same key as LoadColumnOrder, taken from the type of the grid now shown.
     ''' </summary>
     Private Sub SaveColumnOrder()
         Dim CancelType As CancelTypes
         Dim GridColumnOrder As clsGridColumnOrder = Nothing
-        CancelType = DirectCast(DirectCast(cboCancelType.SelectedItem, cComboItem).ID, CancelTypes)
+        CancelType = ShownCancelType
         If CancelType = CancelTypes.Outcomes Then
             GridColumnOrder = New clsGridColumnOrder(grdCancellations.Columns, clsGridColumnOrder.OrderPurposes.CancelledOutcomes, -1)
         ElseIf CancelType = CancelTypes.Incomes Then
@@ -290,6 +292,7 @@ Public Class frmCancellationIndex
         Dim dvRow As DataRowView
         Dim I As Integer
         CancelType = DirectCast(DirectCast(cboCancelType.SelectedItem, cComboItem).ID, CancelTypes)
+        ShownCancelType = CancelType
 
         ' These column names come from the aliases in SQL; a missing name throws.
         grdCancellations.Columns("CancelType").Visible = False
