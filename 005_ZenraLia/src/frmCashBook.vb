@@ -122,6 +122,8 @@ Public Class frmCashBook
         End If
         Try
             LoadReports()
+            ' LoadReports reports its own errors.
+            Exc = ""
         Catch exp As Exception
             Exc = exp.Message
         End Try
