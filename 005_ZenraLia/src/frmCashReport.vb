@@ -252,7 +252,7 @@ Public Class frmCashReport
                                     MyStr &= " έως "
                                     myDate = CType(rowsPrices(0)("DateEnd"), Date)
                                     MyStr &= myDate.ToString(FormatDateSimple) & ")"
-                                Else
+                                ElseIf MyStr.Length > 0 Then
                                     MyStr &= ")"
                                 End If
                             End If
@@ -477,9 +477,13 @@ Public Class frmCashReport
                 Next i
             End If
             ' The summary is total due minus total paid. Example: due 150 and paid 90 show 60;
-            ' with no incomes at all, it shows the full amount due.
-            If tblIncomes.Compute("SUM(Amount)", "") IsNot DBNull.Value And tblMembers.Compute("SUM(AmountDue)", "") IsNot DBNull.Value Then
-                mAmount = tblMembers.Compute("SUM(AmountDue)", "") - tblIncomes.Compute("SUM(Amount)", "")
+            ' with no incomes at all, it shows the full amount due. Only members still listed count.
+            Dim mPaid As Decimal = 0
+            For Each rowC In tblMembers.Rows
+                mPaid += NullDecimal(tblIncomes.Compute("SUM(Amount)", "idMember=" & rowC("idMember")))
+            Next rowC
+            If tblMembers.Compute("SUM(AmountDue)", "") IsNot DBNull.Value Then
+                mAmount = tblMembers.Compute("SUM(AmountDue)", "") - mPaid
             ElseIf Not tblMembers.Compute("SUM(AmountDue)", "") Is DBNull.Value Then
                 mAmount = tblMembers.Compute("SUM(AmountDue)", "")
             Else
