@@ -170,7 +170,7 @@ Public Class frmCharge
             Exit Sub
         End If
         ' The euro sign is removed so the text can convert to Decimal.
-        Amount = Trim(txtAmount.Text.Replace("€", ""))
+        Decimal.TryParse(Trim(txtAmount.Text.Replace("€", "")), Amount)
         If Amount <= 0 Then
             MsgBox("Το ποσό πρέπει να είναι μεγαλύτερο του μηδενός.", MsgBoxStyle.Exclamation, MSGActCancel)
             Exit Sub
@@ -283,10 +283,10 @@ Public Class frmCharge
 
     '******************************************
     Private Sub DateCharge_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles DateCharge.ValueChanged
-        ' In the budget year the latest date is 31 December of that year. In any other year it is
-        ' today. Setting Value here raises ValueChanged again, but the clamped value passes the
-        ' checks, so it stops.
-        If Date.Now.Year = Organization.Budget.BudgetYear Then
+        ' When the budget year is not the current year, the latest date is 31 December of the budget
+        ' year. In the current year it is today. Setting Value here raises ValueChanged again, but
+        ' the clamped value passes the checks, so it stops.
+        If Date.Now.Year <> Organization.Budget.BudgetYear Then
             ' CDate parses with the current culture, so these strings assume a day-first date
             ' order.
             If DateCharge.Value > CDate("31/12/" & Organization.Budget.BudgetYear) Then
