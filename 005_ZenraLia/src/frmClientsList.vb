@@ -123,6 +123,7 @@ Public Class frmClientsList
             fNewDatabase = New frmNewDatabase()
             fNewDatabase.StartPosition = FormStartPosition.CenterScreen
             fNewDatabase.ShowDialog()
+            Exc = ""
         Catch ex As Exception
             Exc = ex.Message
         End Try
@@ -145,7 +146,7 @@ Public Class frmClientsList
             If (IO.File.Exists(ClientsPath & CStr(SelClient.Tag) & ".vdb4") = True) Then
                 ' Select(...)(0) throws when no row matches the AFM, and the catch turns that into
                 ' a logged error.
-                rowDel = ClientsList.Tables("tblClients").Select("AFM='" & CStr(SelClient.Tag) & "'")(0)
+                rowDel = ClientsList.Tables("tblClients").Select("AFM='" & CStr(SelClient.Tag).Replace("'", "''") & "'")(0)
                 ClientsList.Tables("tblClients").Rows.Remove(rowDel)
                 ' The list is saved before the file is deleted. If the delete then fails, the
                 ' entry is already gone from dsClients.xsd while the .vdb4 file remains.
@@ -198,20 +199,22 @@ Public Class frmClientsList
                 Conn.Close()
                 ' The list row gets the values as passed in, untrimmed and without doubled quotes.
                 ' The data file gets the trimmed, escaped copies.
-                rowVDB = ClientsList.Tables("tblClients").Select("AFM='" & ClientRow.Item("AFM") & "'")(0)
+                rowVDB = ClientsList.Tables("tblClients").Select("AFM='" & CStr(ClientRow.Item("AFM")).Replace("'", "''") & "'")(0)
                 rowVDB.Item("Title") = ClientRow.Item("Title")
                 rowVDB.Item("DOY") = ClientRow.Item("DOY")
                 rowVDB.Item("Address") = ClientRow.Item("Address")
                 ClientsList.WriteXml(ClientsPath & "dsClients.xsd", System.Data.XmlWriteMode.WriteSchema)
+                Result = True
             End If
         Catch ex As Exception
             Exc = ex.Message
+            If (Conn IsNot Nothing AndAlso Conn.State <> ConnectionState.Closed) Then Conn.Close()
         End Try
 
         If (Exc.Length > 0) Then
             LogError(New StackTrace, Me.Name, Exc)
             MsgBox(Exc, MsgBoxStyle.Critical, MSGError)
-        Else
+        ElseIf (Result) Then
             LoadClients()
             ' The edit dialog is closed only on success, so it stays open after an error.
             fEditClient.Close()
@@ -224,10 +227,11 @@ Public Class frmClientsList
         If (SelClient Is Nothing) Then Exit Sub
         Dim ClientRow As DataRow = Nothing
         Try
-            ClientRow = ClientsList.Tables("tblClients").Select("AFM='" & CStr(SelClient.Tag) & "'")(0)
+            ClientRow = ClientsList.Tables("tblClients").Select("AFM='" & CStr(SelClient.Tag).Replace("'", "''") & "'")(0)
             fEditClient = New frmEditClient(ClientRow)
             fEditClient.StartPosition = FormStartPosition.CenterScreen
             fEditClient.ShowDialog()
+            Exc = ""
         Catch ex As Exception
             Exc = ex.Message
         End Try
@@ -272,8 +276,8 @@ Public Class frmClientsList
                         ClientRow.Item("DOY") = ClientOrgRow.Item("DOY")
                         ClientRow.Item("Title") = ClientOrgRow.Item("Title")
                         ClientRow.Item("Address") = ClientOrgRow.Item("Address")
-                        ClientsList.Tables("tblClients").Rows.Add(ClientRow)
                         IO.File.Copy(OFL.FileName, ClientsPath & ClientOrgRow.Item("AFM") & ".vdb4", True)
+                        ClientsList.Tables("tblClients").Rows.Add(ClientRow)
                         ' The list is written to dsClients.xsd only after the copy into
                         ' ClientsPath has succeeded.
                         ClientsList.WriteXml(ClientsPath & "dsClients.xsd", System.Data.XmlWriteMode.WriteSchema)
@@ -303,6 +307,7 @@ Public Class frmClientsList
             End If
         Catch ex As Exception
             Exc = ex.Message
+            If (Conn IsNot Nothing AndAlso Conn.State <> ConnectionState.Closed) Then Conn.Close()
         End Try
 
         If (Exc.Length > 0) Then
@@ -383,8 +388,11 @@ Public Class frmClientsList
                                         ' ImportXml runs on a database opened for exclusive
                                         ' read-write.
                                         db = dda.OpenDatabase(TempDBPath, VistaDB.VistaDBDatabaseOpenMode.ExclusiveReadWrite, Nothing)
-                                        db.ImportXml(clsSettings.TempPath & "\" & CStr(Template.Tag) & ".xml", VistaDB.DDA.VistaDBXmlReadMode.AutoDetect, True)
-                                        db.Close()
+                                        Try
+                                            db.ImportXml(clsSettings.TempPath & "\" & CStr(Template.Tag) & ".xml", VistaDB.DDA.VistaDBXmlReadMode.AutoDetect, True)
+                                        Finally
+                                            db.Close()
+                                        End Try
                                         Created = True
                                         Exit For
                                     End If
@@ -406,8 +414,11 @@ Public Class frmClientsList
                             System.IO.File.Copy(clsSettings.TempPath & "\assoc.vdb4", TempDBPath, True)
                             dda = VistaDB.DDA.VistaDBEngine.Connections.OpenDDA()
                             db = dda.OpenDatabase(TempDBPath, VistaDB.VistaDBDatabaseOpenMode.ExclusiveReadWrite, Nothing)
-                            db.ImportXml(clsSettings.TemplatesPath & "\" & Template.Tag.ToString(), VistaDB.DDA.VistaDBXmlReadMode.AutoDetect, True)
-                            db.Close()
+                            Try
+                                db.ImportXml(clsSettings.TemplatesPath & "\" & Template.Tag.ToString(), VistaDB.DDA.VistaDBXmlReadMode.AutoDetect, True)
+                            Finally
+                                db.Close()
+                            End Try
                             Created = True
                             Exit For
                         End If
@@ -477,7 +488,7 @@ Public Class frmClientsList
         Dim TempTable As String = ""
         Exc = ""
         Try
-            rowVDB = ClientsList.Tables("tblClients").Select("AFM='" & CStr(SelClient.Tag) & "'")(0)
+            rowVDB = ClientsList.Tables("tblClients").Select("AFM='" & CStr(SelClient.Tag).Replace("'", "''") & "'")(0)
             If (IO.File.Exists(ClientsPath & rowVDB.Item("AFM") & ".vdb4") = True) Then
                 ' ToFileTime counts 100-nanosecond intervals, so each template gets a numeric name
                 ' different from earlier ones. The .xml and .vdb4 names come from separate calls
@@ -552,13 +563,14 @@ Public Class frmClientsList
             End If
         Catch ex As Exception
             Exc = ex.Message
+            If (Conn IsNot Nothing AndAlso Conn.State <> ConnectionState.Closed) Then Conn.Close()
         End Try
 
 
         If (Exc.Length > 0) Then
             LogError(New StackTrace, Me.Name, Exc)
             MsgBox(Exc, MsgBoxStyle.Critical, MSGError)
-        Else
+        ElseIf (rowTemplate IsNot Nothing) Then
             fTemplate.Close()
             MsgBox("Το αρχείο δεδομένων δημιουργήθηκε με επιτυχία", MsgBoxStyle.Information, "Επιτυχία")
         End If
@@ -671,7 +683,7 @@ Public Class frmClientsList
     Private Sub mnuCreateTemplate_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuCreateTemplate.Click
         ' This depends on the menu item being disabled when SelClient is Nothing, since
         ' SelClient.Tag would throw here.
-        Dim rowVDB As DataRow = ClientsList.Tables("tblClients").Select("AFM='" & CStr(SelClient.Tag) & "'")(0)
+        Dim rowVDB As DataRow = ClientsList.Tables("tblClients").Select("AFM='" & CStr(SelClient.Tag).Replace("'", "''") & "'")(0)
 
         fTemplate = New frmTemplate(rowVDB)
         fTemplate.StartPosition = FormStartPosition.CenterScreen
