@@ -401,6 +401,8 @@ Public Class frmDataMapping
 
         Catch ex As Exception
             Exc = ex.Message
+            LogError(New StackTrace, Me.Name, Exc, "")
+            MsgBox(Exc, MsgBoxStyle.Critical, "ΣΦΑΛΜΑ!")
         Finally
             If Me.ExcelConnection IsNot Nothing Then
                 If Me.ExcelConnection.State = ConnectionState.Open Then Me.ExcelConnection.Close()
@@ -1329,7 +1331,7 @@ Public Class frmDataMapping
                 prmAssetCategory.Value = NullFieldString("AssetCategory", drExcel, 50)
                 ' CDate is applied only to rows whose date passed IsDate during validation.
                 prmDateAcquisition.Value = CDate(drExcel(DirectCast(Fields("DateAcquisition"), cMapItem).ColumnIndex))
-                prmDescr.Value = NullFieldString("Descr", drExcel, 100)
+                prmDescr.Value = NullFieldString("Descr", drExcel, 400)
                 prmComments.Value = NullFieldString("Comments", drExcel, 100)
 
                 cmdSP.ExecuteNonQuery()
