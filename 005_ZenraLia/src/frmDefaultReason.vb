@@ -235,9 +235,15 @@ Public Class frmDefaultReason
                 intresult = CType(cmdTXT.ExecuteScalar, Integer)
                 SelItem = New cComboItem(Trim(cboCategory.Text), intresult)
                 cboCategory.Items.Add(SelItem)
+                Conn.Close()
                 cboCategory.SelectedItem = SelItem
                 mFormState = FormStates.Edit
                 Text = "Αιτιολογία απόδειξης δαπανών (επεξεργασία)"
+            Else
+                Conn.Close()
+                Dim idx As Integer = cboCategory.Items.IndexOf(SelItem)
+                SelItem = New cComboItem(Trim(cboCategory.Text), intresult)
+                cboCategory.Items(idx) = SelItem
             End If
         Catch ex As Exception
             Exc = ex.Message
@@ -262,6 +268,7 @@ Public Class frmDefaultReason
 
     Private Sub cboCategory_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboCategory.SelectedIndexChanged
         'Προβολή της αιτιολογίας της επιλεγμένης κατηγορίας
+        If cboCategory.SelectedItem Is Nothing Then Exit Sub
         Call GetReason()
     End Sub
 
