@@ -2,6 +2,7 @@ Imports myMod
 Imports VistaDB
 Imports VistaDB.Provider
 Imports System.Data
+Imports System.Globalization
 
 Public Class frmDeposit
 
@@ -61,6 +62,7 @@ Public Class frmDeposit
     Private Function FieldsValid() As Boolean
         Dim v As Boolean = True
         Dim vMsg As String = ""
+        Dim amt As Decimal = 0D
 
         ' The deposit date must fall in the current budget year.
         If Organization.Budget.BudgetYear <> DateDeposit.Value.Year Then
@@ -71,10 +73,13 @@ Public Class frmDeposit
         If Trim(txtAmount.Text).Length = 0 Then
             v = False
             vMsg &= "Το ποσό της κατάθεσης είναι κενό." & vbCrLf
-        ElseIf CDec(Trim(txtAmount.Text)) <= 0 Then
+        ElseIf Not Decimal.TryParse(Trim(txtAmount.Text.Replace("€", "")), NumberStyles.Number, CultureInfo.CurrentCulture, amt) Then
+            v = False
+            vMsg &= "Το ποσό της κατάθεσης δεν είναι έγκυρος αριθμός." & vbCrLf
+        ElseIf amt <= 0 Then
             v = False
             vMsg &= "Το ποσό της κατάθεσης είναι ίσο ή μικρότερο του μηδενός." & vbCrLf
-        ElseIf CDec(Trim(txtAmount.Text)) > MaxAmount Then
+        ElseIf amt > MaxAmount Then
             v = False
             vMsg &= "Το ποσό της κατάθεσης είναι υπερβολικά μεγάλο." & vbCrLf
         End If
