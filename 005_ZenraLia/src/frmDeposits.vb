@@ -295,7 +295,7 @@ Public Class frmDeposits
                 If DateFrom.Checked = True Then
                     strFilter = strFilter & " ΕΩΣ " & DateTo.Value.ToString("dd/MM/yyyy")
                 Else
-                    strFilter = strFilter & "<br>ΠΕΡΙΟΔΟΣ ΑΠΟ " & DateFrom.Value.ToString("dd/MM/yyyy") & " ΕΩΣ " & DateTo.Value.ToString("dd/MM/yyyy")
+                    strFilter = strFilter & "<br>ΠΕΡΙΟΔΟΣ ΕΩΣ " & DateTo.Value.ToString("dd/MM/yyyy")
                 End If
             End If
         End If
