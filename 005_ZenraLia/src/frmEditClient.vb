@@ -96,6 +96,8 @@ Public Class frmEditClient
             fClientsList.UpdateClient(mClient)
         Catch ex As Exception
             Exc = ex.Message
+            LogError(New Diagnostics.StackTrace, Me.Name, Exc, "")
+            MsgBox(Exc, vbCritical, MSGError)
         End Try
     End Sub
 
