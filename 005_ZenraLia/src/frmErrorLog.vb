@@ -46,7 +46,7 @@ Public Class frmErrorLog
             ' it back with ReadSchema.
             DSERR.WriteXml(clsSettings.AppDataPath & "\ErrorLog.xsd", XmlWriteMode.WriteSchema)
             Me.Text = "Διαχείριση καταγραφής συμβάντων (Πλήθος: " & DSERR.Tables("tblErrors").Rows.Count & ")"
-            lnkSendErrors.Enabled = DSERR.Tables("tblErrors").Rows.Count > 0
+            lnkSendErrors.Enabled = DSERR.Tables("tblErrors").Select("ErrorSent=false").Length > 0
         Catch ex As Exception
             Exc = ex.Message
         End Try
@@ -90,7 +90,7 @@ Public Class frmErrorLog
             For Each drv In dv
                 ' DateCreated is stored as a Windows file time (Int64) and converted back to local
                 ' time for display.
-                lstX = lstItems.Items.Add(Date.FromFileTime(CLng(drv("DateCreated"))).ToString("dd/MM/yyyy hh:mm"))
+                lstX = lstItems.Items.Add(Date.FromFileTime(CLng(drv("DateCreated"))).ToString("dd/MM/yyyy HH:mm"))
                 lstX.SubItems.Add(drv("Module"))
                 lstX.SubItems.Add(drv("Method"))
                 lstX.SubItems.Add(drv("MSG"))
@@ -158,7 +158,7 @@ Public Class frmErrorLog
         Catch ex As Exception
             Exc = ex.Message
         End Try
-        If Exc.Length = 0 Then
+        If Exc.Length = 0 AndAlso bSent Then
             ' Reloads so the colours, title count and send link reflect the new sent state.
             LoadErrors()
             MsgBox("Τα μή απεσταλμένα συμβάντα στάλθηκαν με επιτυχία.", MsgBoxStyle.Information, "Επιτυχία")
