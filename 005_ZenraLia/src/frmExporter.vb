@@ -445,6 +445,7 @@ Public Class frmExporter
                     myMod.Conn.Open()
 
                     If Me.mReportType <> ReportTypes.Receipt Then
+                        Me.dRow = Nothing
                         myMod.adGen.Fill(DS, "voucher")
                         ' dRow is assigned only when the procedure returns a row. The export below
                         ' runs only while dRow is set.
