@@ -13,6 +13,7 @@ Public Class frmGroupInOut
 
     Private HasFocus As FocusedControls
     Private CopiedItems As ListView.SelectedListViewItemCollection
+    Private CopiedCodes() As ListViewItem
     Private SelNode As cGroupNode
 
     Private Sub frmGroupInOut_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Activated
@@ -293,7 +294,7 @@ Public Class frmGroupInOut
             cmdSP.CommandText = "usp_GroupCodes"
             Conn.Open()
 
-            For Each Item In CopiedItems
+            For Each Item In CopiedCodes
                 p2.Value = Item.IdDrawingBudget
 
                 ' Each code is saved by its own call. If one fails, the loop stops there, and the
@@ -418,7 +419,7 @@ Public Class frmGroupInOut
         If e.Label Is Nothing Then
             Cancel = True
             e.CancelEdit = True
-        ElseIf e.Label.Length = 0 Then
+        ElseIf Trim(e.Label).Length = 0 Then
             Cancel = True
             e.CancelEdit = True
         End If
@@ -436,6 +437,7 @@ Public Class frmGroupInOut
 
     Private Sub trIncomeLabels_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles trIncomeLabels.GotFocus
         HasFocus = FocusedControls.IncomeGroupsTree
+        SelNode = CType(trIncomeLabels.SelectedNode, cGroupNode)
     End Sub
 
     Private Sub trOutcomeLabels_AfterLabelEdit(ByVal sender As Object, ByVal e As System.Windows.Forms.NodeLabelEditEventArgs) Handles trOutcomeLabels.AfterLabelEdit
@@ -443,7 +445,7 @@ Public Class frmGroupInOut
         If e.Label Is Nothing Then
             Cancel = True
             e.CancelEdit = True
-        ElseIf e.Label.Length = 0 Then
+        ElseIf Trim(e.Label).Length = 0 Then
             Cancel = True
             e.CancelEdit = True
         End If
@@ -456,6 +458,7 @@ Public Class frmGroupInOut
 
     Private Sub trOutcomeLabels_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles trOutcomeLabels.GotFocus
         HasFocus = FocusedControls.OutcomeGroupsTree
+        SelNode = CType(trOutcomeLabels.SelectedNode, cGroupNode)
     End Sub
 
     Private Sub MNU_Opening(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MNU.Opening
@@ -481,7 +484,7 @@ Public Class frmGroupInOut
                 ' Paste is offered only if at least one copied code matches this tree's kind
                 ' (income here) and the selected node is a group.
                 If CopiedItems Is Nothing = False And SelNode Is Nothing = False Then
-                    For Each Item In CopiedItems
+                    For Each Item In CopiedCodes
                         If Item.IsOutcome = False Then
                             mnuPaste.Enabled = SelNode.IsGroup
                             Exit For
@@ -497,7 +500,7 @@ Public Class frmGroupInOut
 
             Case FocusedControls.OutcomeGroupsTree
                 If CopiedItems Is Nothing = False And SelNode Is Nothing = False Then
-                    For Each Item In CopiedItems
+                    For Each Item In CopiedCodes
                         If Item.IsOutcome Then
                             mnuPaste.Enabled = SelNode.IsGroup
                             Exit For
@@ -528,6 +531,10 @@ Public Class frmGroupInOut
             Case FocusedControls.OutcomeCodesList
                 CopiedItems = lstOutcomeCodes.SelectedItems
         End Select
+        If CopiedItems IsNot Nothing Then
+            ReDim CopiedCodes(CopiedItems.Count - 1)
+            CopiedItems.CopyTo(CopiedCodes, 0)
+        End If
     End Sub
 
     Private Sub mnuPaste_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuPaste.Click
