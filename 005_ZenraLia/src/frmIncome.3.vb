@@ -191,9 +191,9 @@ Partial Public Class frmIncome
             ' earliest date among vouchers with a higher id. Both are passed to CompareDates as
             ' bounds. For the first or last voucher the aggregate is NULL, so the value can be
             ' DBNull.
-            cmdTXT.CommandText = "SELECT MAX(DateIncome) FROM tblIncomes WHERE idIncome<" & mIdIncome & " ORDER BY idIncome ASC"
+            cmdTXT.CommandText = "SELECT MAX(DateIncome) FROM tblIncomes WHERE idIncome<" & mIdIncome
             PrevDate = cmdTXT.ExecuteScalar
-            cmdTXT.CommandText = "SELECT MIN(DateIncome) FROM tblIncomes WHERE idIncome>" & mIdIncome & " ORDER BY idIncome DESC"
+            cmdTXT.CommandText = "SELECT MIN(DateIncome) FROM tblIncomes WHERE idIncome>" & mIdIncome
             NextDate = cmdTXT.ExecuteScalar
 
             'Budget
@@ -327,7 +327,7 @@ Partial Public Class frmIncome
             Me.Text = "Ένταλμα είσπραξης (επεξεργασία) | No: " & mIdIncome & " | Ημερομηνία: " & CDate(DRI.Item("DateIncome")).ToString(FormatDateSimple)
 
             ' A cancelled voucher cannot be saved.
-            fMain.btnSave.Enabled = Not DRI.Item("isCancelled")
+            fMain.btnSave.Enabled = fMain.btnSave.Enabled AndAlso Not CBool(DRI.Item("isCancelled"))
 
             ' Right-aligns lblPayer with the right edge of lblBill. For example, with lblBill Left
             ' 100 and Width 200, and lblPayer Width 80, lblPayer Left becomes 220.
