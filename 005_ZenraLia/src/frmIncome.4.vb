@@ -352,8 +352,8 @@ Partial Public Class frmIncome
                 strWhere = strWhere & " AND Receipt = '" & Trim(txtReceipt.Text).Replace("'", "''") & "'"
                 strWhere = strWhere & " AND Comments = '" & Trim(txtComments.Text).Replace("'", "''") & "'"
                 ' The expression needs a dot decimal; with a comma culture, 12,50 becomes 12.50.
-                strWhere = strWhere & " AND FPA = " & _FPA.ToString.Replace(".", "").Replace(",", ".")
-                strWhere = strWhere & " AND Amount = " & _Amount.ToString.Replace(".", "").Replace(",", ".")
+                strWhere = strWhere & " AND FPA = " & _FPA.ToString(System.Globalization.CultureInfo.InvariantCulture)
+                strWhere = strWhere & " AND Amount = " & _Amount.ToString(System.Globalization.CultureInfo.InvariantCulture)
                 ' The date is compared as text in FormatDateSimple, so the time of day plays no
                 ' part.
                 strWhere = strWhere & " AND DateIncome = '" & Me.DateIncome.Value.ToString(FormatDateSimple) & "'"
