@@ -174,9 +174,10 @@ Partial Public Class frmIncome
 				rw.ReadOnly = True
 			Next
 			ShowTempSumary()
-			IsPopulating = False
 		Catch ex As Exception
 			Exc = ex.Message
+		Finally
+			IsPopulating = False
 		End Try
 
 		If Exc.Length > 0 Then
@@ -252,9 +253,10 @@ Partial Public Class frmIncome
 			Next
 
 			grdInvoices.ClearSelection()
-			IsPopulating = False
 		Catch ex As Exception
 			Exc = ex.Message
+		Finally
+			IsPopulating = False
 		End Try
 
 		If Exc.Length > 0 Then
