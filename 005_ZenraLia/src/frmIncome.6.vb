@@ -33,10 +33,10 @@ Partial Public Class frmIncome
                         cboIncomeType.Items.Clear()
                         cboIncomeType.Items.Add(New cComboItem("", 0))
 
-                        ' The list is rebuilt from tblIncomeTypes filtered by the code in
-                        ' cboBudgetCodes, and the edited row was changed in place just above, so
+                        ' The list is rebuilt from tblIncomeTypes filtered by the effective budget
+                        ' code, and the edited row was changed in place just above, so
                         ' the new title and flags show without reloading from the database.
-                        For Each dr In tblIncomeTypes.Select("idDrawingBudget=" & CType(cboBudgetCodes.SelectedItem, cComboItem).ID)
+                        For Each dr In tblIncomeTypes.Select("idDrawingBudget=" & EffectiveBudgetCodeID())
                             CurCI = New cComboItem(dr)
                             CurCI.ShowList = dr("ReqMemberID") Or dr("ReqFriendID")
                             CurCI.ShowCustomer = dr("ReqSupplierID")
@@ -456,6 +456,17 @@ Partial Public Class frmIncome
         End If
     End Sub
 
+    ''' <summary>
+    ''' Returns the code income types belong to: the child in cboChild for a cumulating parent,
+    ''' otherwise the code in cboBudgetCodes.
+    ''' </summary>
+    Private Function EffectiveBudgetCodeID() As Integer
+        If CType(cboBudgetCodes.SelectedItem, cComboItem).IsCumulator Then
+            Return CType(cboChild.SelectedItem, cComboItem).ID
+        End If
+        Return CType(cboBudgetCodes.SelectedItem, cComboItem).ID
+    End Function
+
     Public Function IncomeTypeExists(ByVal Title As String) As Boolean
         Dim numRecs As Integer = 0
         Dim rtnValue As Boolean = False
@@ -464,8 +475,8 @@ Partial Public Class frmIncome
 
         Try
             ' Quotes are doubled for the SQL literal, so a title of Dues 'A' is sent as 'Dues
-            ' ''A'''. The count is limited to the code in cboBudgetCodes.
-            cmdTXT.CommandText = "SELECT COUNT(ID) FROM LookupIncomeTypes WHERE idDrawingBudget=" & CType(cboBudgetCodes.SelectedItem, cComboItem).ID & " AND Title = '" & Title.Replace("'", "''") & "'"
+            ' ''A'''. The count is limited to the effective budget code.
+            cmdTXT.CommandText = "SELECT COUNT(ID) FROM LookupIncomeTypes WHERE idDrawingBudget=" & EffectiveBudgetCodeID() & " AND Title = '" & Title.Replace("'", "''") & "'"
 
             Conn.Open()
             numRecs = cmdTXT.ExecuteScalar
