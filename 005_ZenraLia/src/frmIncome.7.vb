@@ -134,6 +134,7 @@ Partial Public Class frmIncome
         Dim CT As VistaDBCommand = Nothing    'Temp clearing
         Dim DA As VistaDBDataAdapter = Nothing
         Dim DS As DataSet = Nothing
+        Dim TR As VistaDBTransaction = Nothing
 
         ' Exc is cleared only after the save check above, so a save error is never lost here.
         Exc = ""
@@ -180,8 +181,11 @@ Partial Public Class frmIncome
             UpdateProgress("Προετοιμασία....")
             Thread.Sleep(500)
             LogUserAction(UserActions.InitiatteIncomesFromTemp, "", False)
+            TR = CN.BeginTransaction()
+            CM.Transaction = TR
+            CT.Transaction = TR
             ' Rows are registered in the order usp_GetIncomesTemp returns them, one ExecuteScalar
-            ' per row, with no transaction around the loop.
+            ' per row, inside one transaction that also covers the clearing below.
             For Each Row In IncomesTemp.Rows
                 If IsAborted Then Exit Sub
 
@@ -215,17 +219,20 @@ Partial Public Class frmIncome
                 UpdateProgress("Καταχωρήθηκαν " & CNT & " από " & IncomesTemp.Rows.Count & " εντάλματα.")
             Next
 
-            LogUserAction(UserActions.CreateIncomesFromTemp, "ΑΠΟ " & ITT & " ΕΩΣ " & IID, False)
             UpdateProgress("Η καταχώρηση ολοκληρώθηκε.")
             Thread.Sleep(500)
 
             UpdateProgress("Εκκαθάριση προχείρου...")
             Thread.Sleep(300)
             ' The whole IncomesTemp table is deleted only after every row has been registered. An
-            ' exception earlier in the loop leaves it untouched in the database, including rows
-            ' already registered.
+            ' exception or abort earlier in the loop rolls back the rows already registered and
+            ' leaves the draft untouched in the database.
             CT.CommandText = "DELETE FROM IncomesTemp"
             CT.ExecuteNonQuery()
+            TR.Commit()
+            TR = Nothing
+            ' Logged on the shared connection, which cannot write while the transaction holds the file.
+            LogUserAction(UserActions.CreateIncomesFromTemp, "ΑΠΟ " & ITT & " ΕΩΣ " & IID, False)
             IncomesTemp.Clear()
             SelRow = Nothing
             UpdateProgress("Ολοκληρώθηκε.")
@@ -235,6 +242,8 @@ Partial Public Class frmIncome
         Finally
             ' The parameters are cleared so the command holds no references to the reused
             ' parameter objects after the run.
+            IsPopulating = False
+            If TR IsNot Nothing Then TR.Rollback()
             CN.Close()
             CM.Parameters.Clear()
         End Try
