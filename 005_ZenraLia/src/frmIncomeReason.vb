@@ -399,7 +399,7 @@ Public Class frmIncomeReason
     ''' <summary>
     ''' Collects every failure reason and shows them in one message. The duplicate check differs by
     ''' mode: the first mode matches on title only through fIncome, a new reason matches on title
-    ''' plus the selected top-level chapter ID, and an edit matches on title plus the stored
+    ''' plus the selected chapter ID, and an edit matches on title plus the selected
     ''' chapter, excluding its own ID.
     ''' </summary>
     Private Function FieldsValid() As Boolean
@@ -415,6 +415,7 @@ Public Class frmIncomeReason
         MyReturn = True
         MsgReason = ""
         Count = 0
+        Exc = ""
 
         '---------------------------------------------------------------------------------------------
         ' Αν δεν έχει επιλεχθεί κεφάλαιο προϋπολογισμού να συγκρατεί το σύστημα
@@ -451,9 +452,9 @@ Public Class frmIncomeReason
                     If Trim(txtTitle.Text).Length > 0 Then
 
                         Try
-                            ' This uses cboBudgetCodes' ID, so under a cumulator it is the
-                            ' cumulator's ID and not the sub-chapter's.
-                            cmdTXT.CommandText = "SELECT COUNT(ID) FROM LookupIncomeTypes WHERE Title=@Title AND idDrawingBudget=" & CType(cboBudgetCodes.SelectedItem, cComboItem).ID
+                            ' Under a cumulator this uses the chosen sub-chapter's ID, not the
+                            ' cumulator's.
+                            cmdTXT.CommandText = "SELECT COUNT(ID) FROM LookupIncomeTypes WHERE Title=@Title AND idDrawingBudget=" & If(CType(cboBudgetCodes.SelectedItem, cComboItem).IsCumulator, CType(cboChild.SelectedItem, cComboItem).ID, CType(cboBudgetCodes.SelectedItem, cComboItem).ID)
                             cmdTXT.Parameters.Add(New VistaDB.Provider.VistaDBParameter("@Title", Trim(txtTitle.Text)))
                             Conn.Open()
 
@@ -483,10 +484,9 @@ Public Class frmIncomeReason
                     If Trim(txtTitle.Text).Length > 0 Then
 
                         Try
-                            ' This compares against the chapter loaded from the database, not the
-                            ' one now selected in the combos.
+                            ' This compares against the chapter now selected in the combos.
                             cmdTXT.CommandText = "SELECT COUNT(ID) FROM LookupIncomeTypes WHERE Title=@Title AND " &
-                                                 "idDrawingBudget=" & IncomeTypeRow("idDrawingBudget") & " AND ID<>" & CInt(mLookupItem.Tag)
+                                                 "idDrawingBudget=" & If(CType(cboBudgetCodes.SelectedItem, cComboItem).IsCumulator, CType(cboChild.SelectedItem, cComboItem).ID, CType(cboBudgetCodes.SelectedItem, cComboItem).ID) & " AND ID<>" & CInt(mLookupItem.Tag)
                             cmdTXT.Parameters.Add(New VistaDB.Provider.VistaDBParameter("@Title", Trim(txtTitle.Text)))
                             Conn.Open()
 
