@@ -127,9 +127,9 @@ Public Class frmLabels
         Label = ""
         ' The name is in bold, then the address follows with each comma turned into a line break.
         ' "Main St 5, Athens" becomes "Main St 5<br> Athens", keeping the space. A DBNull Address
-        ' makes CStr throw and stops the whole report.
+        ' gives an empty address.
         Label = "<b>" & rowM("LastName") & " " & rowM("FirstName") & "</b><br>"
-        Label += CStr(rowM("Address")).Replace(",", "<br>")
+        Label += rowM("Address").ToString.Replace(",", "<br>")
         rowL("label") = Label
         tblLabels.Rows.Add(rowL)
       Next
@@ -152,6 +152,7 @@ Public Class frmLabels
     Catch ex As Exception
       Exc = ex.Message
     Finally
+      Conn.Close()
     End Try
     If Exc.Length > 0 Then
       LogError(New StackTrace, Me.Name, Exc, "")
