@@ -66,6 +66,10 @@ Public Class frmLaborOutcomes
             Conn.Close()
             cmdSP.Parameters.Clear()
         End Try
+        If Exc.Length > 0 Then
+            LogError(New StackTrace, Me.Name, Exc, "")
+            MsgBox(Exc, vbCritical, MSGError)
+        End If
     End Sub
 
     Private Sub ResetFilter()
@@ -183,7 +187,12 @@ Public Class frmLaborOutcomes
             ReportRendered = True
         Catch ex As Exception
             Exc = ex.Message
+            ReportRendered = False
         End Try
+        If Exc.Length > 0 Then
+            LogError(New StackTrace, Me.Name, Exc, "")
+            MsgBox(Exc, vbCritical, MSGError)
+        End If
     End Sub
 
     Public Sub Print()
