@@ -82,6 +82,7 @@ Public Class frmLogReport
 
     Private Sub LoadData()
         Dim TMPRow As DataRow = Nothing
+        Exc = ""
 
         Try
             ReportRendered = False
