@@ -212,10 +212,12 @@ Public Class frmLogin
 
         ' The selection is copied into Budget before the query, so the closing handler sees it
         ' even if loading fails.
+        If cboBudgetYear.SelectedItem Is Nothing Then Exit Sub
         Organization.Budget.BudgetYear = CType(cboBudgetYear.SelectedItem, cComboItem).Tag
         Organization.Budget.IdBudget = CType(cboBudgetYear.SelectedItem, cComboItem).ID
         Organization.Budget.IsActive = CType(cboBudgetYear.SelectedItem, cComboItem).IsActive
         Organization.Budget.IsClosed = CType(cboBudgetYear.SelectedItem, cComboItem).IsClosed
+        Exc = ""
         Try
             FirstBudgetSelected = (cboBudgetYear.SelectedIndex = 0)
             ClearDataset()
@@ -250,6 +252,7 @@ Public Class frmLogin
             LogError(New System.Diagnostics.StackTrace, Me.Name, Exc, "")
             MsgBox(Exc, MsgBoxStyle.Critical, MSGError)
             Me.Close()
+            Exit Sub
         End If
         ' Active and not closed shows as active, and closed and not active shows as closed. Any
         ' other combination is shown as not activated.
