@@ -480,8 +480,8 @@ Partial Public Class frmMain
             If res = MsgBoxResult.No Then Exit Sub
 
             ' The culture is switched before the amounts are converted with CDec, which uses the
-            ' current culture. GreekCulture switches it back only on the success path at the end
-            ' of the Try.
+            ' current culture. GreekCulture switches it back at the end of the Try, or in Catch
+            ' when an error occurs.
             USCulture()
 
             ' cmdSP is a shared command. The four parameters added here are removed in Finally, so
@@ -555,6 +555,7 @@ Partial Public Class frmMain
 
         Catch ex As Exception
 
+            GreekCulture()
             Exc = ex.Message
 
         Finally
