@@ -102,6 +102,7 @@ Partial Public Class frmMember
             Dim INT001item, INT002item, INT003item As cComboItem
             IsPolulating = True
             IncomesChanged = False
+            lstDocuments.Items.Clear()
             ' Fill appends rows to tables that already exist, so the dataset is cleared first;
             ' without it Rows(0) of "member" could belong to a record loaded earlier.
             myMod.ClearDataset()
@@ -218,9 +219,9 @@ Partial Public Class frmMember
             BOL010.Checked = CBool(SelMember("BOL010"))
 
             ' The photo window is shared, so when it is open it is switched to this record.
-            If myMod.fMemberPhoto IsNot Nothing Then
-                myMod.fMemberPhoto.MemberID = mIdMember
-                myMod.fMemberPhoto.LoadPhoto()
+            If myMod.fFriendPhoto IsNot Nothing Then
+                myMod.fFriendPhoto.MemberID = mIdMember
+                myMod.fFriendPhoto.LoadPhoto()
             End If
 
             For Each MemRow In MemberDocuments.Rows 'Φόρτωμα εγγράφων μέλους
@@ -230,17 +231,17 @@ Partial Public Class frmMember
                     If System.IO.File.Exists(myMod.ClientDocumentsPath & "\" & MemRow("FileName")) Then
                         DocumentInfo = New FileInfo(myMod.ClientDocumentsPath & "\" & MemRow("FileName"))
                         If myMod.DocumentAllowed(DocumentInfo.Extension) Then
+                            ICOFile = DocumentInfo.FullName
                             If ICOFile.Length > 0 Then
-                                ICO = System.Drawing.Icon.ExtractAssociatedIcon(ICOFile)
-                                ' Images are keyed by ICOFile, so each icon is added to DocImages
-                                ' only once however many documents use it.
+                                ' Images are keyed by ICOFile, so each file's icon is added to
+                                ' DocImages only once however often it is loaded.
                                 If DocImages.Images.ContainsKey(ICOFile) = False Then
+                                    ICO = System.Drawing.Icon.ExtractAssociatedIcon(ICOFile)
                                     DocImages.Images.Add(ICOFile, ICO)
                                 End If
                                 ThisItem = New ListViewItem(CStr(MemRow("Title")))
-                                ' "hh" is the 12-hour clock with no AM/PM marker, so 14:30 shows
-                                ' as 02:30.
-                                ThisItem.SubItems.Add(DocumentInfo.LastWriteTime.ToString("dd/MM/yyyy hh:mm"))
+                                ' "HH" is the 24-hour clock, so 14:30 shows as 14:30.
+                                ThisItem.SubItems.Add(DocumentInfo.LastWriteTime.ToString("dd/MM/yyyy HH:mm"))
                                 ' The full path goes on subitem 1 and the idDocument on the item
                                 ' itself.
                                 ThisItem.SubItems.Item(1).Tag = myMod.ClientDocumentsPath & "\" & MemRow("FileName")
@@ -258,6 +259,7 @@ Partial Public Class frmMember
         Catch ex As Exception
             myMod.Exc = ex.Message
         Finally
+            IsPolulating = False
             myMod.Conn.Close()
             myMod.cmdSP.Parameters.Clear()
         End Try
