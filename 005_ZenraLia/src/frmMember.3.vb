@@ -115,13 +115,16 @@ Partial Public Class frmMember
                     If DocumentAllowed(ff.Extension) Then
                         ExtProg = GetAssociatedProgram(ff.Extension)
                         If ExtProg.Length > 0 Then
-                            Icn = Icon.ExtractAssociatedIcon(ExtProg)
                             ' Icons are keyed by program path, so extensions that share a program
                             ' share one image. The image list was cleared above, so it is rebuilt
                             ' on every reload.
-                            If Not DocImages.Images.ContainsKey(ExtProg) Then DocImages.Images.Add(ExtProg, Icn)
+                            If Not DocImages.Images.ContainsKey(ExtProg) Then
+                                Icn = Icon.ExtractAssociatedIcon(ExtProg)
+                                DocImages.Images.Add(ExtProg, Icn)
+                                Icn.Dispose()
+                            End If
                             lstItem = New System.Windows.Forms.ListViewItem(CStr(dtRow("Title")))
-                            lstItem.SubItems.Add(ff.LastWriteTime.ToString("dd/MM/yyyy hh:mm"))
+                            lstItem.SubItems.Add(ff.LastWriteTime.ToString("dd/MM/yyyy HH:mm"))
                             ' OpenDocument and DeleteDocument read the full path from here and the
                             ' id from the item Tag.
                             lstItem.SubItems(1).Tag = ClientDocumentsPath & "\" & dtRow("FileName")
@@ -194,8 +197,8 @@ Partial Public Class frmMember
             Conn.Open()
             DocumentID = CStr(cmdSP.ExecuteScalar)
             ' The copy is named with the value the procedure returns and runs after that call.
-            ' File.Copy does not overwrite an existing file.
-            If SelectedFile.Length > 0 Then File.Copy(SelectedFile, ClientDocumentsPath + "\" + DocumentID)
+            ' File.Copy overwrites an existing file.
+            If SelectedFile.Length > 0 Then File.Copy(SelectedFile, ClientDocumentsPath + "\" + DocumentID, True)
             lstDocuments.Items.Clear()
             If mIndexPurpose = frmMember.IndexPurposes.Members Then
                 cmdTXT.CommandText = "SELECT idDocument,Title,FileName FROM MembersDocuments WHERE forMember=1 AND idMember=" & CStr(mIdMember)
@@ -211,10 +214,13 @@ Partial Public Class frmMember
                     If DocumentAllowed(ff.Extension) Then
                         ExtProg = GetAssociatedProgram(ff.Extension)
                         If ExtProg.Length > 0 Then
-                            Icn = Icon.ExtractAssociatedIcon(ExtProg)
-                            If Not DocImages.Images.ContainsKey(ExtProg) Then DocImages.Images.Add(ExtProg, Icn)
+                            If Not DocImages.Images.ContainsKey(ExtProg) Then
+                                Icn = Icon.ExtractAssociatedIcon(ExtProg)
+                                DocImages.Images.Add(ExtProg, Icn)
+                                Icn.Dispose()
+                            End If
                             lstItem = New System.Windows.Forms.ListViewItem(CStr(dtRow("Title")))
-                            lstItem.SubItems.Add(ff.LastWriteTime.ToString("dd/MM/yyyy hh:mm"))
+                            lstItem.SubItems.Add(ff.LastWriteTime.ToString("dd/MM/yyyy HH:mm"))
                             lstItem.SubItems(1).Tag = ClientDocumentsPath & "\" & dtRow("FileName")
                             lstItem.Tag = dtRow("idDocument")
                             lstDocuments.Items.Add(lstItem)
