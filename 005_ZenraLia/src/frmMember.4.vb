@@ -19,7 +19,7 @@ Partial Public Class frmMember
         mIndexPurpose = IndexPurposes.Members
         Try
             ' Stays True until every control and every document row has been filled; it is reset
-            ' only at the end of the Try block.
+            ' at the end of the Try block and again in Finally, so a failed load also clears it.
             IsPolulating = True
             IncomesChanged = False
             DocImages.Images.Clear()
@@ -154,14 +154,14 @@ Partial Public Class frmMember
                     If DocumentAllowed(fileDoc.Extension) Then
                         Program = GetAssociatedProgram(fileDoc.Extension)
                         If Program.Length > 0 Then
-                            DocImage = System.Drawing.Icon.ExtractAssociatedIcon(Program)
                             ' Icons are keyed by program path, so all documents opened by the same
                             ' program share one image.
                             If Not DocImages.Images.ContainsKey(Program) Then
+                                DocImage = System.Drawing.Icon.ExtractAssociatedIcon(Program)
                                 DocImages.Images.Add(Program, DocImage)
                             End If
                             dItem = New ListViewItem(CStr(rowDoc("Title")))
-                            dItem.SubItems.Add(fileDoc.LastWriteTime.ToString("dd/MM/yyyy hh:mm"))
+                            dItem.SubItems.Add(fileDoc.LastWriteTime.ToString("dd/MM/yyyy HH:mm"))
                             ' The full file path goes on the date sub-item, and the document id
                             ' goes on the item itself.
                             dItem.SubItems(1).Tag = ClientDocumentsPath & "\" & rowDoc("FileName")
@@ -178,6 +178,7 @@ Partial Public Class frmMember
         Finally
             Conn.Close()
             cmdSP.Parameters.Clear()
+            IsPolulating = False
         End Try
         If Exc.Length > 0 Then
             LogError(New System.Diagnostics.StackTrace, Me.Name, Exc, "")
@@ -208,6 +209,9 @@ Partial Public Class frmMember
             End If
         Catch
             Return ""
+        Finally
+            If SourceKey IsNot Nothing AndAlso SourceKey IsNot Registry.ClassesRoot Then SourceKey.Close()
+            If CommandKey IsNot Nothing AndAlso CommandKey IsNot Registry.ClassesRoot Then CommandKey.Close()
         End Try
     End Function
 
