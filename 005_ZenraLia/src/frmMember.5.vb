@@ -261,8 +261,8 @@ Partial Public Class frmMember
                         cmdTXT.Parameters.AddWithValue("@idMember", total)
                         ' Every inserted row carries the id of the current budget.
                         cmdTXT.Parameters.AddWithValue("@idBudget", Organization.Budget.IdBudget)
-                        ' When both start dates are Nothing, an empty string is sent, not DBNull.
-                        cmdTXT.Parameters.AddWithValue("@DateStart", If(DateStart, CObj("")))
+                        ' When both start dates are Nothing, DBNull is sent so the row gets NULL.
+                        cmdTXT.Parameters.AddWithValue("@DateStart", If(DateStart, CObj(DBNull.Value)))
                         cmdTXT.Parameters.AddWithValue("@DateEnd", DateEnd)
                         cmdTXT.ExecuteNonQuery()
                         cmdTXT.Parameters.Clear()
