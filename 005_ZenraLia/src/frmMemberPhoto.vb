@@ -140,6 +140,7 @@ Public Class frmMemberPhoto
 
             g.DrawImage(NImage, 0, 0, NewWidth, NewHeight)
             memPhoto.Image = bmLarge
+            g.Dispose()
             g = Nothing
             ' The image is read from a copy in memory (GDI+ on Mono cannot open the backslash path), so the file stays unlocked. Only the copied bitmap stays in
             ' the picture box, so the file can later be deleted or replaced.
@@ -147,6 +148,9 @@ Public Class frmMemberPhoto
 
         Catch ex As Exception
 
+        Finally
+            If g IsNot Nothing Then g.Dispose()
+            If NImage IsNot Nothing Then NImage.Dispose()
         End Try
 
     End Sub
@@ -192,21 +196,21 @@ Public Class frmMemberPhoto
 
         Try
             If OpenFile.ShowDialog() = Windows.Forms.DialogResult.OK Then
-                ' The chosen path is only previewed and exposed through getLoadedFile; this form
-                ' does not copy the file anywhere.
-                LoadedFile = OpenFile.FileName
                 ' Disposing here releases the file lock before ResizedImage opens the same file
                 ' again.
-                Using NewFile As Image = Image.FromFile(LoadedFile)
+                Using NewFile As Image = Image.FromFile(OpenFile.FileName)
                     If NewFile.Width > 200 Or NewFile.Height > 200 Then
                         MsgInfo = "Οι διαστάσεις της φωτογραφίας που επιλέξατε είναι " & NewFile.Width & " X " & NewFile.Height & " και υπερβαίνουν τις προτεινόμενες διαστάσεις του πλαισίου (200 X 200 pixel)."
                     End If
                 End Using
+                ' The chosen path is only previewed and exposed through getLoadedFile; this form
+                ' does not copy the file anywhere.
+                LoadedFile = OpenFile.FileName
                 ResizedImage(LoadedFile)
             End If
 
         Catch ex As Exception
-
+            MsgBox(ex.Message, MsgBoxStyle.Critical, OpenFile.Title)
         End Try
 
         ' Shown after the preview, so the oversized photo is already on screen when the warning
@@ -229,6 +233,7 @@ Public Class frmMemberPhoto
                         ' Reloading shows the placeholder and disables the remove link.
                         LoadPhoto()
                     Catch ex As Exception
+                        MsgBox(ex.Message, MsgBoxStyle.Critical)
 
                     End Try
                 End If
@@ -244,6 +249,7 @@ Public Class frmMemberPhoto
                         End If
                         LoadPhoto()
                     Catch ex As Exception
+                        MsgBox(ex.Message, MsgBoxStyle.Critical)
 
                     End Try
                 End If
