@@ -182,6 +182,8 @@ Public Class frmMemberSettings
             IsPopulating = False
         Catch ex As Exception
             Exc = ex.Message
+        Finally
+            IsPopulating = False
         End Try
         ' Errors are logged and shown, and the list may be left partly filled.
         If Exc.Length > 0 Then
