@@ -133,6 +133,7 @@ Public Class frmModifyBudget
         Dim BudgetModification As cBudgetModifItem = Nothing
         Dim DecisionId As Integer = 0
         Dim DefinedBudget As cBudget = Nothing
+        Dim PreviousUsedFunds As Decimal = mBudget.UsedFunds
 
         Exc = ""
         Try
@@ -228,6 +229,7 @@ Public Class frmModifyBudget
         End Try
         GreekCulture()
         If Exc.Length > 0 Then
+            mBudget.UsedFunds = PreviousUsedFunds
             LogError(New StackTrace, Me.Name, Exc)
             MsgBox(Exc, MsgBoxStyle.Critical, MSGError)
         Else
@@ -450,6 +452,9 @@ Public Class frmModifyBudget
             If Trim(txtAmount.Text).Length = 0 Then
                 IsValid = False
                 ValidationMsg &= "Δεν έχετε ορίσει ποσό πρόβλεψης." & vbCrLf
+            ElseIf Not IsNumeric(Trim(txtAmount.Text)) Then
+                IsValid = False
+                ValidationMsg &= "Το ποσό της πρόβλεψης δεν είναι έγκυρος αριθμός." & vbCrLf
             ElseIf CDec(Trim(txtAmount.Text)) < 0 Then
                 IsValid = False
                 ValidationMsg &= "Το ποσό της πρόβλεψης είναι μικρότερο από μηδέν." & vbCrLf
@@ -464,7 +469,7 @@ Public Class frmModifyBudget
                 If Trim(txtAmount.Text).Length = 0 Then
                     IsValid = False
                     ValidationMsg &= "Δεν έχετε ορίσει το ποσό της πρόβλεψης." & vbCrLf
-                Else
+                ElseIf IsNumeric(Trim(txtAmount.Text)) Then
                     ' The used amount cannot exceed the available cash balance.
                     If CDec(Trim(txtAmount.Text)) > mBudget.Funds Then
                         IsValid = False
@@ -493,7 +498,7 @@ Public Class frmModifyBudget
                     If mSelBudgetCode Is Nothing Then
                         IsValid = False
                         ValidationMsg &= "Δεν έχετε επιλέξει κωδικό." & vbCrLf
-                    Else
+                    ElseIf IsNumeric(Trim(txtAmount.Text)) Then
                         ' Compares with the pending value in tblCodes, which already holds any
                         ' earlier change to this code.
                         Row = tblCodes.Select("idDrawingBudget=" & mSelBudgetCode.IdDrawingBudget)(0)
