@@ -101,7 +101,7 @@ Public Class frmMovements
             tblRep.Columns.Add("AmountsIN", Type.GetType("System.Decimal"))
             tblRep.Columns.Add("AmountsOUT", Type.GetType("System.Decimal"))
 
-            For i = 1 To tblMoves.Compute("MAX(AmountMonth)", "")
+            For i = 1 To NullDecimal(tblMoves.Compute("MAX(AmountMonth)", ""))
                 rowsOUT = tblMoves.Select("isOutcome=0 AND AmountMonth=" & i)
                 rowsIN = tblMoves.Select("isOutcome=1 AND AmountMonth=" & i)
                 aimRows = tblRep.Select("AmountMonth=" & i)
