@@ -118,6 +118,7 @@ Public Class frmMovementsAnalisys
                 DateFromInc.Value = CDate("1/1/" & Organization.Budget.BudgetYear)
                 DateToInc.Value = Date.Now.ToString(FormatDateSimple)
             Else
+                If Organization.Budget.BudgetYear > Date.Now.Year Then DateToInc.Value = CDate("31/12/" & Organization.Budget.BudgetYear)
                 DateFromInc.Value = CDate("1/1/" & Organization.Budget.BudgetYear)
                 DateToInc.Value = CDate("31/12/" & Organization.Budget.BudgetYear)
             End If
@@ -126,6 +127,7 @@ Public Class frmMovementsAnalisys
                 DateFromOut.Value = CDate("1/1/" & Organization.Budget.BudgetYear)
                 DatToOut.Value = Date.Now.ToString(FormatDateSimple)
             Else
+                If Organization.Budget.BudgetYear > Date.Now.Year Then DatToOut.Value = CDate("31/12/" & Organization.Budget.BudgetYear)
                 DateFromOut.Value = CDate("1/1/" & Organization.Budget.BudgetYear)
                 DatToOut.Value = CDate("31/12/" & Organization.Budget.BudgetYear)
             End If
@@ -399,8 +401,8 @@ Public Class frmMovementsAnalisys
             adGen.Fill(dse, "result")
 
             ' A result with no row throws here and is reported like any other error.
-            NewIdGroup = dse.Tables("result")(0).Item("IdGroup")
-            NewIdOrder = dse.Tables("result")(0).Item("IdOrder")
+            NewIdGroup = dse.Tables("result").Rows(0).Item("IdGroup")
+            NewIdOrder = dse.Tables("result").Rows(0).Item("IdOrder")
             ' Only a new group is added to tblGroups. A rename changes the node text alone, and
             ' tblGroups keeps the old Title until LoadData runs.
             If TempNode IsNot Nothing Then
@@ -906,8 +908,8 @@ Public Class frmMovementsAnalisys
 
     Private Sub mnuNew_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuNew.Click
         'Set selection to nothing
-        SelIncomeNode = Nothing
-        SelOutcomeNode = Nothing
+        If trIncomeGroups.Focused Then SelIncomeNode = Nothing
+        If trOutcomeGroups.Focused Then SelOutcomeNode = Nothing
 
         ' Starts an unsaved group with an empty label and opens it for editing. AfterLabelEdit
         ' either saves it or removes it.
@@ -1080,6 +1082,7 @@ Public Class frmMovementsAnalisys
     End Sub
 
     Private Sub mnuEdit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuEdit.Click
+        TempNode = Nothing
         If trIncomeGroups.Focused Then
             trIncomeGroups.LabelEdit = True
             SelIncomeNode.BeginEdit()
