@@ -161,6 +161,10 @@ Public Class frmMovesByReason
         Catch ex As Exception
             Exc = ex.Message
         End Try
+        If Exc.Length > 0 Then
+            LogError(New System.Diagnostics.StackTrace, Me.Name, Exc)
+            MsgBox(Exc, MsgBoxStyle.Critical, MSGError)
+        End If
     End Sub
 
 
@@ -194,6 +198,7 @@ Public Class frmMovesByReason
     Private Sub ResetFilter()
         ' Assigning Value fires the ValueChanged clamp, so DateFrom is checked against the DateTo
         ' value still in place. The "d/M/yyyy" strings need a day-first culture to parse.
+        If Organization.Budget.BudgetYear > Date.Now.Year Then DateTo.Value = CDate("31/12/" & Organization.Budget.BudgetYear)
         DateFrom.Value = CDate("1/1/" & Organization.Budget.BudgetYear)
         If Organization.Budget.BudgetYear = Date.Now.Year Then
             DateTo.Value = CDate(Date.Now.ToString(FormatDateSimple))
