@@ -108,17 +108,23 @@ Public Class frmOrganization
         ' The total limit must be at least the larger of the services and goods limits. Example:
         ' services 300 and goods 150 means the total must be 300 or more. When the two limits are
         ' equal, the last branch compares against either one.
-        If CDec(txtAPDServicesLimit.Text) < CDec(txtAPDSalesLimit.Text) Then
-            If CDec(txtAPDTotLimit.Text) < CDec(txtAPDSalesLimit.Text) Then
+        Dim ServicesLimit As String = Trim(txtAPDServicesLimit.Text.Replace("€", ""))
+        Dim SalesLimit As String = Trim(txtAPDSalesLimit.Text.Replace("€", ""))
+        Dim TotLimit As String = Trim(txtAPDTotLimit.Text.Replace("€", ""))
+        If Not (IsNumeric(ServicesLimit) And IsNumeric(SalesLimit) And IsNumeric(TotLimit)) Then
+            Ok = False
+            Msg = Msg & "Τα όρια αποδείξεων δαπανών πρέπει να είναι αριθμοί." & vbCrLf
+        ElseIf CDec(ServicesLimit) < CDec(SalesLimit) Then
+            If CDec(TotLimit) < CDec(SalesLimit) Then
                 Ok = False
                 Msg = Msg & "Το συνολικό όριο αποδείξεων δαπανών, είναι μικρότερο από το όριο για αγαθά." & vbCrLf
             End If
-        ElseIf CDec(txtAPDSalesLimit.Text) < CDec(txtAPDServicesLimit.Text) Then
-            If CDec(txtAPDTotLimit.Text) < CDec(txtAPDServicesLimit.Text) Then
+        ElseIf CDec(SalesLimit) < CDec(ServicesLimit) Then
+            If CDec(TotLimit) < CDec(ServicesLimit) Then
                 Ok = False
                 Msg = Msg & "Το συνολικό όριο αποδείξεων δαπανών, είναι μικρότερο από το όριο για υπηρεσίες." & vbCrLf
             End If
-        ElseIf CDec(txtAPDTotLimit.Text) < CDec(txtAPDSalesLimit.Text) Then
+        ElseIf CDec(TotLimit) < CDec(SalesLimit) Then
             Ok = False
             Msg = Msg & "Το συνολικό όριο αποδείξεων δαπανών, είναι μικρότερο από το όριο για υπηρεσίες ή αγαθά." & vbCrLf
         End If
@@ -323,7 +329,10 @@ Public Class frmOrganization
         objGraphics.InterpolationMode = InterpolationMode.HighQualityBicubic
         objGraphics.DrawImage(imgLogo, 0, 0, intWidth, intHeight)
 
+        objGraphics.Dispose()
+        Dim OldImage As Image = PicLogo.Image
         PicLogo.Image = myBitMap
+        If OldImage IsNot Nothing Then OldImage.Dispose()
         objGraphics = Nothing
         imgLogo.Dispose()
         PicLogo.Visible = True
@@ -425,6 +434,7 @@ Public Class frmOrganization
             Exc = ex.Message
 
         Finally
+            IsLoading = False
             Conn.Close()
             cmdSP.Parameters.Clear()
         End Try
@@ -439,7 +449,7 @@ Public Class frmOrganization
     ''' Checks a chosen image and previews it. Anything wider or taller than 160 pixels is rejected.
     ''' Example: a 200 x 100 image fails.
     ''' </summary>
-    Private Sub CheckImageFile()
+    Private Sub CheckImageFile(ByVal FileName As String)
         Dim imgLogo As Image = Nothing
         Dim objGraphics As Graphics = Nothing
         Dim intWidth As Integer
@@ -450,10 +460,9 @@ Public Class frmOrganization
 
         Exc = ""
         Try
-            imgLogo = Image.FromFile(LogoFileName)
+            imgLogo = Image.FromFile(FileName)
             If imgLogo.Width > 160 Or imgLogo.Height > 160 Then
-                ' Clearing the name means Save stores no logo unless another file is picked.
-                LogoFileName = ""
+                ' LogoFileName still names the logo shown (or none), so Save keeps it.
                 MsgBox("Το αρχείο που επιλέξατε υπερβαίνει τις διαστάσεις 160 Χ 160 pixel", MsgBoxStyle.Exclamation, MSGActCancel)
             Else
 
@@ -465,15 +474,18 @@ Public Class frmOrganization
                 objGraphics.InterpolationMode = InterpolationMode.HighQualityBicubic
                 objGraphics.DrawImage(imgLogo, 0, 0, intWidth, intHeight)
 
+                objGraphics.Dispose()
                 PicLogo.Image = myBitMap
                 lblLogoHint.Visible = False
                 PicLogo.Visible = True
                 ' Marks the preview as a new file that Save must copy into ClientsPath.
+                LogoFileName = FileName
                 LogoLoaded = False
             End If
-            imgLogo.Dispose()
         Catch ex As Exception
             Exc = ex.Message
+        Finally
+            If imgLogo IsNot Nothing Then imgLogo.Dispose()
 
         End Try
         If Exc.Length > 0 Then
@@ -518,6 +530,10 @@ Public Class frmOrganization
                 txtAPDSalesLimit.Text = ""
             End If
         End If
+    End Sub
+
+    Private Sub txtAPDTotLimit_GotFocus(sender As System.Object, e As System.EventArgs) Handles txtAPDTotLimit.GotFocus
+        txtAPDTotLimit.Text = Trim(txtAPDTotLimit.Text.Replace("€", ""))
     End Sub
 
     Private Sub txtAPDTotLimit_Leave(sender As Object, e As System.EventArgs) Handles txtAPDTotLimit.Leave
@@ -574,15 +590,13 @@ Public Class frmOrganization
 
     Private Sub lblLogoHint_Click(sender As Object, e As System.EventArgs) Handles lblLogoHint.Click
         If OFL.ShowDialog = Windows.Forms.DialogResult.OK Then
-            LogoFileName = OFL.FileName
-            CheckImageFile()
+            CheckImageFile(OFL.FileName)
         End If
     End Sub
 
     Private Sub PicLogo_Click(sender As Object, e As System.EventArgs) Handles PicLogo.Click
         If OFL.ShowDialog = Windows.Forms.DialogResult.OK Then
-            LogoFileName = OFL.FileName
-            CheckImageFile()
+            CheckImageFile(OFL.FileName)
         End If
 
     End Sub
