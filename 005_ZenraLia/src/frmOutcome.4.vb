@@ -31,9 +31,11 @@ Partial Public Class frmOutcome
                 If Trim(txtFPA.Text).Length > 0 Then
                     tFPA = Trim(txtFPA.Text.Replace("€", ""))
                 End If
-                ' VAT is taken off before the tax percent is applied. For example, amount 124, FPA
-                ' 24 and tax 20% give a tax of 20 and a payable of 104.
-                tTaxAmount = ((tAmount - tFPA) * tTaxPercent) / 100
+                ' The tax is worked out by clsTaxCalculator and rounded to cents, as AddToTemp stores
+                ' it. For example, amount 124, FPA 24 and tax 20% give a tax of 20 and a payable of 104.
+                Dim tCalc As New clsTaxCalculator(tAmount, tFPA, tTaxPercent, Trim(txtMTPYPercent.Text.Replace("%", "")), Trim(txtIKAEmployerPercent.Text.Replace("%", "")), Trim(txtIKAEmployeePercent.Text.Replace("%", "")))
+                tCalc.CalculateTaxes()
+                tTaxAmount = CDec(tCalc.TaxAmount.ToString("0.00"))
                 tPayable = tAmount - tTaxAmount
 
                 where = "idBill=" & mIdBill
@@ -47,9 +49,9 @@ Partial Public Class frmOutcome
                 where &= " AND Receipt = '" & Trim(txtReceipt.Text).Replace("'", "''") & "'"
                 where &= " AND Comments = '" & Trim(txtComments.Text).Replace("'", "''") & "'"
                 where &= " AND TaxComments = '" & Trim(txtTaxComments.Text).Replace("'", "''") & "'"
-                where &= " AND FPA = " & tFPA.ToString.Replace(".", "").Replace(",", ".")
-                where &= " AND Amount = " & tAmount.ToString.Replace(".", "").Replace(",", ".")
-                where &= " AND TaxAmount = " & tTaxAmount.ToString.Replace(".", "").Replace(",", ".")
+                where &= " AND FPA = " & tFPA.ToString(System.Globalization.CultureInfo.InvariantCulture)
+                where &= " AND Amount = " & tAmount.ToString(System.Globalization.CultureInfo.InvariantCulture)
+                where &= " AND TaxAmount = " & tTaxAmount.ToString(System.Globalization.CultureInfo.InvariantCulture)
                 where &= " AND DateOutcome = '" & DateOutcome.Value.ToString(FormatDateSimple) & "'"
 
                 ' An unchecked bill date adds no condition, so rows with any DateBill can match.
@@ -280,6 +282,7 @@ Partial Public Class frmOutcome
         Dim CMDDel As VistaDBCommand = Nothing
         Dim ADPT As VistaDBDataAdapter = Nothing
         Dim DS As DataSet = Nothing
+        Dim Tran As VistaDBTransaction = Nothing
 
         ' The parameters are created once and reused for every row. Only their values change
         ' inside the loop.
@@ -329,6 +332,9 @@ Partial Public Class frmOutcome
                                                             pIKAEmployeePercent, pToCustSup})
 
             Conn.Open()
+            Tran = Conn.BeginTransaction()
+            CMD.Transaction = Tran
+            CMDDel.Transaction = Tran
             ' The stored draft is wiped and rebuilt from the in-memory table every time, so it
             ' always mirrors OutcomesTemp. If the table is empty, the draft ends up empty.
             CMDDel.CommandText = "DELETE FROM OutcomesTemp"
@@ -360,10 +366,22 @@ Partial Public Class frmOutcome
                 pToCustSup.Value = RW.Item("ToCustSup")
                 CMD.ExecuteNonQuery()
             Next
-            ShowTempSumary()
+            Tran.Commit()
+            Tran = Nothing
+            If Me.InvokeRequired Then
+                Me.Invoke(New MethodInvoker(AddressOf ShowTempSumary))
+            Else
+                ShowTempSumary()
+            End If
 
         Catch ex As Exception
             Exc = ex.Message
+            If Tran IsNot Nothing Then
+                Try
+                    Tran.Rollback()
+                Catch
+                End Try
+            End If
         Finally
             Conn.Close()
             ' The parameters are detached here so they are released from this command whether the
@@ -427,6 +445,10 @@ Partial Public Class frmOutcome
         ' The draft is saved first, without the success message, and the validity check runs only
         ' after that. A failed check therefore still leaves the draft stored.
         SaveOutcomesTemp(True)
+        If Exc.Length > 0 Then
+            ProcessAborted = True
+            Exit Sub
+        End If
 
         UpdateProgress("Αποθήκευση προχείρου ολοκληρώθηκε.")
         ' Each pause keeps the previous progress message on screen for half a second.
