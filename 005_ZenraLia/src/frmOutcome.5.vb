@@ -91,6 +91,8 @@ Partial Public Class frmOutcome
         btnAddToTemp.Enabled = True
         MNU.Enabled = True
         grdInvoices.Enabled = True
+        pnlOutcome.Enabled = True
+        pnlBill.Enabled = True
 
         ' Exc is written by the worker and read here on the UI thread once the worker has
         ' completed.
@@ -121,6 +123,7 @@ Partial Public Class frmOutcome
             Dim Pay As Decimal
             Dim DS As DataSet
             Dim AD As VistaDBDataAdapter
+            Dim Tran As VistaDBTransaction = Nothing
             Dim Count As Integer
             Dim BillIDNo As Long
             Dim OutID As Long
@@ -194,8 +197,7 @@ Partial Public Class frmOutcome
                 comm1.CommandType = CommandType.Text
                 comm.Connection = dbConn
                 comm1.Connection = dbConn
-                ' Stays True for the whole run; an Exit Sub on abort returns before it is reset
-                ' below.
+                ' Stays True for the whole run; Finally resets it, also after an Exit Sub on abort.
                 IsPopulating = True
                 TaxList = New List(Of Long)
                 ' Bill IDs are collected from the in-memory drafts before the table is replaced by
@@ -231,10 +233,12 @@ Partial Public Class frmOutcome
                 UpdateProgress("Προετοιμασία....")
                 Thread.Sleep(500)
                 LogUserAction(UserActions.InitiateOutcomesFromTemp, "", False)
+                Tran = dbConn.BeginTransaction()
+                comm.Transaction = Tran
+                comm1.Transaction = Tran
                 For Each dr In OutcomesTemp.Rows
-                    ' Abort is checked once per row. Exit Sub still runs Finally, but skips the
-                    ' bill update, the clearing of the draft table and the completion log, so rows
-                    ' already inserted stay posted.
+                    ' Abort is checked once per row. Exit Sub still runs Finally, which rolls back
+                    ' the rows already inserted, so the draft stays whole in the database.
                     If IsAborted = False Then
                         OutID = Nothing
                         TaxPercent = dr("TaxPercent")
@@ -311,7 +315,6 @@ Partial Public Class frmOutcome
                         Exit Sub
                     End If
                 Next
-                LogUserAction(UserActions.CreateOutcomesFromTemp, "ΑΠΟ " & FromID & " ΕΩΣ " & ToID, False)
                 UpdateProgress("Η καταχώρηση ολοκληρώθηκε.")
                 Thread.Sleep(300)
                 UpdateProgress("Ενημέρωση παραστατικών...")
@@ -334,9 +337,14 @@ Partial Public Class frmOutcome
                 UpdateProgress("Εκκαθάριση προχείρου...")
                 Thread.Sleep(300)
                 ' The whole draft table is deleted only after every row has been inserted and the
-                ' bills updated. An exception earlier leaves the drafts in place.
+                ' bills updated, in the same transaction. An exception earlier rolls back the rows
+                ' already inserted and leaves the drafts in place.
                 comm1.CommandText = "DELETE FROM OutcomesTemp"
                 comm1.ExecuteNonQuery()
+                Tran.Commit()
+                Tran = Nothing
+                ' Logged on the shared connection, which cannot write while the transaction holds the file.
+                LogUserAction(UserActions.CreateOutcomesFromTemp, "ΑΠΟ " & FromID & " ΕΩΣ " & ToID, False)
                 OutcomesTemp.Clear()
                 SelRow = Nothing
                 UpdateProgress("Ολοκληρώθηκε.")
@@ -346,6 +354,8 @@ Partial Public Class frmOutcome
             Finally
                 ' Runs on success, on error and on abort. Clearing the parameters lets a later run
                 ' add them again without duplicates.
+                IsPopulating = False
+                If Tran IsNot Nothing Then Tran.Rollback()
                 dbConn.Close()
                 comm.Parameters.Clear()
             End Try
