@@ -99,6 +99,8 @@ Partial Public Class frmOutcome
         Dim Supplier As DataRow = Nothing
         Dim calc As clsTaxCalculator = Nothing
 
+        Exc = ""
+
         Try
 
             mFormState = FormStates.CreateNew
