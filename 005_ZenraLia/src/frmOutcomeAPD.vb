@@ -346,6 +346,7 @@ Public Class frmOutcomeAPD
                     SelectComboItem(cboBudgetCodes, CInt(tblCodes.Select("idDrawingBudget=" & outcome("idDrawingBudget"))(0)("CumulateTo")))
                     SelectComboItem(cboChild, CInt(outcome("idDrawingBudget")))
                 End If
+                RegIdDrawingBudget = CType(cboBudgetCodes.SelectedItem, cComboItem).ID
 
                 If CBool(outcome("isCancelled")) Then
                     lblCancelled.BackColor = Color.Maroon
@@ -616,9 +617,11 @@ Public Class frmOutcomeAPD
                     End If
                 End If
 
-                ' Lookups are reloaded so the balances include this order. The form then switches
-                ' to Edit with the returned id, and mGridRow becomes Nothing, so later saves skip
+                ' The form switches to Edit with the returned id, then lookups are reloaded so the
+                ' balances include this order, and mGridRow becomes Nothing, so later saves skip
                 ' the grid refresh.
+                mFormState = myMod.FormStates.Edit
+                mIdOutcome = ResultValue
                 GetLookupData()
                 PopulateCombos()
                 LoadOutcome(myMod.FormStates.Edit, mIdAPD, ResultValue, Nothing)
@@ -690,6 +693,7 @@ Public Class frmOutcomeAPD
                 cboChild.Enabled = True
 
             Else
+                cboChild.Enabled = False
                 lblForecastRest.Text = "Διαθέσιμο υπόλοιπο: " & CType(cboBudgetCodes.SelectedItem, cComboItem).Amount.ToString("c")
                 ' A zero or negative balance is shown in red.
                 If CType(cboBudgetCodes.SelectedItem, cComboItem).Amount > 0 Then
