@@ -548,9 +548,13 @@ Public Class frmOutcomeIKA
                 LogUserAction(UserActions.NewIKAStatement, "ΚΑΤΑΣΤΑΣΗ ΑΠΟΔΟΣΗΣ ΚΡΑΤΗΣΕΩΝ Ι.Κ.Α. " & IkaStatementID & ", " & DateOutcome.Value.ToString(FormatDateSimple) & ", " & mAmount.ToString("C"), False)
             End If
 
-            ' Lowers the cached balance of the item selected in cboBudgetCodes, since the lookup
+            ' Lowers the cached balance of the chosen heading or subcategory, since the lookup
             ' tables are not reloaded after saving.
-            CType(cboBudgetCodes.SelectedItem, cComboItem).Amount -= CDec(mAmount.ToString("0.00"))
+            If CType(cboBudgetCodes.SelectedItem, cComboItem).IsCumulator Then
+                CType(cboChild.SelectedItem, cComboItem).Amount -= CDec(mAmount.ToString("0.00"))
+            Else
+                CType(cboBudgetCodes.SelectedItem, cComboItem).Amount -= CDec(mAmount.ToString("0.00"))
+            End If
 
         Catch ex As Exception
             Exc = ex.Message
@@ -635,6 +639,7 @@ Public Class frmOutcomeIKA
                     cboOutcomeType.Items.Add(cbiOutcomeType)
                 Next
                 cboOutcomeType.Enabled = True
+                cboChild.Enabled = False
             End If
         Else
             lblForecastRest.Text = ""
