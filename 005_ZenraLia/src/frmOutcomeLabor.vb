@@ -847,6 +847,7 @@ Public Class frmOutcomeLabor
 
                 cboChild.Enabled = True
             Else
+                cboChild.Enabled = False
                 lblForecastRest.Text = "Διαθέσιμο υπόλοιπο: " & CType(cboBudgetCodes.SelectedItem, cComboItem).Amount.ToString("c")
 
                 ' A zero balance is shown in red, the same as a negative one.
@@ -928,6 +929,7 @@ Public Class frmOutcomeLabor
                     adGen.SelectCommand = cmdTXT
 
                     'Συλλεγμένος πίανακας παραστατικών
+                    Conn.Close()
                     Conn.Open()
                     adGen.Fill(CurPayment, "Outcomes")
 
