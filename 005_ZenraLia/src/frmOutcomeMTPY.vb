@@ -25,7 +25,7 @@ Public Class frmOutcomeMTPY
     ''' </summary>
     Private mAmount As Decimal 'Ποσό
     ''' <summary>
-    ''' Set after a successful save and reset by ClearFields. While True, Save refuses to store the
+    ''' Set once the payment order has been created and reset by ClearFields. While True, Save refuses to store the
     ''' same order again.
     ''' </summary>
     Private OutcomeSaved As Boolean '΄Ενδειξη ότι έχει χρησιμοποιηθεί η αποθήκευση του εντάλματος για να μην υπάρχει δεύτερη φορα
@@ -560,8 +560,8 @@ Public Class frmOutcomeMTPY
     ''' <summary>
     ''' Saves in two stages. First it validates, reads the available balance of the chosen leaf code
     ''' and asks for confirmation. Then it creates the payment order and, only if the order gets an
-    ''' id above zero, the withholding remittance statement. OutcomeSaved is set only on the success
-    ''' path, so a failed attempt can be retried.
+    ''' id above zero, the withholding remittance statement. OutcomeSaved is set once the order has
+    ''' been created, so only an attempt that created no order can be retried.
     ''' </summary>
     Public Sub Save()
 
@@ -590,7 +590,7 @@ Public Class frmOutcomeMTPY
             If Not FieldsValid() Then Exit Sub
 
             'Retrieve Available forecast $ whether the code has been selected from the main combo or subcodes combo
-            If cboChild.Enabled Then
+            If DirectCast(cboBudgetCodes.SelectedItem, cComboItem).IsCumulator Then
                 TmpAmount = DirectCast(cboChild.SelectedItem, cComboItem).Amount
             Else
                 TmpAmount = DirectCast(cboBudgetCodes.SelectedItem, cComboItem).Amount
@@ -808,6 +808,9 @@ Public Class frmOutcomeMTPY
             ' created, and then no statement is created and no actions are logged.
             If idOutcome > 0 Then
 
+                'The order exists from here on, so it must not be stored again
+                OutcomeSaved = True
+
                 'Clear commands parameters
                 myMod.cmdSP.Parameters.Clear()
 
@@ -833,7 +836,13 @@ Public Class frmOutcomeMTPY
             End If
 
             'Μείωσε το διαθέσιμο υπόλοιπο όσο αφορά το μονάδικο είδος για ασφάλεια
-            DirectCast(cboBudgetCodes.SelectedItem, cComboItem).Amount -= CDec(mAmount.ToString("0.00"))
+            If idOutcome > 0 Then
+                If DirectCast(cboBudgetCodes.SelectedItem, cComboItem).IsCumulator Then
+                    DirectCast(cboChild.SelectedItem, cComboItem).Amount -= CDec(mAmount.ToString("0.00"))
+                Else
+                    DirectCast(cboBudgetCodes.SelectedItem, cComboItem).Amount -= CDec(mAmount.ToString("0.00"))
+                End If
+            End If
 
         Catch exc As Exception
 
@@ -866,7 +875,6 @@ Public Class frmOutcomeMTPY
             If idOutcome > 0 Then
                 ' The supplier is marked as used only when an order was actually created.
                 If Not myMod.fSuppliers Is Nothing Then myMod.fSuppliers.SetSupplierAsUsed(Supplier.Tag)
-            End If
 
             'Refresh the statements
             If Not myMod.fMTPY Is Nothing Then myMod.fMTPY.LoadStatements()
@@ -896,6 +904,13 @@ Public Class frmOutcomeMTPY
                     myMod.fMTPYStatementReport.MdiParent = myMod.fMain
                     myMod.fMTPYStatementReport.Show()
                 End If
+
+            End If
+
+            Else
+
+                'Nothing was created
+                MsgBox("Το ένταλμα πληρωμής δεν καταχωρήθηκε.", MsgBoxStyle.Exclamation, myMod.MSGActCancel)
 
             End If
 
