@@ -12,7 +12,7 @@ Public Class frmOutcomeMulti
     Private mSelectedRows As DataGridViewSelectedRowCollection, tblBils As DataTable, tblCodes As DataTable, TXT As New clsAmoutText
 
     ''' <summary>
-    ''' These rows are the grid rows that get marked isPaid and isLocked after a successful run.
+    ''' These rows are the grid rows. Those whose bills are checked get marked isPaid and isLocked after a successful run.
     ''' </summary>
     Public Sub New(ByVal SelectedRows As DataGridViewSelectedRowCollection)
 
@@ -203,10 +203,15 @@ Public Class frmOutcomeMulti
         If Exc.Length <= 0 Then
             lstBils.Items.Clear()
             For Each gRow As DataGridViewRow In mSelectedRows
-                gRow.Cells("isPaid").Value = True
-                gRow.Cells("isLocked").Value = True
+                If tblBils.Select("idBill=" & CLng(gRow.Cells("idBill").Value)).Length > 0 Then
+                    gRow.Cells("isPaid").Value = True
+                    gRow.Cells("isLocked").Value = True
+                End If
             Next
             MsgBox("Η μαζική εξόφληση παραστατικών ολοκληρώθηκε με επιτυχία.", MsgBoxStyle.Information, "Επιτυχία")
+        Else
+            LogError(New StackTrace, Name, Exc, "")
+            MsgBox(Exc, MsgBoxStyle.Critical, MSGError)
         End If
     End Sub
 
