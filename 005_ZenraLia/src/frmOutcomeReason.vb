@@ -221,9 +221,19 @@ Public Class frmOutcomeReason
     End If
 
   End Sub
+  Private Function SelectedDrawingBudgetId() As Integer
+
+    ' For a cumulator the child's ID is the one stored with the record.
+    If CType(cboBudgetCodes.SelectedItem, cComboItem).IsCumulator Then
+      Return CType(cboChild.SelectedItem, cComboItem).ID
+    End If
+    Return CType(cboBudgetCodes.SelectedItem, cComboItem).ID
+
+  End Function
   Private Function FieldsValid() As Boolean
 
     Dim bValid As Boolean = True : Dim ErrorText As String = "" : Dim CanSave As Boolean = False
+    Exc = ""
     Dim CNT As Integer = 0
     If CType(cboBudgetCodes.SelectedItem, cComboItem).ID = 0 Then
       bValid = False : ErrorText += "Δεν έχετε επιλέξει κεφάλαιο προϋπολογισμού." & vbCrLf
@@ -246,7 +256,7 @@ Public Class frmOutcomeReason
             Try
               cmdTXT.CommandText = "SELECT COUNT(ID) FROM LookupOutcomeTypes WHERE Title='" & _
                                     Trim(txtTitle.Text).Replace("'", "''") & "' AND " & _
-                                    "idDrawingBudget=" & CType(cboBudgetCodes.SelectedItem, cComboItem).ID
+                                    "idDrawingBudget=" & SelectedDrawingBudgetId()
               Conn.Open() : CNT = cmdTXT.ExecuteScalar
             Catch EX As Exception
               Exc = EX.Message
@@ -268,7 +278,7 @@ Public Class frmOutcomeReason
               '*'Only records that are not the one under editting must be checked
               cmdTXT.CommandText = "SELECT COUNT(ID) FROM LookupOutcomeTypes WHERE Title='" & _
                                     Trim(txtTitle.Text).Replace("'", "''") & "' " & _
-                                    "AND idDrawingBudget=" & OutcomeTypeRow("idDrawingBudget") & _
+                                    "AND idDrawingBudget=" & SelectedDrawingBudgetId() & _
                                     " AND ID<>" & mLookupItem.Tag
               Conn.Open() : CNT = cmdTXT.ExecuteScalar
             Catch EX As Exception
