@@ -300,7 +300,7 @@ Public Class frmOutcomeTax
         End If
         ' This check applies only when the invoice date box is ticked. An invoice dated on the
         ' outcome day is accepted.
-        If DateBill.Checked AndAlso DateOutcome.Value < DateBill.Value Then
+        If DateBill.Checked AndAlso DateOutcome.Value.Date < DateBill.Value.Date Then
             Result = False
             ValidateMsg &= "Η ημερομηνία του παραστατικού είναι μεταγενέστερη του εντάλματος." & vbNewLine
         End If
@@ -616,7 +616,11 @@ Public Class frmOutcomeTax
             ' The balance shown in the list is reduced locally, with no reload. The amount is
             ' rounded to two decimals through its "0.00" text, e.g. 12.345 becomes 12.35 before it
             ' is subtracted.
-            CType(cboBudgetCodes.SelectedItem, cComboItem).Amount = CType(cboBudgetCodes.SelectedItem, cComboItem).Amount - CType((mAmount.ToString("0.00")), Decimal)
+            If CType(cboBudgetCodes.SelectedItem, cComboItem).IsCumulator Then
+                CType(cboChild.SelectedItem, cComboItem).Amount = CType(cboChild.SelectedItem, cComboItem).Amount - CType((mAmount.ToString("0.00")), Decimal)
+            Else
+                CType(cboBudgetCodes.SelectedItem, cComboItem).Amount = CType(cboBudgetCodes.SelectedItem, cComboItem).Amount - CType((mAmount.ToString("0.00")), Decimal)
+            End If
 
         Catch ex As Exception
             Exc = ex.Message 'Αποθήκ. μηνύματος εξαίρεσης
