@@ -386,7 +386,11 @@ Public Class frmOutcomeTaxTemp
             cIDBudget.Value = Organization.Budget.IdBudget
             cIDOutcome.Value = 0
             cOutcomeType.Value = Trim(cboOutcomeType.Text)
-            cIDDrawingBudget.Value = CType(cboBudgetCodes.SelectedItem, cComboItem).ID
+            If cboChild.Enabled Then
+                cIDDrawingBudget.Value = CType(cboChild.SelectedItem, cComboItem).ID
+            Else
+                cIDDrawingBudget.Value = CType(cboBudgetCodes.SelectedItem, cComboItem).ID
+            End If
             cIDSupplier.Value = Supplier.Tag
             cInvoiceType.Value = Trim(cboInvoiceType.Text)
             cReceipt.Value = GreekCharToASCII(Trim(txtReceipt.Text))
@@ -446,11 +450,16 @@ Public Class frmOutcomeTaxTemp
             ' The procedure returns the new id. A tax statement is created only for a positive id,
             ' and a DBNull result makes CLng throw into the Catch.
             cost = CLng(cmdSP.ExecuteScalar())
+            If cost > 0 Then OutcomeSaved = True
             If cost > 0 Then fTaxTempStatements.CreateStatement(cost, DateOutcome.Value)
             ' Only the cached balance in the combo item is lowered, so a second save in this
             ' session compares against it. Example: a balance of 500.00 and an amount of 120.00
             ' leave 380.00.
-            CType(cboBudgetCodes.SelectedItem, cComboItem).Amount -= CDec(mAmount.ToString("0.00"))
+            If cboChild.Enabled Then
+                CType(cboChild.SelectedItem, cComboItem).Amount -= CDec(mAmount.ToString("0.00"))
+            Else
+                CType(cboBudgetCodes.SelectedItem, cComboItem).Amount -= CDec(mAmount.ToString("0.00"))
+            End If
 
         Catch ex As Exception
             Exc = ex.Message
@@ -522,6 +531,7 @@ Public Class frmOutcomeTaxTemp
                     cboOutcomeType.Items.Add(budgetItem)
                 Next
                 cboOutcomeType.Enabled = True
+                cboChild.Enabled = False
             End If
         Else
             lblForecastRest.Text = ""
