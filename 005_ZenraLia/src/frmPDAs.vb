@@ -50,7 +50,7 @@ Public Class frmPDAs
     ''' </summary>
     Private Sub Init()
         SearchPanelClosed = 25
-        SearchPanelOpen = 185 * DPIFactor
+        SearchPanelOpen = CInt(185 * DPIFactor)
         StrCriteria = New StringBuilder
         pnlTop.Height = SearchPanelOpen
         lnkSearchForm.Text = "Κριτήρα αναζήτησης αποδείξεων δαπανών (κάντε κλικ για απόκρυψη)"
@@ -184,7 +184,7 @@ Public Class frmPDAs
             End If
         End If
         '
-        If Trim(txtAmountFrom.Text).Length > 1 Then
+        If Trim(txtAmountFrom.Text).Length > 0 Then
             ' The SQL literal needs a dot as the decimal mark. For example, with a comma culture,
             ' "1234,50" becomes CDec 1234.50, then "1234,50" from ToString(), then "1234.50".
             ' Decimal.ToString() writes no group separators, so the first Replace only matters if
@@ -202,7 +202,7 @@ Public Class frmPDAs
             End If
         End If
         '
-        If Trim(txtAmountTo.Text).Length > 1 Then
+        If Trim(txtAmountTo.Text).Length > 0 Then
             If NumSep = "," Then
                 AmountTo = CDec(txtAmountTo.Text).ToString().Replace(".", "")
                 AmountTo = AmountTo.Replace(",", ".")
@@ -481,7 +481,8 @@ Public Class frmPDAs
             CType(SelPDA.DataBoundItem, DataRowView).Delete()
             SelPDA = Nothing
             cmdTXT.CommandText = "SELECT SUM(TaxAmount) FROM tblTAX WHERE DatePaid IS NULL"
-            AmountLeft = cmdTXT.ExecuteScalar
+            Dim TaxSum As Object = cmdTXT.ExecuteScalar
+            If Not IsDBNull(TaxSum) Then AmountLeft = TaxSum
             Organization.Tax = AmountLeft
         Catch E As Exception
             Exc = E.Message
