@@ -374,6 +374,8 @@ Partial Public Class frmPersonFields
                     IDField.Value = "ID"
                     ValuesField.Value = "Title"
                     isRequired.Value = 0
+                    FieldLength.Value = 100
+                    ValidateAs.Value = 0
                 Else
                     SourceTable.Value = ""
                     IDField.Value = ""
