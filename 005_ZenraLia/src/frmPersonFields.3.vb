@@ -69,6 +69,7 @@ Partial Public Class frmPersonFields
                     End If
                 Next
             End If
+            If cboUniqueField.SelectedIndex < 0 Then cboUniqueField.SelectedIndex = 0
             ' New labels are appended at the end of both lists, after the reselect, so the current
             ' choice is kept.
             If Not FieldExistsInListView Then
