@@ -262,7 +262,13 @@ Public Class frmPriceItem
         ' Unpredictable fees keep a zero amount, so the positive amount rule applies only to the
         ' others.
         If Not chkUnpredictable.Checked Then
-            If CDec(Trim(txtAmount.Text)) <= 0 Then
+            Dim amountValue As Decimal
+            Try
+                amountValue = CDec(Trim(txtAmount.Text))
+            Catch ex As Exception
+                amountValue = 0D
+            End Try
+            If amountValue <= 0 Then
                 valid = False
                 msg &= "Το ποσό πρέπει να είναι μεγαλύτερο από μηδέν." & vbNewLine
             End If
