@@ -118,6 +118,7 @@ Public Class frmPriceList
             ' SELECT aliases.
             grdMoneyFields.DataSource = tblPriceList
             BuildGrid()
+            Conn.Close()
             ' Both boxes start unchecked, so each assignment fires its CheckedChanged handler and
             ' reloads the list. The final state, with both checked, shows the whole table.
             chkOnlyFriends.Checked = True
@@ -221,6 +222,7 @@ Public Class frmPriceList
             Else
                 grdMoneyFields.DataSource = tbl
             End If
+            BuildGrid()
         Catch exp As Exception
             Exc = exp.Message
         Finally
@@ -334,8 +336,10 @@ Public Class frmPriceList
         ' Id 0 opens the dialog for a new price. It gets the full, unfiltered table. The dialog is
         ' modal, so the reload below sees what it saved.
         fPriceItem = New frmPriceItem(0, tblPriceList)
+        Dim dlg As frmPriceItem = fPriceItem
         fPriceItem.StartPosition = FormStartPosition.CenterScreen
         fPriceItem.ShowDialog()
+        dlg.Dispose()
         LoadPriceList()
     End Sub
     ''' <summary>
@@ -539,8 +543,10 @@ Public Class frmPriceList
         ' Uses the first selected row. The menu enables Edit only when exactly one row is
         ' selected.
         fPriceItem = New frmPriceItem(grdMoneyFields.SelectedRows(0).Cells("idPrice").Value, tblPriceList)
+        Dim dlg As frmPriceItem = fPriceItem
         fPriceItem.StartPosition = FormStartPosition.CenterScreen
         fPriceItem.ShowDialog()
+        dlg.Dispose()
         LoadPriceList()
     End Sub
     Private Sub mnuCopy_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuCopy.Click
