@@ -393,8 +393,8 @@ Public Class frmReceipt
                 cmdTXT.Parameters.Clear()
                 NextDate = Nothing
                 CompareDateResult = CompareDates(DateReceipt.Value, PrevDate, NextDate, mFormState, Purposes.RECEIPT)
-                Result = CompareDateResult.Result
-                If Not Result Then
+                If Not CompareDateResult.Result Then
+                    Result = False
                     PosRec += 1
                     ExtMess &= PosRec & ". " & CompareDateResult.Message
                 End If
@@ -723,6 +723,7 @@ Public Class frmReceipt
         Catch e As Exception
             Exc = e.Message
         Finally
+            GreekCulture()
             cmdSP.Parameters.Clear()
             cmdTXT.Parameters.Clear()
             Conn.Close()
@@ -792,11 +793,13 @@ Public Class frmReceipt
             dsGen.Tables(0).TableName = "receipt"
             dsGen.Tables(1).TableName = "incomes"
             dsGen.Tables(2).TableName = "member"
-            SelectedReceiptDrawingTable = dsGen.Tables("incomes")
-            rowTZ = dsGen.Tables("receipt").Rows(0)
+            SelectedReceiptDrawingTable = dsGen.Tables("incomes").Copy()
+            rowTZ = dsGen.Tables("receipt").Copy().Rows(0)
             rowTZ_Member = dsGen.Tables("member").Rows(0)
             Member = New cMember(rowTZ_Member, cMember.Purposes.MemberList)
             lblMember.Text = Member.IdMember & ": " & Member.LastName & " " & Member.FirstName & "   Όνομα πατέρα: " & Member.FatherName
+            cmdSP.Parameters.Clear()
+            Conn.Close()
             For Each CBItem In cboTemplates.Items
                 If CBItem.ID = rowTZ.Item("idTemplate") Then
                     ' Selecting the stored template raises SelectedIndexChanged, and because
@@ -1070,6 +1073,7 @@ Public Class frmReceipt
         Catch ex As Exception
             Exc = ex.Message
         Finally
+            IsPopulating = False
             cmdSP.Parameters.Clear()
             Conn.Close()
         End Try
