@@ -89,6 +89,7 @@ Public Class frmReceiptsReport
     Private Sub LoadData()
         Dim dr As System.Data.DataRow = Nothing
 
+        Exc = ""
         Try
             ReportRendered = False
             Focus()
@@ -118,6 +119,7 @@ Public Class frmReceiptsReport
         Catch ex As Exception
             Exc = ex.Message()
         Finally
+            Conn.Close()
         End Try
         If Exc.Length > 0 Then
             LogError(New System.Diagnostics.StackTrace(), Name, Exc, "")
