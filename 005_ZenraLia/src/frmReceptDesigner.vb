@@ -686,12 +686,14 @@ Public Class frmReceptDesigner
                     End If
                 Next
 
-                ' mIdTemplate is 0 only when saving a template that was never loaded.
+                ' mIdTemplate is 0 only when saving a template that was never loaded or saved.
                 If mIdTemplate = 0 Then
                     LogUserAction(UserActions.CreateReceiptTemplate, idTemplate & ", " & Trim(txtMainTitle.Text) & " " & Trim(txtSubTitle.Text), False)
                 Else
                     LogUserAction(UserActions.ModifyReceiptTemplate, idTemplate & ", " & Trim(txtMainTitle.Text) & " " & Trim(txtSubTitle.Text), False)
                 End If
+                mIdTemplate = idTemplate
+                mFormState = FormStates.Edit
             End If
         Catch ex As Exception
             Exc = ex.Message
@@ -863,6 +865,7 @@ Public Class frmReceptDesigner
         Catch ex As Exception
             Exc = ex.Message
         Finally
+            isPopulating = False
             cmdSP.Parameters.Clear()
             Conn.Close()
         End Try
@@ -1067,6 +1070,7 @@ Public Class frmReceptDesigner
 
     Public Sub CreateNew()
         mFormState = FormStates.CreateNew
+        mIdTemplate = 0
         Text = "Σχεδίαση υποδείγματος απόδειξης είσπραξης (Νέο υπόδειγμα)"
         Clear()
     End Sub
