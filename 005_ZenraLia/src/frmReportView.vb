@@ -143,6 +143,8 @@ Public Class frmReportView
             Case ReportTypes.ReceiptCancellation
                 Text = "Επισκόπηση ακυρωτικού απόδειξης είσπραξης"
         End Select
+        fMain.btnPrint.Enabled = False
+        fMain.btnSave.Enabled = False
         LoadInvoice()
     End Sub
     ''' <summary>
