@@ -307,15 +307,14 @@ Public Class frmStatementTempReport
 
                 drStps = TblDebts.Select("StampPercentTax = " & StampsForTax(0))
 
-                ' Exactly one debt row at this rate is required to fill the rate columns. With
-                ' none, or with more than one, they stay blank, but the sums below still include
-                ' every matching row.
-                If drStps.Length = 1 Then
+                ' At least one debt row at this rate is required to fill the rate columns. With
+                ' none they stay blank; otherwise the sums include every matching row.
+                If drStps.Length > 0 Then
 
                     nrow.Item("TaxPercStampLow") = NumToString(CDec(drStps(0).Item("StampPercentTax")), False)
                     nrow.Item("TaxPercOGALow") = NumToString(CDec(drStps(0).Item("StampPercentOGA")), False)
-                    nrow.Item("TaxStampLow") = TblDebts.Compute("SUM(StampTax)", "StampPercentTax = " & StampsForTax(0))
-                    nrow.Item("TaxOGALow") = TblDebts.Compute("SUM(StampOGA)", "StampPercentTax = " & StampsForTax(0))
+                    nrow.Item("TaxStampLow") = NumToString(NullNumber(TblDebts.Compute("SUM(StampTax)", "StampPercentTax = " & StampsForTax(0))), True)
+                    nrow.Item("TaxOGALow") = NumToString(NullNumber(TblDebts.Compute("SUM(StampOGA)", "StampPercentTax = " & StampsForTax(0))), True)
                 Else
                     nrow.Item("TaxPercStampLow") = ""
                     nrow.Item("TaxPercOGALow") = ""
@@ -325,11 +324,11 @@ Public Class frmStatementTempReport
 
                 drStps = TblDebts.Select("StampPercentTax = " & StampsForTax(1))
 
-                If drStps.Length = 1 Then
+                If drStps.Length > 0 Then
                     nrow.Item("TaxPercStamp") = NumToString(CDec(drStps(0).Item("StampPercentTax")), False)
                     nrow.Item("TaxPercOGA") = NumToString(CDec(drStps(0).Item("StampPercentOGA")), False)
-                    nrow.Item("TaxStamp") = TblDebts.Compute("SUM(StampTax)", "StampPercentTax = " & StampsForTax(1))
-                    nrow.Item("TaxOGA") = TblDebts.Compute("SUM(StampOGA)", "StampPercentTax = " & StampsForTax(1))
+                    nrow.Item("TaxStamp") = NumToString(NullNumber(TblDebts.Compute("SUM(StampTax)", "StampPercentTax = " & StampsForTax(1))), True)
+                    nrow.Item("TaxOGA") = NumToString(NullNumber(TblDebts.Compute("SUM(StampOGA)", "StampPercentTax = " & StampsForTax(1))), True)
                 Else
                     nrow.Item("TaxPercStamp") = ""
                     nrow.Item("TaxPercOGA") = ""
