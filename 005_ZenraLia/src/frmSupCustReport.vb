@@ -181,6 +181,7 @@ Public Class frmSupCustReport
         End If
         Try
             LoadReports()
+            Exc = ""
         Catch Ex As Exception
             Exc = Ex.Message
         End Try
