@@ -145,6 +145,7 @@ Public Class frmSupplier
         ' With no selected row and the state set to CreateNew, the next Save inserts instead of
         ' updating.
         mSelSupplier = Nothing
+        Supplier = Nothing
     End Sub
 #End Region
 
@@ -302,7 +303,9 @@ Public Class frmSupplier
             ' and resets the selection to the blank item. The loop then reselects it by
             ' case-insensitive text, so a newly typed category is picked if the reload returns it.
             Dim strCategory As String = Trim(cboCategory.Text)
+            Dim strCompanyType As String = Trim(cboCompanyType.Text)
             Call GetLookupData()
+            cboCompanyType.Text = strCompanyType
             For Each Item As cComboItem In cboCategory.Items
                 If LCase(Item.Text).Equals(LCase(strCategory)) Then
                     cboCategory.SelectedItem = Item
