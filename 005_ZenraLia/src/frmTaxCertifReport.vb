@@ -66,7 +66,6 @@ Public Class frmTaxCertifReport
             dsGen.Tables(2).TableName = "CertifItems"
 
             Report = New Stimulsoft.Report.StiReport
-            Report.RegData(dsGen)
 
             ' Each item row gets a printable label for its rate, so CertifItems must already have
             ' a TaxLabel column.
@@ -94,6 +93,7 @@ Public Class frmTaxCertifReport
         Exc = ""
         Try
             Report.Load(ReportRes.clsReports.TaxCertificate)
+            Report.RegData(dsGen)
             SetOrganizationHeader(Report)
             Report.Compile()
 
