@@ -927,6 +927,7 @@ Public Class frmTaxTempStatements
         tblCategories.Rows(8)("Sumary") = tblCategories.Compute("SUM(Sumary)", "ID < 8")
         'Round to the 2nd decimal
         mTaxTotal = CDec(CDec(tblCategories.Rows(8)("Sumary")).ToString("0.00"))
+        If mTaxTotal <= 0 Then btnCreateStatement.Enabled = False
 
     End Sub
     Private Sub grdCategories_ColumnAdded(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewColumnEventArgs) Handles grdCategories.ColumnAdded
@@ -1029,6 +1030,7 @@ Public Class frmTaxTempStatements
     ''' more, now in range, so it stops there.
     ''' </summary>
     Private Sub DateFrom_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DateFrom.ValueChanged
+        If cboBiMonths.SelectedItem Is Nothing Then Exit Sub
         If CDate(DateFrom.Value.ToString(FormatDateSimple)) < CDate(BiMonthStarts(CType(cboBiMonths.SelectedItem, cComboItem).ID)) Then DateFrom.Value = BiMonthStarts(CType(cboBiMonths.SelectedItem, cComboItem).ID)
         If CDate(DateFrom.Value.ToString(FormatDateSimple)) > CDate(BiMonthEnds(CType(cboBiMonths.SelectedItem, cComboItem).ID)) Then DateFrom.Value = BiMonthStarts(CType(cboBiMonths.SelectedItem, cComboItem).ID)
     End Sub
@@ -1036,6 +1038,7 @@ Public Class frmTaxTempStatements
     ''' Keeps DateTo inside the selected bimonth; any out-of-range value snaps to its last day.
     ''' </summary>
     Private Sub DateTo_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DateTo.ValueChanged
+        If cboBiMonths.SelectedItem Is Nothing Then Exit Sub
         If CDate(DateTo.Value.ToString(FormatDateSimple)) > CDate(BiMonthEnds(CType(cboBiMonths.SelectedItem, cComboItem).ID)) Then DateTo.Value = BiMonthEnds(CType(cboBiMonths.SelectedItem, cComboItem).ID)
         If CDate(DateTo.Value.ToString(FormatDateSimple)) < CDate(BiMonthStarts(CType(cboBiMonths.SelectedItem, cComboItem).ID)) Then DateTo.Value = BiMonthEnds(CType(cboBiMonths.SelectedItem, cComboItem).ID)
     End Sub
