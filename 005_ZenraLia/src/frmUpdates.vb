@@ -394,7 +394,7 @@ Public Class frmUpdates
                                             buffer = New Byte(4095) {}
                                             read_size = response.GetResponseStream().Read(buffer, 0, 4096)
                                             total_read += read_size
-                                            BytesPercent = CInt(Math.Ceiling(total_read * 100 / CInt(File_size)))
+                                            BytesPercent = CInt(Math.Ceiling(CLng(total_read) * 100 / CInt(File_size)))
                                             If read_size = 0 Then Exit Do
                                             f_stream.Write(buffer, 0, read_size)
                                             If BytesPercent > 100 Then BytesPercent = 100
@@ -467,6 +467,8 @@ Public Class frmUpdates
                                                 Throw New Exception("Η υπηρεσία αδειοδότησης δεν αποκρίθηκε με έγκυρο αρχείο.")
                                             End If
                                         End If
+                                    Else
+                                        Throw New Exception("Η υπηρεσία αδειοδότησης δεν αποκρίθηκε.")
                                     End If
                                     If Exc.Length = 0 Then  ' Επιτυχία λήψης και εκκίνησης.
                                         CreateListItem("Ολοκλήρωση λήψεων", "")
@@ -505,6 +507,9 @@ Public Class frmUpdates
             End If
         Catch ex As Exception
             Exc = ex.Message
+        Finally
+            If Not f_stream Is Nothing Then f_stream.Close()
+            If Not response Is Nothing Then response.Close()
         End Try
 
     End Sub
