@@ -100,6 +100,7 @@ Public Class frmUsers
         Catch ex As Exception
             Exc = ex.Message
         Finally
+            isPopulating = False
             Conn.Close()
         End Try
 
@@ -151,6 +152,7 @@ Public Class frmUsers
         Catch ex As Exception
             Exc = ex.Message
         Finally
+            isPopulating = False
             Conn.Close()
         End Try
 
