@@ -638,6 +638,7 @@ Public Class frmVouchers
                         If rdoOutcome.Checked Then
                             DGR.Cells("Supplier").Value = dr!Supplier
                             DGR.Cells("Amount").Value = CDec(dr!Amount)
+                            DGR.Cells("OutcomeAmount").Value = dr!OutcomeAmount
                             DGR.Cells("InvoiceType").Value = dr!InvoiceType
                             DGR.Cells("OutcomeType").Value = dr!OutcomeType
                             DGR.Cells("BudgetCode").Value = dr!BudgetCode
@@ -948,7 +949,7 @@ Public Class frmVouchers
         Try
             If grdVouchers.Rows.Count > 0 Then
                 For Each DGR As DataGridViewRow In grdVouchers.Rows
-                    If Not DGR.Cells("isOutcome").Value Then
+                    If DGR.Cells("isOutcome").Value = 0 Then
                         If CancelledVouchers.Select("idIncome=" & DGR.Cells("idIncome").Value).Length = 1 Then
                             DGR.Cells("isCancelled").Value = True
                             DGR.DefaultCellStyle.ForeColor = Color.Gray
@@ -979,10 +980,12 @@ Public Class frmVouchers
         Dim DGR As DataGridViewRow = Nothing
         Dim Total As Decimal = 0
 
+        Exc = ""
+
         Try
             If grdVouchers.Rows.Count > 0 Then
                 DGR = grdVouchers.Rows(0)
-                If Not DGR.Cells("isOutcome").Value Then
+                If DGR.Cells("isOutcome").Value = 0 Then
                     For Each ID As Integer In IDs
                         For Each row1 As DataGridViewRow In grdVouchers.Rows
                             If row1.Cells("idIncome").Value = ID Then
@@ -1698,6 +1701,8 @@ Public Class frmVouchers
 
         Dim idCancel As Integer = 0
 
+        Exc = ""
+
         Try
             If SelVoucher.Cells("isOutcome").Value = 1 Then
                 cmdTXT.CommandText = "SELECT idCancel FROM tblInvoiceCancellations WHERE isOutcome=1 AND idInvoice=" & _
@@ -1719,6 +1724,8 @@ Public Class frmVouchers
                 fReportView.StartPosition = FormStartPosition.CenterScreen
                 fReportView.MdiParent = fMain
                 fReportView.Show()
+            Else
+                fReportView.LoadInvoice(idCancel, frmReportView.ReportTypes.InvoiceCancellation)
             End If
         Else
             LogError(New System.Diagnostics.StackTrace, Me.Name, Exc, "")
