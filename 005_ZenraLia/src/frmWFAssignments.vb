@@ -157,6 +157,9 @@ Public Class frmWFAssignments
          cmdSP.Parameters.Clear()
       End Try
       If Exc.Length > 0 Then
+         lstBudgetCodes.EndUpdate()
+         trAssignments.EndUpdate()
+         isPopulating = False
          LogError(New StackTrace, Me.Name, Exc, "")
          MsgBox(Exc, MsgBoxStyle.Critical, MSGError)
       Else
@@ -231,6 +234,9 @@ Public Class frmWFAssignments
       End Try
 
       If Exc.Length > 0 Then
+         lstBudgetCodes.EndUpdate()
+         trAssignments.EndUpdate()
+         isPopulating = False
          LogError(New StackTrace, Me.Name, Exc, "")
          MsgBox(Exc, MsgBoxStyle.Critical, MSGError)
       End If
@@ -556,7 +562,7 @@ Public Class frmWFAssignments
       ElseIf trAssignments.Focused Then
          mnuNew.Enabled = LoggedUser.IsAdmin Or LoggedUser.EditData
          mnuSendChanges.Enabled = trAssignments.Nodes.Count > 0
-         mnuResetWorkFlow.Enabled = trAssignments.Nodes.Count > 0
+         mnuResetWorkFlow.Enabled = trAssignments.Nodes.Count > 0 And (LoggedUser.IsAdmin Or LoggedUser.EditData)
          If trAssignments.SelectedNode IsNot Nothing Then
             Node = trAssignments.SelectedNode
 
@@ -652,7 +658,7 @@ Public Class frmWFAssignments
 
    Private Sub trAssignments_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles trAssignments.KeyUp
       If trAssignments.SelectedNode IsNot Nothing Then
-         If e.KeyCode = Keys.Delete Then
+         If e.KeyCode = Keys.Delete And (LoggedUser.IsAdmin Or LoggedUser.EditData) Then
             Delete()
          End If
       End If
@@ -682,7 +688,8 @@ Public Class frmWFAssignments
    ''' <summary>
    ''' Runs on the worker thread, so UI access goes only through UpdateProgress and UpdateTreeNodes.
    ''' There are three phases: collect, send, finalise. Each runs only while the shared Exc is still
-   ''' empty, and RunWorkerCompleted reads Exc to report the result.
+   ''' empty, finalise also needs a good service reply, and RunWorkerCompleted reads Exc to report
+   ''' the result.
    ''' </summary>
    Private Sub BGW_DoWork(sender As Object, e As System.ComponentModel.DoWorkEventArgs) Handles BGW.DoWork
       Dim ds As DataSet = Nothing
@@ -769,7 +776,7 @@ Public Class frmWFAssignments
          End Try
       End If
 
-      If Exc.Length = 0 Then
+      If Exc.Length = 0 AndAlso DSResponse IsNot Nothing AndAlso DSResponse.Tables.Count = 1 AndAlso DSResponse.Tables(0).Rows.Count = 1 AndAlso CStr(DSResponse.Tables(0).Rows(0).Item("Error")).Length = 0 Then
          Try
             UpdateProgress("Οριστικοποίηση...")
             System.Threading.Thread.Sleep(500)
@@ -838,7 +845,7 @@ Public Class frmWFAssignments
 
    ''' <summary>
    ''' Runs on a worker thread. Local LaborOutcomes rows are deleted only when Ping matches and
-   ''' ResetWorkFlow returns without throwing, whatever text ResetResponse holds. Conn is opened
+   ''' ResetWorkFlow returns "OK". Conn is opened
    ''' even when Ping does not match, so the Finally close always has an open connection to close.
    ''' </summary>
    Private Sub BGWReset_DoWork(sender As Object, e As System.ComponentModel.DoWorkEventArgs) Handles BGWReset.DoWork
@@ -856,8 +863,10 @@ Public Class frmWFAssignments
             UpdateProgress("Επαναφορά ηλεκτρονικής υπηρεσίας...")
             ResetResponse = WFSercice.ResetWorkFlow(Organization.AFM, Organization.WFAccessCode, WFPassword)
             System.Threading.Thread.Sleep(500)
-            cmdTXT.CommandText = "DELETE FROM LaborOutcomes"
-            cmdTXT.ExecuteNonQuery()
+            If ResetResponse.Equals("OK") Then
+               cmdTXT.CommandText = "DELETE FROM LaborOutcomes"
+               cmdTXT.ExecuteNonQuery()
+            End If
          End If
       Catch ex As Exception
          Exc = ex.Message
@@ -962,6 +971,7 @@ Public Class frmWFAssignments
       End Try
 
       If Exc.Length > 0 Then
+         lstBudgetCodes.EndUpdate()
          MsgBox(Exc, MsgBoxStyle.Exclamation, "ΣΦΑΛΜΑ!")
       End If
    End Sub
