@@ -272,6 +272,7 @@ Public Class frmWithdrawal
         mIdWithdraw = 0
         cboAccount.Text = ""
         Member = Nothing
+        lblMember.Text = ""
         cboReason.Text = ""
         txtAmount.Text = ""
         txtComments.Text = ""
