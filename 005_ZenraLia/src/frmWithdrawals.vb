@@ -257,8 +257,7 @@ Public Class frmWithdrawals
                 If DateFrom.Checked Then
                     FString &= " ΕΩΣ " & DateTo.Value.ToString("dd/MM/yyyy")
                 Else
-                    FString &= "<br>ΠΕΡΙΟΔΟΣ ΑΠΟ " & DateFrom.Value.ToString("dd/MM/yyyy") & " ΕΩΣ " & _
-                    DateTo.Value.ToString("dd/MM/yyyy")
+                    FString &= "<br>ΠΕΡΙΟΔΟΣ ΕΩΣ " & DateTo.Value.ToString("dd/MM/yyyy")
                 End If
             End If
         End If
@@ -481,7 +480,7 @@ Public Class frmWithdrawals
             LogError(New Diagnostics.StackTrace(), Name, Exc)
             MsgBox(Exc, MsgBoxStyle.Critical, MSGError)
         Else
-            If Not fDeposit Is Nothing Then fDeposit.CreateNew()
+            If Not fWithdrawal Is Nothing Then fWithdrawal.ClearFields()
         End If
     End Sub
 
