@@ -88,8 +88,29 @@ Namespace VistaDB.Provider
             If Open IsNot Nothing Then Open.Close() : Open.Dispose()
         End Sub
 
+        Public Function BeginTransaction() As VistaDBTransaction
+            Return New VistaDBTransaction(Sqlite.BeginTransaction())
+        End Function
+
         Public Sub Dispose() Implements IDisposable.Dispose
             Close()
+        End Sub
+    End Class
+
+    ''' <summary>A transaction of SQLite's on the connection's handle; every command on that connection runs inside it.</summary>
+    Public Class VistaDBTransaction
+        Private ReadOnly m_Tran As SqliteTransaction
+
+        Friend Sub New(ByVal Tran As SqliteTransaction)
+            m_Tran = Tran
+        End Sub
+
+        Public Sub Commit()
+            m_Tran.Commit()
+        End Sub
+
+        Public Sub Rollback()
+            m_Tran.Rollback()
         End Sub
     End Class
 
@@ -100,6 +121,7 @@ Namespace VistaDB.Provider
         Public Property CommandText() As String = ""
         Public Property CommandType() As CommandType = CommandType.Text
         Public Property Connection() As VistaDBConnection
+        Public Property Transaction() As VistaDBTransaction
 
         Public ReadOnly Property Parameters() As VistaDBParameterCollection
             Get
