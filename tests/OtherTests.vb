@@ -207,6 +207,27 @@ Public Class OtherTests
         Assert.IsFalse(CBool(Query("SELECT isBorrowed FROM tblBooks").Rows(0)(0)))
     End Sub
 
+    ''' <summary>J212: a member picked in the members index after the radio was turned to friend is lent as a member.</summary>
+    <Test>
+    Public Sub BookLentToMemberPickedAfterFriendRadio()
+        Connected()
+        AddMember()
+        Dim Index As frmBooksIndex = Open(Of frmBooksIndex)("mnuBooks")
+        Dim Id As Integer = NewBook(Index, "Ικέτιδες", "Αισχύλος")
+        Dim F As frmBorrowReturn = BorrowReturn(Index, False)
+        Ctl(Of Button)(F, "btnPerson").PerformClick()
+        Dim Members As frmMembersIndex = Shown(Of frmMembersIndex)()
+        Ctl(Of RadioButton)(F, "rdoForFriend").Checked = True
+        Ctl(Of Button)(Members, "btnSearch").PerformClick()
+        Pump()
+        Ctl(Of DataGridView)(Members, "grdMembers").Rows(0).Selected = True
+        Invoke(Members, "grdMembers_DoubleClick", Nothing, EventArgs.Empty)
+        Pump()
+        Ctl(Of Button)(F, "btnAccept").PerformClick()
+        WaitFor(Function() fBorrowReturn Is Nothing, 10, "lending")
+        Assert.AreEqual(1, Query("SELECT COUNT(*) FROM BookBorrows WHERE idMember=1 AND idFriend=0 AND idBook=" & Id).Rows(0)(0))
+    End Sub
+
     ''' <summary>
     ''' The library's refusals: a book with no title is not saved; lending with no member chosen is
     ''' refused; a lent book opens only for its return (it cannot be lent a second time).
@@ -315,6 +336,23 @@ Public Class OtherTests
         Assert.AreEqual(1, Query("SELECT COUNT(*) FROM tblAssets").Rows(0)(0))
         Assert.AreEqual("Χαλασμένο", Grid.Rows(0).Cells("State").Value)
         Assert.AreEqual(2, Query("SELECT COUNT(*) FROM tblAssetHistory WHERE idAsset=" & Id).Rows(0)(0))
+    End Sub
+
+    ''' <summary>J202: the only asset, edited to a date before the year's 1/1, is refused and keeps its date.</summary>
+    <Test>
+    Public Sub AssetEditRefusesDateBeforeYear()
+        NewDataFileWithYear()
+        Dim Index As frmAssetsIndex = Open(Of frmAssetsIndex)("mnuAssets")
+        Dim Id As Integer = NewAsset(Index, "Φωτοτυπικό")
+        fAsset.Close()
+        SearchAssets(Index).Rows(0).Selected = True
+        Invoke(Index, "mnuEdit_Click", Nothing, EventArgs.Empty)
+        Dim F As frmAsset = Shown(Of frmAsset)()
+        Ctl(Of DateTimePicker)(F, "DateAcquisition").Value = New Date(Organization.Budget.BudgetYear - 1, 6, 1)
+        F.Save()
+        Pump()
+        StringAssert.Contains("προγενέστερη από την 1/1", Messages.Last())
+        Assert.AreEqual(Organization.Budget.BudgetYear, CDate(Query("SELECT DateAcquisition FROM tblAssets WHERE idAsset=" & Id).Rows(0)(0)).Year)
     End Sub
 
     ''' <summary>J201: the register's search by keyword in the description and by state.</summary>
