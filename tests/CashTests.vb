@@ -607,6 +607,33 @@ Public Class CashTests
         StringAssert.Contains("ΟΦΕΙΛΟΜΕΝΑ: " & 60D.ToString("C"), Text)
     End Sub
 
+    ''' <summary>J92/J129: Νέο on a bill opened from the bills draft enters a second bill; the opened one stays.</summary>
+    <Test>
+    Public Sub NewBillAfterEditedBill()
+        NewDataFileWithYear()
+        Menu("mnuBill")
+        WaitFor(Function() fBill IsNot Nothing AndAlso fBill.Visible, 10, "frmBill")
+        For Each Receipt As String In {"B-1", "B-2"}
+            AddSupplier("Ηλεκτρική " & Receipt)
+            fSupplier.Close()
+            fSuppliers.Close()
+            Ctl(Of ComboBox)(fBill, "cboInvoiceType").Text = "Τιμολόγιο παροχής υπηρεσιών"
+            Ctl(Of TextBox)(fBill, "txtReceipt").Text = Receipt
+            Ctl(Of TextBox)(fBill, "txtFPA").Text = "0"
+            TypeAmount(fBill, "100")
+            fBill.Save()
+            If Receipt = "B-2" Then Exit For
+            Menu("mnuBills")
+            WaitFor(Function() fBills IsNot Nothing AndAlso fBills.Visible, 10, "frmBills")
+            Ctl(Of Button)(fBills, "btnSearch").PerformClick()
+            Ctl(Of DataGridView)(fBills, "grdBills").Rows(0).Selected = True
+            Pump(50)
+            CType(Field(fBills, "mnuEdit"), ToolStripMenuItem).PerformClick()
+            Toolbar(fBill, "btnNew")
+        Next
+        Assert.AreEqual("B-1|B-2", String.Join("|", Query("SELECT Receipt FROM tblBills ORDER BY idBill").Rows.Cast(Of DataRow).Select(Function(R) CStr(R(0)))))
+    End Sub
+
     ''' <summary>
     ''' Lookup changes reach the open voucher windows: with only a bill open, an invoice type added,
     ''' renamed and deleted in Ειδών παραστατικού follows in the bill's combo.
