@@ -416,6 +416,21 @@ Public Class CashTests
         Assert.AreEqual(0, Draft(fIncome).Rows.Count)
     End Sub
 
+    ''' <summary>J88: with logging on, issuing the draft records in the log the range of vouchers issued.</summary>
+    <Test>
+    Public Sub IncomeDraftIssuedIsLogged()
+        NewDataFileWithYear()
+        EnableLogging = True
+        For Each Amount As String In {"10", "15"}
+            NewIncome("Δωρεές", "Δωρεές και χορηγίες", Amount)
+            Ctl(Of ComboBox)(fIncome, "cboIncomeSource").Text = "Εκδήλωση"
+            Ctl(Of Button)(fIncome, "btnAddToTemp").PerformClick()
+            Pump()
+        Next
+        DraftCommand(fIncome, "mnuCreateInvoices", "Όλα τα εντάλματα είσπραξης καταχωρήθηκαν με επιτυχία.")
+        Assert.AreEqual(1, Query("SELECT COUNT(*) FROM tblLog WHERE Action=" & CInt(UserActions.CreateIncomesFromTemp)).Rows(0)(0))
+    End Sub
+
     ''' <summary>J91: two payment lines added to the draft, saved and reopened, then all issued at once.</summary>
     <Test>
     Public Sub PaymentDraftIssued()
