@@ -535,6 +535,22 @@ Public Class CashTests
         Assert.AreEqual(1, Query("SELECT COUNT(*) FROM LookupSuppliers").Rows(0)(0))
     End Sub
 
+    ''' <summary>J89: a reason typed again from inside the voucher is refused under its sub-chapter and not stored twice.</summary>
+    <Test>
+    Public Sub IncomeReasonFromVoucherDuplicateRefused()
+        NewDataFileWithYear()
+        Dim F As frmIncome = NewIncome("Δωρεές", Nothing, "50")
+        WhenShown(Of frmIncomeReason)(Sub(D)
+                                          Ctl(Of TextBox)(D, "txtTitle").Text = "Δωρεές και χορηγίες"
+                                          Ctl(Of Button)(D, "btnSave").PerformClick()
+                                          If D.Visible Then D.Close()
+                                      End Sub)
+        Ctl(Of Button)(F, "btnNewType").PerformClick()
+        Pump()
+        StringAssert.Contains("Η Αιτιολογία έχει ήδη καταχωρηθεί.", Messages.Last())
+        Assert.AreEqual(1, Query("SELECT COUNT(*) FROM LookupIncomeTypes WHERE Title='Δωρεές και χορηγίες'").Rows(0)(0))
+    End Sub
+
     ''' <summary>
     ''' Income voucher refusals: no chapter or reason, a zero or too large amount, no source; a
     ''' customer reason without customer, receipt or VAT; a date before the last voucher's.
