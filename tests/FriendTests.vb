@@ -140,6 +140,29 @@ Public Class FriendTests
         Assert.IsFalse(File.Exists(Stored))
     End Sub
 
+    ''' <summary>J55: a document kept on a friend (Νέο... on the documents tab) is listed when the friend is loaded again.</summary>
+    <Test>
+    Public Sub FriendDocumentListed()
+        Dim Pdf As String = Path.Combine(Path.GetTempPath(), "zr-friend-doc.pdf")
+        File.WriteAllText(Pdf, "%PDF-1.4")
+        Dim Index As frmMembersIndex = OpenIndex()
+        NewFriend(Index, "Εγγράφων")
+        Search(Index, "Εγγράφων")
+        Click(Index, "mnuEdit")
+        WhenShown(Of frmDocument)(Sub(D)
+                                      ChooseFile(Pdf)
+                                      Ctl(Of Button)(D, "btnSelect").PerformClick()
+                                      Ctl(Of TextBox)(D, "txtTitle").Text = "Αίτηση"
+                                      Ctl(Of Button)(D, "btnSave").PerformClick()
+                                  End Sub)
+        Invoke(fFriend, "mnuNew_Click", Nothing, EventArgs.Empty)
+        Assert.AreEqual(1, Query("SELECT COUNT(*) FROM MembersDocuments WHERE forMember=0").Rows(0)(0))
+        Click(Index, "mnuEdit")
+        Dim Docs As ListView = Ctl(Of ListView)(fFriend, "lstDocuments")
+        Assert.AreEqual(1, Docs.Items.Count)
+        Assert.AreEqual("Αίτηση", Docs.Items(0).Text)
+    End Sub
+
     ''' <summary>J56: a friends' fee ticked on the friend's form with its own start date is kept in FriendPrices.</summary>
     <Test, Category("Year")>
     Public Sub FriendFeeWithStartDate()
