@@ -76,6 +76,19 @@ Public Class MiscTests
         Assert.AreEqual("", Organization.LogoImage)
     End Sub
 
+    ''' <summary>J20: an image above 160×160 chosen over a stored logo is refused, and the stored logo stays on save.</summary>
+    <Test>
+    Public Sub OversizedLogoKeepsStoredLogo()
+        Connect(NewDataFile())
+        Menu("mnuOrganization")
+        WaitFor(Function() fOrganization IsNot Nothing AndAlso fOrganization.Visible, 10, "frmOrganization")
+        ChooseLogo(64)
+        Save()
+        ChooseLogo(200)
+        Save()
+        Assert.AreEqual(Organization.AFM & ".png", Query("SELECT LogoImage FROM tblOrganization").Rows(0)(0))
+    End Sub
+
     ''' <summary>J22: Διαχείριση → Εκτέλεση SQL Script runs the script after the warning.</summary>
     <Test>
     Public Sub SqlScriptIsRun()
