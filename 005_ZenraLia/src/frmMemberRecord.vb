@@ -105,6 +105,7 @@ Public Class frmMemberRecord
     ''' </summary>
     Private Sub ClearFields()
         cboPriceItems.SelectedIndex = 0
+        If Organization.Budget.BudgetYear > Date.Now.Year Then DateTo.Value = CDate("31/12/" & Organization.Budget.BudgetYear)
         DateFrom.Value = CDate("1/1/" & Organization.Budget.BudgetYear)
         If Date.Now.Year = Organization.Budget.BudgetYear Then
             DateTo.Value = Date.Now.ToString(FormatDateSimple)
