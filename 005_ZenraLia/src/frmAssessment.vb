@@ -19,7 +19,9 @@ Public Class frmAssessment
         Me.mIdBudget = IdBudget
         Me.ReportRendered = False
         ' The localization is loaded before InitializeComponent creates the viewer control.
-        Stimulsoft.Report.StiConfig.LoadLocalization(System.Reflection.Assembly.GetExecutingAssembly.GetManifestResourceStream("ZenraLia.grk.xml"))
+        Using rs As IO.Stream = System.Reflection.Assembly.GetExecutingAssembly.GetManifestResourceStream("ZenraLia.grk.xml")
+            Stimulsoft.Report.StiConfig.LoadLocalization(rs)
+        End Using
         ' This call is required by the Windows Form Designer.
         InitializeComponent()
         ' Add any initialization after the InitializeComponent() call.

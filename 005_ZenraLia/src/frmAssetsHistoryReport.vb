@@ -30,7 +30,9 @@ Public Class frmAssetsHistoryReport
 
         MdiParent = fMain
         Asm = System.Reflection.Assembly.GetExecutingAssembly
-        StiConfig.LoadLocalization(Asm.GetManifestResourceStream("ZenraLia.grk.xml"))
+        Using rs As IO.Stream = Asm.GetManifestResourceStream("ZenraLia.grk.xml")
+            StiConfig.LoadLocalization(rs)
+        End Using
         ' Print and Save stay disabled until LoadReport renders successfully.
         fMain.btnPrint.Enabled = False
         fMain.btnSave.Enabled = False

@@ -21,8 +21,9 @@ Public Class frmBillHistReport
     Private Sub frmBillHistReport_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         ReportRendered = False
         MdiParent = fMain
-        StiConfig.LoadLocalization(System.Reflection.Assembly.GetExecutingAssembly. _
-                   GetManifestResourceStream("ZenraLia.grk.xml"))
+        Using rs As IO.Stream = System.Reflection.Assembly.GetExecutingAssembly.GetManifestResourceStream("ZenraLia.grk.xml")
+            StiConfig.LoadLocalization(rs)
+        End Using
         ' Print and save stay off until FillOrgDetails has shown the report.
         fMain.btnPrint.Enabled = False
         fMain.btnSave.Enabled = False

@@ -61,7 +61,9 @@ Public Class frmBillsReport
         ReportRendered = False
         Me.KeyPreview = True
         Me.MdiParent = fMain
-        StiConfig.LoadLocalization(Assembly.GetExecutingAssembly.GetManifestResourceStream("ZenraLia.grk.xml"))
+        Using rs As IO.Stream = Assembly.GetExecutingAssembly.GetManifestResourceStream("ZenraLia.grk.xml")
+            StiConfig.LoadLocalization(rs)
+        End Using
         fMain.btnPrint.Enabled = False
         fMain.btnSave.Enabled = False
         LoadedForms.Add(Me, "fBillsReport")

@@ -23,7 +23,9 @@ Public Class frmBooksReport
 
         Me.MdiParent = fMain
 
-        StiConfig.LoadLocalization(Reflection.Assembly.GetExecutingAssembly.GetManifestResourceStream("ZenraLia.grk.xml"))
+        Using rs As IO.Stream = Reflection.Assembly.GetExecutingAssembly.GetManifestResourceStream("ZenraLia.grk.xml")
+            StiConfig.LoadLocalization(rs)
+        End Using
 
         ' These stay off until LoadReport has shown a report.
         fMain.btnPrint.Enabled = False

@@ -20,8 +20,9 @@ Public Class frmBorrowsReport
         ReportRendered = False
 
         Me.MdiParent = fMain
-        Stimulsoft.Report.StiConfig.LoadLocalization(System.Reflection.Assembly.GetExecutingAssembly().GetManifestResourceStream( _
-                    "ZenraLia.grk.xml"))
+        Using rs As IO.Stream = System.Reflection.Assembly.GetExecutingAssembly().GetManifestResourceStream("ZenraLia.grk.xml")
+            Stimulsoft.Report.StiConfig.LoadLocalization(rs)
+        End Using
         fMain.btnPrint.Enabled = False
         fMain.btnSave.Enabled = False
         ReportRendered = False

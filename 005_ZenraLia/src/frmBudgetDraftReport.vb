@@ -21,7 +21,9 @@ Public Class frmBudgetDraftReport
         mUsedFundsNew = UsedFundsNew
         ReportRendered = False
         'Set the language to Greek
-        Stimulsoft.Report.StiConfig.LoadLocalization(System.Reflection.Assembly.GetExecutingAssembly().GetManifestResourceStream("ZenraLia.grk.xml"))
+        Using rs As IO.Stream = System.Reflection.Assembly.GetExecutingAssembly().GetManifestResourceStream("ZenraLia.grk.xml")
+            Stimulsoft.Report.StiConfig.LoadLocalization(rs)
+        End Using
         InitializeComponent()
         AddHandler VW1.ClickSaveButton, New EventHandler(AddressOf ViwerHandler)
         AddHandler VW1.ClickPrintButton, New EventHandler(AddressOf ViwerHandler)

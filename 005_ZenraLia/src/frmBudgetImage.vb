@@ -35,7 +35,9 @@ Public Class frmBudgetImage
         ReportRendered = False
         ' Loaded before InitializeComponent, so the viewer controls are created after the
         ' localization is in place.
-        StiConfig.LoadLocalization(Reflection.Assembly.GetExecutingAssembly.GetManifestResourceStream("ZenraLia.grk.xml"))
+        Using rs As IO.Stream = Reflection.Assembly.GetExecutingAssembly.GetManifestResourceStream("ZenraLia.grk.xml")
+            StiConfig.LoadLocalization(rs)
+        End Using
 
         '''' This call is required by the Windows Form Designer.
         InitializeComponent()

@@ -21,7 +21,9 @@ Public Class frmBudgetReport
         mFromHistory = FromHistory
         ReportRendered = False
 
-        StiConfig.LoadLocalization(Reflection.Assembly.GetExecutingAssembly.GetManifestResourceStream("ZenraLia.grk.xml"))
+        Using rs As IO.Stream = Reflection.Assembly.GetExecutingAssembly.GetManifestResourceStream("ZenraLia.grk.xml")
+            StiConfig.LoadLocalization(rs)
+        End Using
 
         ' This call is required by the designer.
         InitializeComponent()

@@ -46,7 +46,9 @@ Public Class frmCashBook
         ' Greek viewer texts load from an embedded resource. The resource name must match the
         ' assembly's default namespace.
         Me.MdiParent = fMain
-        StiConfig.LoadLocalization(Assembly.GetExecutingAssembly.GetManifestResourceStream("ZenraLia.grk.xml"))
+        Using rs As IO.Stream = Assembly.GetExecutingAssembly.GetManifestResourceStream("ZenraLia.grk.xml")
+            StiConfig.LoadLocalization(rs)
+        End Using
         fMain.mnuCashBook.Enabled = False
         fMain.btnCashBook.Enabled = False
         fMain.btnPrint.Enabled = False

@@ -46,7 +46,9 @@ Public Class frmChargesReport
 
         Me.MdiParent = fMain
 
-        StiConfig.LoadLocalization([Assembly].GetExecutingAssembly.GetManifestResourceStream("ZenraLia.grk.xml"))
+        Using rs As IO.Stream = [Assembly].GetExecutingAssembly.GetManifestResourceStream("ZenraLia.grk.xml")
+            StiConfig.LoadLocalization(rs)
+        End Using
 
         fMain.btnPrint.Enabled = False
         fMain.btnSave.Enabled = False

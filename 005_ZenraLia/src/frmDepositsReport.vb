@@ -26,7 +26,9 @@ Public Class frmDepositsReport
         ReportRendered = False
         Me.MdiParent = myMod.fMain
         'Set lang attributes
-        StiConfig.LoadLocalization(System.Reflection.Assembly.GetExecutingAssembly.GetManifestResourceStream("ZenraLia.grk.xml"))        
+        Using rs As IO.Stream = System.Reflection.Assembly.GetExecutingAssembly.GetManifestResourceStream("ZenraLia.grk.xml")
+            StiConfig.LoadLocalization(rs)
+        End Using
         ' Print and Save stay disabled until LoadReport finishes rendering successfully.
         myMod.fMain.btnPrint.Enabled = False
         myMod.fMain.btnSave.Enabled = False

@@ -53,7 +53,9 @@ Public Class frmInOutReport
     MdiParent = fMain
 
     'Stimulsoft library settings
-    StiConfig.LoadLocalization(Reflection.Assembly.GetExecutingAssembly.GetManifestResourceStream("ZenraLia.grk.xml"))
+    Using rs As IO.Stream = Reflection.Assembly.GetExecutingAssembly.GetManifestResourceStream("ZenraLia.grk.xml")
+        StiConfig.LoadLocalization(rs)
+    End Using
 
     'Form controls settings
     fMain.mnuInOutReport.Enabled = False

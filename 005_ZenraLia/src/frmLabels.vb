@@ -73,7 +73,9 @@ Public Class frmLabels
     MdiParent = fMain
 
     'Stimulsoft library settings
-    StiConfig.LoadLocalization(Reflection.Assembly.GetExecutingAssembly.GetManifestResourceStream("ZenraLia.grk.xml"))
+    Using rs As IO.Stream = Reflection.Assembly.GetExecutingAssembly.GetManifestResourceStream("ZenraLia.grk.xml")
+        StiConfig.LoadLocalization(rs)
+    End Using
     fMain.btnPrint.Enabled = False
     fMain.btnSave.Enabled = False
     LoadedForms.Add(Me, "fLabels", Nothing, Nothing)

@@ -50,7 +50,9 @@ Public Class frmLogReport
         Me.MdiParent = fMain
 
         Dim myAssembly As [Reflection].Assembly = System.[Reflection].Assembly.GetExecutingAssembly()
-        StiConfig.LoadLocalization(myAssembly.GetManifestResourceStream("ZenraLia.grk.xml"))
+        Using rs As IO.Stream = myAssembly.GetManifestResourceStream("ZenraLia.grk.xml")
+            StiConfig.LoadLocalization(rs)
+        End Using
 
         ' Print and Save stay disabled until LoadReport renders, which also blocks the Ctrl+P and
         ' Ctrl+S shortcuts.

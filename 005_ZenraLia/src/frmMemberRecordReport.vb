@@ -38,7 +38,9 @@ Public Class frmMemberRecordReport
         Me.MdiParent = fMain
         ' Loads the Greek viewer texts from the embedded grk.xml resource before any report is
         ' built.
-        Stimulsoft.Report.StiConfig.LoadLocalization(System.Reflection.Assembly.GetExecutingAssembly().GetManifestResourceStream("ZenraLia.grk.xml"))
+        Using rs As IO.Stream = System.Reflection.Assembly.GetExecutingAssembly().GetManifestResourceStream("ZenraLia.grk.xml")
+            Stimulsoft.Report.StiConfig.LoadLocalization(rs)
+        End Using
         ' Print and Save stay disabled until LoadReports has shown a report.
         fMain.btnPrint.Enabled = False
         fMain.btnSave.Enabled = False

@@ -20,7 +20,9 @@ Public Class frmMovements
         Me.Text = "Έσοδα - Έξοδα"
 
         Me.MdiParent = fMain
-        Stimulsoft.Report.StiConfig.LoadLocalization(System.Reflection.Assembly.GetExecutingAssembly.GetManifestResourceStream("ZenraLia.grk.xml"))
+        Using rs As IO.Stream = System.Reflection.Assembly.GetExecutingAssembly.GetManifestResourceStream("ZenraLia.grk.xml")
+            Stimulsoft.Report.StiConfig.LoadLocalization(rs)
+        End Using
         ' The menu item stays disabled while this window is open and is re-enabled in FormClosing.
         fMain.mnuMovements.Enabled = False
         fMain.btnPrint.Enabled = False

@@ -29,7 +29,9 @@ Public Class frmPriceListReport
     Private Sub frmPriceListReport_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
         ReportRendered = False
         Me.MdiParent = fMain
-        Stimulsoft.Report.StiConfig.LoadLocalization(Reflection.Assembly.GetExecutingAssembly.GetManifestResourceStream("ZenraLia.grk.xml"))
+        Using rs As IO.Stream = Reflection.Assembly.GetExecutingAssembly.GetManifestResourceStream("ZenraLia.grk.xml")
+            Stimulsoft.Report.StiConfig.LoadLocalization(rs)
+        End Using
         ' Disabled here and enabled only after the compiled report is shown, so a load failure
         ' leaves them off.
         fMain.btnPrint.Enabled = False

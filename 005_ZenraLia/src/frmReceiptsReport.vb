@@ -58,7 +58,9 @@ Public Class frmReceiptsReport
         ReportRendered = False
         MdiParent = fMain
 
-        StiConfig.LoadLocalization(System.Reflection.Assembly.GetExecutingAssembly.GetManifestResourceStream("ZenraLia.grk.xml")) ' Greek translation
+        Using rs As IO.Stream = System.Reflection.Assembly.GetExecutingAssembly.GetManifestResourceStream("ZenraLia.grk.xml") ' Greek translation
+            StiConfig.LoadLocalization(rs)
+        End Using
         fMain.btnPrint.Enabled = False
         fMain.btnSave.Enabled = False
         LoadedForms.Add(Me, "fReceiptsReport", Nothing, Nothing)

@@ -40,7 +40,9 @@ Public Class frmReportView
     Public Sub New(ByVal ID As Long, ByVal ReportType As ReportTypes)
         mVoucherID = ID
         mReportType = ReportType
-        StiConfig.LoadLocalization(System.Reflection.Assembly.GetExecutingAssembly.GetManifestResourceStream("ZenraLia.grk.xml"))
+        Using rs As IO.Stream = System.Reflection.Assembly.GetExecutingAssembly.GetManifestResourceStream("ZenraLia.grk.xml")
+            StiConfig.LoadLocalization(rs)
+        End Using
 
         ' These labels cover the member table's built-in columns when a receipt field has no
         ' custom label.

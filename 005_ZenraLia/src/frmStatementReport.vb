@@ -34,7 +34,9 @@ Public Class frmStatementReport
         Me.MdiParent = fMain
         ' The viewer's Greek localization is loaded from an embedded resource before any report is
         ' shown.
-        StiConfig.LoadLocalization(System.Reflection.Assembly.GetExecutingAssembly().GetManifestResourceStream("ZenraLia.grk.xml"))
+        Using rs As IO.Stream = System.Reflection.Assembly.GetExecutingAssembly().GetManifestResourceStream("ZenraLia.grk.xml")
+            StiConfig.LoadLocalization(rs)
+        End Using
         fMain.btnPrint.Enabled = False
         fMain.btnSave.Enabled = False
         Call LoadedForms.Add(Me, "fStatementReport")

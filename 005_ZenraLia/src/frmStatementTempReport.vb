@@ -43,7 +43,9 @@ Public Class frmStatementTempReport
         MdiParent = fMain
         ' The embedded Greek localization is loaded before any report is shown, so the viewer's
         ' strings appear in Greek.
-        StiConfig.LoadLocalization(Reflection.Assembly.GetExecutingAssembly.GetManifestResourceStream("ZenraLia.grk.xml"))
+        Using rs As IO.Stream = Reflection.Assembly.GetExecutingAssembly.GetManifestResourceStream("ZenraLia.grk.xml")
+            StiConfig.LoadLocalization(rs)
+        End Using
         ' Both buttons stay disabled until LoadReports shows the report, so a failed load leaves
         ' nothing to print or save.
         fMain.btnPrint.Enabled = False

@@ -47,7 +47,9 @@ Public Class frmSupCustReport
     Private Sub frmSupCustReport_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Me.Text = "Κατάσταση προμηθευτών - πελατών"
         Me.MdiParent = fMain
-        StiConfig.LoadLocalization(System.Reflection.Assembly.GetExecutingAssembly.GetManifestResourceStream("ZenraLia.grk.xml"))
+        Using rs As IO.Stream = System.Reflection.Assembly.GetExecutingAssembly.GetManifestResourceStream("ZenraLia.grk.xml")
+            StiConfig.LoadLocalization(rs)
+        End Using
         fMain.mnuSumCustSup.Enabled = False
         fMain.btnPrint.Enabled = False
         fMain.btnSave.Enabled = False

@@ -26,7 +26,9 @@ Public Class frmWithdrawalsReport
     Private Sub frmWithdrawalsReport_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         ReportRendered = False
         Me.MdiParent = fMain
-        StiConfig.LoadLocalization([Assembly].GetExecutingAssembly().GetManifestResourceStream("ZenraLia.grk.xml"))
+        Using rs As IO.Stream = [Assembly].GetExecutingAssembly().GetManifestResourceStream("ZenraLia.grk.xml")
+            StiConfig.LoadLocalization(rs)
+        End Using
         fMain.btnPrint.Enabled = False
         fMain.btnSave.Enabled = False
         ReportRendered = False
