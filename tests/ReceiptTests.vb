@@ -110,6 +110,18 @@ Public Class ReceiptTests
         Assert.AreEqual(1, Query("SELECT COUNT(*) FROM ReceiptFields WHERE idTemplate = " & Id).Rows(0)(0))
     End Sub
 
+    ''' <summary>J125: a new template saved a second time is updated, not stored twice.</summary>
+    <Test>
+    Public Sub NewTemplateSavedTwiceIsOne()
+        Dim Before As Integer = CInt(Query("SELECT COUNT(*) FROM ReceiptTemplates").Rows(0)(0))
+        Dim D As frmReceptDesigner = NewDesigner()
+        FillTemplate(D, "Δύο αποθηκεύσεις", {"LastName"}, 5D)
+        D.Save()
+        Ctl(Of TextBox)(D, "txtSubTitle").Text = "Διορθωμένο"
+        D.Save()
+        Assert.AreEqual(Before + 1, CInt(Query("SELECT COUNT(*) FROM ReceiptTemplates").Rows(0)(0)))
+    End Sub
+
     ''' <summary>J125 rules: a template with no title, no member field and no money field is refused with all three reasons.</summary>
     <Test>
     Public Sub EmptyTemplateIsRefused()

@@ -463,6 +463,17 @@ Public Class VoucherTests
         StringAssert.Contains(CStr(IdOutcome), Text)
     End Sub
 
+    ''' <summary>J101: with a voucher's preview already open, Ακυρωτικό σημείωμα shows the note in that window.</summary>
+    <Test>
+    Public Sub CancellationNoteInOpenPreview()
+        Dim IdOutcome As Long = PayAPD(NewAPD("85"))
+        CancelVoucher(IdOutcome, "Λάθος δικαιούχος")
+        SelectRow(OpenVouchers(), "idOutcome", IdOutcome)
+        ContextClick(fVouchers, "mnuPrint")
+        ContextClick(fVouchers, "mnuCancelReport")
+        StringAssert.Contains("Λάθος δικαιούχος", ReportText())
+    End Sub
+
     ''' <summary>J102/J104: the cancellations index lists the payment cancellation and previews its note.</summary>
     <Test>
     Public Sub CancellationsIndex()
