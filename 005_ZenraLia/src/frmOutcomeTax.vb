@@ -712,6 +712,7 @@ Public Class frmOutcomeTax
                     cboOutcomeType.Items.Add(ci)
                 Next
                 cboOutcomeType.Enabled = True
+                cboChild.Enabled = False
             End If
         Else
             lblForecastRest.Text = ""
