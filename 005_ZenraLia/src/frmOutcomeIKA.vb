@@ -288,7 +288,7 @@ Public Class frmOutcomeIKA
         ' With the bill-date box unchecked there is no bill date and this check is skipped; Save
         ' then stores NULL.
         If DateBill.Checked Then
-            If DateOutcome.Value < DateBill.Value Then
+            If DateOutcome.Value.Date < DateBill.Value.Date Then
                 rslt = False
                 msg &= "Η ημερομηνία του παραστατικού είναι μεταγενέστερη του εντάλματος." & vbCrLf
             End If
