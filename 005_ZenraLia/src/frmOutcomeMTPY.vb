@@ -505,7 +505,7 @@ Public Class frmOutcomeMTPY
         'If bill date is entered assure that it is not later than the outcome date
         If DateBill.Checked Then
             ' A bill dated the same as the order passes; only a later bill date is rejected.
-            If DateOutcome.Value < DateBill.Value Then
+            If DateOutcome.Value.Date < DateBill.Value.Date Then
                 FieldsValid = False
                 ErrMSG = ErrMSG & "Η ημερομηνία του παραστατικού είναι μεταγενέστερη του εντάλματος." & vbNewLine
             End If
