@@ -261,7 +261,7 @@ Public Class frmOutcomeTaxTemp
         End If
         ' The invoice date may not be later than the order date. This is checked only when its
         ' checkbox is ticked.
-        If DateBill.Checked AndAlso DateOutcome.Value < DateBill.Value Then
+        If DateBill.Checked AndAlso DateOutcome.Value.Date < DateBill.Value.Date Then
             res = False
             msg &= "Η ημερομηνία του παραστατικού είναι μεταγενέστερη του εντάλματος." & vbNewLine
         End If
