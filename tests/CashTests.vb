@@ -454,6 +454,28 @@ Public Class CashTests
         Assert.AreEqual(0, Query("SELECT COUNT(*) FROM OutcomesTemp").Rows(0)(0))
     End Sub
 
+    ''' <summary>J91: the same line (12,34 € with 20% tax, so a tax of 2,468 stored as 2,47) added twice is caught as a duplicate.</summary>
+    <Test>
+    Public Sub PaymentDraftDuplicateAsked()
+        NewDataFileWithYear()
+        AddSupplier("Ηλεκτρική Α.Ε.")
+        fSupplier.Close()
+        fSuppliers.Close()
+        For Each Second As Boolean In {False, True}
+            NewOutcome("12,34")
+            Ctl(Of TextBox)(fOutcome, "txtTaxPercent").Text = "20"
+            Ctl(Of DateTimePicker)(fOutcome, "DateBill").Checked = True
+            Ctl(Of DateTimePicker)(fOutcome, "DateBill").Value = Ctl(Of DateTimePicker)(fOutcome, "DateOutcome").Value
+            Invoke(fOutcome, "CalculateTaxes")
+            Messages.Clear()
+            If Second Then Answer(DialogResult.No)
+            Ctl(Of Button)(fOutcome, "btnAddToTemp").PerformClick()
+            Pump()
+        Next
+        StringAssert.StartsWith("Υπάρχει στο πρόχειρο ήδη μία εγγραφή με τα ίδια ακριβώς στοιχεία.", String.Join(" | ", Messages))
+        Assert.AreEqual(1, Draft(fOutcome).Rows.Count)
+    End Sub
+
     ''' <summary>
     ''' Numbering: the start numbers set in Στοιχείων οργανισμού give the first income and payment
     ''' voucher numbers, the next ones follow, and the start numbers are then locked.
