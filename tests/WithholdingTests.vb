@@ -219,6 +219,19 @@ Public Class WithholdingTests
         Assert.AreEqual(Date.Now.Month, CInt(Scalar("SELECT StatmentMonth FROM tblTaxStatements WHERE idStatement = " & Id)))
     End Sub
 
+    ''' <summary>J181: the remittance voucher is saved with its document dated on the voucher's own day (date box ticked).</summary>
+    <Test>
+    Public Sub TaxVoucherWithSameDayDocument()
+        Pay(TaxSt, "Προμηθευτής Αυθημερόν")
+        Dim Before As Integer = CInt(Scalar("SELECT COUNT(*) FROM tblTaxStatements"))
+        If fTaxStatements IsNot Nothing Then fTaxStatements.Close()
+        Ctl(Of Button)(Open(TaxSt), "btnCreateStatement").PerformClick()
+        WaitFor(Function() fOutcomeTax IsNot Nothing AndAlso fOutcomeTax.Visible, 10, "frmOutcomeTax")
+        Ctl(Of DateTimePicker)(fOutcomeTax, "DateBill").Checked = True
+        SaveVoucher(fOutcomeTax)
+        Assert.AreEqual(Before + 1, CInt(Scalar("SELECT COUNT(*) FROM tblTaxStatements")), String.Join(" | ", Messages))
+    End Sub
+
     ''' <summary>J182: Επισκόπηση of a tax statement shows its companies table.</summary>
     <Test>
     Public Sub ViewTaxStatement()
