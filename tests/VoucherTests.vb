@@ -231,6 +231,17 @@ Public Class VoucherTests
         Assert.AreEqual(0, Errors.Count, String.Join("|", Errors))
     End Sub
 
+    ''' <summary>J106: an amount "έως" of one digit (9) leaves out a receipt of 30 €.</summary>
+    <Test>
+    Public Sub APDIndexAmountFilter()
+        Dim Id As Integer = NewAPD("30")
+        Dim Grid As DataGridView = OpenAPDs()
+        Ctl(Of TextBox)(fPDAs, "txtAmountTo").Text = "9"
+        Ctl(Of Button)(fPDAs, "btnSearch").PerformClick()
+        Pump()
+        Assert.IsFalse(Grid.Rows.Cast(Of DataGridViewRow).Any(Function(R) CInt(R.Cells("idAPD").Value) = Id))
+    End Sub
+
     ''' <summary>J107: Επισκόπηση shows the ΑΠ.Δ. with its supplier and amounts.</summary>
     <Test>
     Public Sub APDPrinted()
