@@ -48,7 +48,7 @@ Partial Public Class frmOutcome
 
         ' An unchecked DateBill means no bill date was given, so there is nothing to compare.
         If (DateBill.Checked) Then
-            If DateOutcome.Value < DateBill.Value Then
+            If DateOutcome.Value.Date < DateBill.Value.Date Then
                 FieldsValid = False
                 msg = msg & "Η ημερομηνία του παραστατικού είναι μεταγενέστερη του εντάλματος." & vbNewLine
             End If
@@ -143,7 +143,7 @@ Partial Public Class frmOutcome
                     DateBillInvalid = True
                     msg = msg & "Δεν έχετε επιλέξει ημερομηνία του παραστατικού." & vbNewLine
                 Else
-                    If DateBill.Value > DateOutcome.Value Then
+                    If DateBill.Value.Date > DateOutcome.Value.Date Then
                         FieldsValid = False
                         DateBillInvalid = True
                         msg = msg & "Η ημερομηνία του παραστατικού είναι μεταγενέστερη του εντάλματος." & vbNewLine
@@ -193,7 +193,7 @@ Partial Public Class frmOutcome
                         msg = msg & "Δεν έχετε επιλέξει ημερομηνία του παραστατικού." & vbNewLine
                     End If
                 Else
-                    If DateBill.Value > DateOutcome.Value Then
+                    If DateBill.Value.Date > DateOutcome.Value.Date Then
                         If Not DateBillInvalid Then
                             FieldsValid = False
                             msg = msg & "Η ημερομηνία του παραστατικού είναι μεταγενέστερη του εντάλματος." & vbNewLine
