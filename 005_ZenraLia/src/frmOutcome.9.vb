@@ -252,9 +252,13 @@ Partial Public Class frmOutcome
                     End If
                 End If
 
-                ' Only the cached remainder on the budget-code combo item changes here; this line
-                ' writes nothing to the database.
-                CType(Me.cboBudgetCodes.SelectedItem, cComboItem).Amount -= CDec(OutcomeAmount.ToString("0.00"))
+                ' Only the cached remainder on the charged code's combo item (the sub-chapter's under
+                ' a cumulator) changes here; this writes nothing to the database.
+                If CType(Me.cboBudgetCodes.SelectedItem, cComboItem).IsCumulator Then
+                    CType(Me.cboChild.SelectedItem, cComboItem).Amount -= CDec(OutcomeAmount.ToString("0.00"))
+                Else
+                    CType(Me.cboBudgetCodes.SelectedItem, cComboItem).Amount -= CDec(OutcomeAmount.ToString("0.00"))
+                End If
             Catch ex As Exception
                 Exc = ex.Message
             Finally
