@@ -57,7 +57,7 @@ Public Class frmBills
         'initialize variables
         SearchPanelClosed = 25
         ' Only the open height is scaled by DPIFactor.
-        SearchPanelOpen = 230 * DPIFactor
+        SearchPanelOpen = CInt(230 * DPIFactor)
         pnlTop.Height = SearchPanelOpen
         lnkSearchForm.Text = "Κριτήρα αναζήτησης παραστατικών (κάντε κλικ για απόκρυψη)"
 

@@ -75,7 +75,7 @@ Public Class frmReceiptIndex
         SearchPanelClosed = 25
         ' The open height matches the designer's 230 for pnlTop, scaled by DPIFactor. 25 is the
         ' height of the link strip pnlSearch, so closing leaves only the link visible.
-        SearchPanelOpen = 230 * DPIFactor
+        SearchPanelOpen = CInt(230 * DPIFactor)
         ' Rows are stacked 32 units apart, scaled the same way, so the buttons and cboCancelled
         ' line up under pnlAmount.
         pnlAmount.Top = pnlPeriod.Top + 32 * DPIFactor

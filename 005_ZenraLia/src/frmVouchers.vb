@@ -82,7 +82,7 @@ Public Class frmVouchers
         SearchPanelClosed = 25
         ' The open height and the 32-pixel row spacing below are scaled by DPIFactor. At factor 1
         ' the panel is 250 high.
-        SearchPanelOpen = 250 * DPIFactor
+        SearchPanelOpen = CInt(250 * DPIFactor)
         ' This must run before pnlOutcome moves, because it reads the outcome panel's designer
         ' position (161). The outcome panel then moves up onto the income panel (26), so the two
         ' overlap and SwitchPanels shows only one. At DPIFactor 1 the amount row lands at 193 and
