@@ -162,7 +162,7 @@ Public Class frmBills
         End If
 
         'amounts fields
-        If Trim(txtAmountFrom.Text).Length > 1 Then
+        If Trim(txtAmountFrom.Text).Length > 0 Then
             ' Decimal.ToString adds no group separator, so this turns the decimal comma into the
             ' point the SQL literal needs. For example, text 1234,5 becomes 1234.5.
             If sep = "," Then
@@ -179,7 +179,7 @@ Public Class frmBills
                 StrCriteria.Append(" AND B.Amount >= " & DecAmountFrom)
             End If
         End If
-        If Trim(txtAmountTo.Text).Length > 1 Then
+        If Trim(txtAmountTo.Text).Length > 0 Then
             If sep = "," Then
                 DecAmountTo = CDec(txtAmountTo.Text).ToString.Replace(".", "")
                 DecAmountTo = DecAmountTo.Replace(",", ".")
@@ -269,7 +269,7 @@ Public Class frmBills
         End If
 
         'amounts fields
-        If Trim(txtAmountFrom.Text).Length > 1 Then
+        If Trim(txtAmountFrom.Text).Length > 0 Then
             If sep = "," Then
                 DecAmountFrom = CDec(txtAmountFrom.Text).ToString.Replace(".", "")
                 DecAmountFrom = DecAmountFrom.Replace(",", ".")
@@ -282,7 +282,7 @@ Public Class frmBills
                 StrCriteria.Append(" AND Amount >= " & DecAmountFrom)
             End If
         End If
-        If Trim(txtAmountTo.Text).Length > 1 Then
+        If Trim(txtAmountTo.Text).Length > 0 Then
             If sep = "," Then
                 DecAmountTo = CDec(txtAmountTo.Text).ToString.Replace(".", "")
                 DecAmountTo = DecAmountTo.Replace(",", ".")

@@ -433,7 +433,7 @@ Public Class frmVouchers
         ' literal. Under a comma culture, "1.234,50" becomes 1234.50 through CDec, prints as
         ' "1234,50" and ends as "1234.50". Under a dot culture the value prints as "1234.50" and
         ' any commas are removed.
-        If Trim(txtAmountFrom.Text).Length > 1 Then
+        If Trim(txtAmountFrom.Text).Length > 0 Then
             If NFI = "," Then
                 StrAmFr = CDec(txtAmountFrom.Text).ToString.Replace(".", "")
                 StrAmFr = StrAmFr.Replace(",", ".")
@@ -459,7 +459,7 @@ Public Class frmVouchers
         End If
 
         ' Same conversion and same compared expressions as the lower bound above.
-        If Trim(txtAmountTo.Text).Length > 1 Then
+        If Trim(txtAmountTo.Text).Length > 0 Then
             If NFI = "," Then
                 StrAmTo = CDec(txtAmountTo.Text).ToString.Replace(".", "")
                 StrAmTo = StrAmTo.Replace(",", ".")
