@@ -1,4 +1,4 @@
-''' <summary>Budget and financial year (J151–J169), cash book and financial reports (J170–J177).</summary>
+''' <summary>Budget and financial year, cash book and financial reports.</summary>
 <TestFixture, Apartment(Threading.ApartmentState.STA), SetCulture("el-GR"), SetUICulture("el-GR")>
 Public Class BudgetTests
     ''' <summary>A data file with an active year of this calendar year, shared by the read-only report tests.</summary>
@@ -94,7 +94,7 @@ Public Class BudgetTests
 
     ' ---- R. Budget and financial year ----
 
-    ''' <summary>J166: Οικονομικών χρήσεων lists the years, creates the next one, refuses a second of the same year and the deletion of the year in use, deletes a draft one.</summary>
+    ''' <summary>Οικονομικών χρήσεων lists the years, creates the next one, refuses a second of the same year and the deletion of the year in use, deletes a draft one.</summary>
     <Test>
     Public Sub FinancialYearsAreCreatedListedAndDeleted()
         OpenShared()
@@ -122,7 +122,7 @@ Public Class BudgetTests
         Assert.IsNotNull(SharedAFM, "the deleted year's codes are left")
     End Sub
 
-    ''' <summary>J167: Κεφαλαίων προϋπολογισμού adds, renames and deletes a code; refuses an empty or repeated code and the deletion of a code in use.</summary>
+    ''' <summary>Κεφαλαίων προϋπολογισμού adds, renames and deletes a code; refuses an empty or repeated code and the deletion of a code in use.</summary>
     <Test>
     Public Sub ChartCodesAreAddedEditedAndDeleted()
         OpenShared()
@@ -156,14 +156,14 @@ Public Class BudgetTests
         NoErrors()
     End Sub
 
-    ''' <summary>J154: the codes copied from the chart are pasted into a new year (all the chart's non-cumulator codes).</summary>
+    ''' <summary>The codes copied from the chart are pasted into a new year (all the chart's non-cumulator codes).</summary>
     <Test>
     Public Sub ChartCodesArePastedIntoANewYear()
         NewDataFileWithYear(Activate:=False, Forecasts:=False)
         Assert.AreEqual(Scalar("SELECT COUNT(*) FROM tblBudgetDrawing WHERE isCumulator=0"), Scalar("SELECT COUNT(*) FROM tblBudgetCodes WHERE idBudget=" & Organization.Budget.IdBudget))
     End Sub
 
-    ''' <summary>J151: a draft year's forecasts (Κατάρτιση προϋπολογισμού) are saved only when balanced and not negative.</summary>
+    ''' <summary>A draft year's forecasts (Κατάρτιση προϋπολογισμού) are saved only when balanced and not negative.</summary>
     <Test>
     Public Sub DraftForecastsAreSavedOnlyWhenBalanced()
         NewDataFileWithYear(Activate:=False, Forecasts:=False)
@@ -188,7 +188,7 @@ Public Class BudgetTests
         Assert.AreEqual(600, Scalar("SELECT SUM(AmountForecast) FROM tblBudgetCodes WHERE idDrawingBudget=" & Outcome("idDrawingBudget")))
     End Sub
 
-    ''' <summary>J152: a code is removed from a draft year.</summary>
+    ''' <summary>A code is removed from a draft year.</summary>
     <Test>
     Public Sub CodeIsRemovedFromDraftYear()
         NewDataFileWithYear(Activate:=False, Forecasts:=False)
@@ -202,7 +202,7 @@ Public Class BudgetTests
         Assert.AreEqual(Before - 1, CType(Field(F, "tblCodes"), DataTable).Rows.Count)
     End Sub
 
-    ''' <summary>J153: Μηδενισμός όλων zeroes every forecast of a draft year, saved with J151.</summary>
+    ''' <summary>Μηδενισμός όλων zeroes every forecast of a draft year, saved with the forecasts' save.</summary>
     <Test>
     Public Sub DraftForecastsAreZeroed()
         NewDataFileWithYear(Activate:=False)
@@ -213,7 +213,7 @@ Public Class BudgetTests
         Assert.AreEqual(0, Scalar("SELECT SUM(AmountForecast) FROM tblBudgetCodes"))
     End Sub
 
-    ''' <summary>J155: Επισκόπηση προϋπολογισμού shows the year's codes and forecasts.</summary>
+    ''' <summary>Επισκόπηση προϋπολογισμού shows the year's codes and forecasts.</summary>
     <Test>
     Public Sub BudgetPreviewShowsCodes()
         OpenShared()
@@ -248,7 +248,7 @@ Public Class BudgetTests
         Expect("Η τροποποίηση του προϋπολογισμού ολοκληρώθηκε επιτυχώς.")
     End Sub
 
-    ''' <summary>J156: Τροποποίηση προϋπολογισμού raises two forecasts and records the decision.</summary>
+    ''' <summary>Τροποποίηση προϋπολογισμού raises two forecasts and records the decision.</summary>
     <Test>
     Public Sub BudgetIsModified()
         NewDataFileWithYear()
@@ -259,7 +259,7 @@ Public Class BudgetTests
         Assert.AreEqual(1, Scalar("SELECT COUNT(*) FROM BudgetsHistory"))
     End Sub
 
-    ''' <summary>J157/J158: after a modification the modification history and the earlier version of the budget are shown.</summary>
+    ''' <summary>After a modification the modification history and the earlier version of the budget are shown.</summary>
     <Test>
     Public Sub ModificationHistoryIsShown()
         Dim AFM As String = NewDataFileWithYear()
@@ -280,7 +280,7 @@ Public Class BudgetTests
         StringAssert.Contains("Συνδρομές μελών", Shown(fBudgetReport))
     End Sub
 
-    ''' <summary>J159/J160: next year's draft (Μεταφορά όλων, save) lands in the forecasts file, and its report shows.</summary>
+    ''' <summary>Next year's draft (Μεταφορά όλων, save) lands in the forecasts file, and its report shows.</summary>
     <Test>
     Public Sub NextYearIsDrafted()
         OpenShared()
@@ -296,7 +296,7 @@ Public Class BudgetTests
         StringAssert.Contains("Συνδρομές μελών", Shown(fBudgetDraftReport))
     End Sub
 
-    ''' <summary>J161: Πρόχειρος απολογισμός shows the outcomes, incomes and assessment of the active year.</summary>
+    ''' <summary>Πρόχειρος απολογισμός shows the outcomes, incomes and assessment of the active year.</summary>
     <Test>
     Public Sub ProvisionalAssessmentIsShown()
         OpenShared()
@@ -307,7 +307,7 @@ Public Class BudgetTests
         StringAssert.Contains("Συνδρομές μελών", Shown(F))
     End Sub
 
-    ''' <summary>J164/J162/J163: a past active year is closed through the rest analysis; then the assessment and the analysis are shown.</summary>
+    ''' <summary>A past active year is closed through the rest analysis; then the assessment and the analysis are shown.</summary>
     <Test>
     Public Sub PastYearIsClosed()
         NewDataFileWithYear(Year:=Now.Year - 1)
@@ -331,8 +331,8 @@ Public Class BudgetTests
     End Sub
 
     ''' <summary>
-    ''' J165 (and the rule of J164): Εργαλεία → Ενεργοποίηση, offered for a draft year only, marks the
-    ''' year active and opens the cash desk; the current year cannot be closed.
+    ''' Εργαλεία → Ενεργοποίηση, offered for a draft year only, marks the year active and opens the
+    ''' cash desk; the current year cannot be closed.
     ''' </summary>
     <Test>
     Public Sub YearIsActivated()
@@ -351,7 +351,7 @@ Public Class BudgetTests
         Assert.IsFalse(CType(Field(fMain, "mnuCloseBudget"), ToolStripMenuItem).Enabled)
     End Sub
 
-    ''' <summary>J168: codes ticked in Κωδικοί συγκεντρωτικών καταστάσεων are saved as used in sums.</summary>
+    ''' <summary>Codes ticked in Κωδικοί συγκεντρωτικών καταστάσεων are saved as used in sums.</summary>
     <Test>
     Public Sub SumCodesAreSaved()
         OpenShared()
@@ -386,7 +386,7 @@ Public Class BudgetTests
         Assert.AreEqual(Count, Tree.SelectedNode.Nodes.Count)
     End Sub
 
-    ''' <summary>J169, J177: all income codes pasted onto "Συνδρομές μελών" and all outcome codes onto "Λειτουργικά έξοδα"; Κατάσταση εσόδων - εξόδων shows the vouchers' sums on those rows.</summary>
+    ''' <summary>All income codes pasted onto "Συνδρομές μελών" and all outcome codes onto "Λειτουργικά έξοδα"; Κατάσταση εσόδων - εξόδων shows the vouchers' sums on those rows.</summary>
     <Test>
     Public Sub CodesAreGroupedUnderALabel()
         OpenShared()
@@ -403,7 +403,7 @@ Public Class BudgetTests
 
     ' ---- S. Cash book and financial reports ----
 
-    ''' <summary>J170: Βιβλίο ταμείου opens with its incomes and outcomes reports.</summary>
+    ''' <summary>Βιβλίο ταμείου opens with its incomes and outcomes reports.</summary>
     <Test>
     Public Sub CashBookIsShown()
         OpenShared()
@@ -412,7 +412,7 @@ Public Class BudgetTests
         Assert.IsNotEmpty(Shown(F))
     End Sub
 
-    ''' <summary>J171: Έσοδα - Έξοδα opens with its report.</summary>
+    ''' <summary>Έσοδα - Έξοδα opens with its report.</summary>
     <Test>
     Public Sub MovementsAreShown()
         OpenShared()
@@ -421,7 +421,7 @@ Public Class BudgetTests
         StringAssert.Contains("ΚΙΝΗΣΕΙΣ ΟΙΚ. ΕΤΟΥΣ " & Now.Year, Shown(F))
     End Sub
 
-    ''' <summary>J172: Δαπάνες μονάδων runs its report.</summary>
+    ''' <summary>Δαπάνες μονάδων runs its report.</summary>
     <Test>
     Public Sub LaborOutcomesAreShown()
         OpenShared()
@@ -432,7 +432,7 @@ Public Class BudgetTests
         Assert.IsNotEmpty(Shown(F))
     End Sub
 
-    ''' <summary>J173: Κινήσεις κατά αιτιολογία runs its report for incomes and outcomes.</summary>
+    ''' <summary>Κινήσεις κατά αιτιολογία runs its report for incomes and outcomes.</summary>
     <Test>
     Public Sub MovesByReasonAreShown()
         OpenShared()
@@ -445,7 +445,7 @@ Public Class BudgetTests
         Assert.IsNotEmpty(Shown(F))
     End Sub
 
-    ''' <summary>J176: Κατάσταση προμηθευτών - πελατών opens with its two reports.</summary>
+    ''' <summary>Κατάσταση προμηθευτών - πελατών opens with its two reports.</summary>
     <Test>
     Public Sub SuppliersCustomersSummaryIsShown()
         OpenShared()
@@ -454,7 +454,7 @@ Public Class BudgetTests
         Assert.IsNotEmpty(Shown(F))
     End Sub
 
-    ''' <summary>J177: Κατάσταση εσόδων - εξόδων shows the grouping labels.</summary>
+    ''' <summary>Κατάσταση εσόδων - εξόδων shows the grouping labels.</summary>
     <Test>
     Public Sub InOutStatementIsShown()
         OpenShared()

@@ -1,4 +1,4 @@
-''' <summary>Suppliers, lookup lists, income and payment vouchers (jobs J69–J92), behind the licence check.</summary>
+''' <summary>Suppliers, lookup lists, income and payment vouchers, behind the licence check.</summary>
 <TestFixture, Apartment(Threading.ApartmentState.STA)>
 Public Class CashTests
     <SetUp>
@@ -47,7 +47,7 @@ Public Class CashTests
         Pump(50)
     End Sub
 
-    ''' <summary>J69: the list opens from the toolbar button and its search filters by title and by ΑΦΜ.</summary>
+    ''' <summary>The list opens from the toolbar button and its search filters by title and by ΑΦΜ.</summary>
     <Test>
     Public Sub SuppliersListSearches()
         Connect(NewDataFile())
@@ -64,7 +64,7 @@ Public Class CashTests
         Assert.AreEqual("Ηλεκτρική Α.Ε.", Grid().Rows.Cast(Of DataGridViewRow).Single().Cells("Title").Value)
     End Sub
 
-    ''' <summary>J70: New on the list opens frmSupplier (typed profession created); a double click edits the row.</summary>
+    ''' <summary>New on the list opens frmSupplier (typed profession created); a double click edits the row.</summary>
     <Test>
     Public Sub SupplierCreatedAndEdited()
         Connect(NewDataFile())
@@ -85,7 +85,7 @@ Public Class CashTests
         Assert.AreEqual("Ηλεκτρική Β.Ε.", Grid().Rows(0).Cells("Title").Value)
     End Sub
 
-    ''' <summary>J71: toolbar Διαγραφή on the list deletes the chosen unused supplier after confirmation.</summary>
+    ''' <summary>Toolbar Διαγραφή on the list deletes the chosen unused supplier after confirmation.</summary>
     <Test>
     Public Sub SupplierDeleted()
         Connect(NewDataFile())
@@ -119,19 +119,19 @@ Public Class CashTests
     End Sub
 
     ''' <summary>
-    ''' J75–J77, J80–J86: a lookup list from its menu item (disabled while open): Νέο... then typing
+    ''' A lookup list from its menu item (disabled while open): Νέο... then typing
     ''' a name creates it, Επεξεργασία renames it, Διαγραφή deletes it.
     ''' </summary>
-    <TestCase("mnuSupplierCategories", "LookupSupplierCategories", "Title", TestName:="J75 professions")>
-    <TestCase("mnuFundSources", "LookupFundSources", "Title", TestName:="J76 fund-balance names")>
-    <TestCase("mnuIncomeSources", "LookupIncomeSources", "Title", TestName:="J77 income sources")>
-    <TestCase("mnuInvoiceTypes", "LookupInvoiceTypes", "Title", TestName:="J80 invoice types")>
-    <TestCase("mnuBankAccounts", "BankAccounts", "BankAccount", TestName:="J81 bank accounts")>
-    <TestCase("mnuAssetStates", "LookupAssetStates", "Label", TestName:="J82 asset states")>
-    <TestCase("mnuAssetSources", "LookupAssetSources", "Label", TestName:="J83 asset sources")>
-    <TestCase("mnuAssetCategories", "LookupAssetCategory", "Label", TestName:="J84 asset categories")>
-    <TestCase("mnuAuthors", "LookupAuthors", "Label", TestName:="J85 authors")>
-    <TestCase("mnuTags", "LookupBookTags", "Label", TestName:="J86 tags")>
+    <TestCase("mnuSupplierCategories", "LookupSupplierCategories", "Title", TestName:="professions")>
+    <TestCase("mnuFundSources", "LookupFundSources", "Title", TestName:="fund-balance names")>
+    <TestCase("mnuIncomeSources", "LookupIncomeSources", "Title", TestName:="income sources")>
+    <TestCase("mnuInvoiceTypes", "LookupInvoiceTypes", "Title", TestName:="invoice types")>
+    <TestCase("mnuBankAccounts", "BankAccounts", "BankAccount", TestName:="bank accounts")>
+    <TestCase("mnuAssetStates", "LookupAssetStates", "Label", TestName:="asset states")>
+    <TestCase("mnuAssetSources", "LookupAssetSources", "Label", TestName:="asset sources")>
+    <TestCase("mnuAssetCategories", "LookupAssetCategory", "Label", TestName:="asset categories")>
+    <TestCase("mnuAuthors", "LookupAuthors", "Label", TestName:="authors")>
+    <TestCase("mnuTags", "LookupBookTags", "Label", TestName:="tags")>
     Public Sub LookupListEdited(ByVal MenuName As String, ByVal Table As String, ByVal Column As String)
         Connect(NewDataFile())
         Dim F As frmLookups = OpenLookup(MenuName)
@@ -258,7 +258,7 @@ Public Class CashTests
         Invoke(F, "txtAmount_Leave", Nothing, EventArgs.Empty)
     End Sub
 
-    ''' <summary>J90/J74: a new payment voucher: supplier from the "…" picker, typed reason and invoice type, saved.</summary>
+    ''' <summary>A new payment voucher: supplier from the "…" picker, typed reason and invoice type, saved.</summary>
     <Test>
     Public Sub PaymentVoucherIssued()
         NewDataFileWithYear()
@@ -284,7 +284,7 @@ Public Class CashTests
         Pump(50)
     End Sub
 
-    ''' <summary>J78: Αιτιολογιών ενταλμάτων είσπραξης → Νέο... opens frmIncomeReason; the reason is bound to its chapter and flags.</summary>
+    ''' <summary>Αιτιολογιών ενταλμάτων είσπραξης → Νέο... opens frmIncomeReason; the reason is bound to its chapter and flags.</summary>
     <Test>
     Public Sub IncomeReasonCreated()
         NewDataFileWithYear()
@@ -306,7 +306,7 @@ Public Class CashTests
         Assert.AreEqual("Κατάλογο Προμηθευτών - Πελατών", Item.SubItems(1).Text)
     End Sub
 
-    ''' <summary>J79: Αιτιολογιών ενταλμάτων πληρωμής → Νέο... opens frmOutcomeReason; the reason is bound to its chapter.</summary>
+    ''' <summary>Αιτιολογιών ενταλμάτων πληρωμής → Νέο... opens frmOutcomeReason; the reason is bound to its chapter.</summary>
     <Test>
     Public Sub OutcomeReasonCreated()
         NewDataFileWithYear()
@@ -335,7 +335,7 @@ Public Class CashTests
         Return fIncome
     End Function
 
-    ''' <summary>J87: a new income voucher with a typed new source (created in LookupIncomeSources), saved.</summary>
+    ''' <summary>A new income voucher with a typed new source (created in LookupIncomeSources), saved.</summary>
     <Test>
     Public Sub IncomeVoucherIssued()
         NewDataFileWithYear()
@@ -352,7 +352,7 @@ Public Class CashTests
     End Sub
 
     ''' <summary>
-    ''' J89/J74: a new customer reason from inside the voucher (frmIncomeReason), selected at once; the
+    ''' A new customer reason from inside the voucher (frmIncomeReason), selected at once; the
     ''' customer comes from the "…" picker (SetSupplier → SetCustomer) and is saved with the voucher.
     ''' </summary>
     <Test>
@@ -394,7 +394,7 @@ Public Class CashTests
         WaitFor(Function() Messages.Count > 0 AndAlso Messages.Last().StartsWith(Done), 60, Done)
     End Sub
 
-    ''' <summary>J88: two income lines added to the draft, the draft saved and reopened, then all issued at once.</summary>
+    ''' <summary>Two income lines added to the draft, the draft saved and reopened, then all issued at once.</summary>
     <Test>
     Public Sub IncomeDraftIssued()
         NewDataFileWithYear()
@@ -431,7 +431,7 @@ Public Class CashTests
         Assert.AreEqual(1, Query("SELECT COUNT(*) FROM tblLog WHERE Action=" & CInt(UserActions.CreateIncomesFromTemp)).Rows(0)(0))
     End Sub
 
-    ''' <summary>J91: two payment lines added to the draft, saved and reopened, then all issued at once.</summary>
+    ''' <summary>Two payment lines added to the draft, saved and reopened, then all issued at once.</summary>
     <Test>
     Public Sub PaymentDraftIssued()
         NewDataFileWithYear()
@@ -616,7 +616,7 @@ Public Class CashTests
     End Sub
 
     ''' <summary>
-    ''' J92: a bill (Ταμείο → Παραστατικό, its supplier made meanwhile in frmSupplier, which tells the
+    ''' A bill (Ταμείο → Παραστατικό, its supplier made meanwhile in frmSupplier, which tells the
     ''' open bill) paid in part from the bills draft; the next voucher for it shows the payment history.
     ''' </summary>
     <Test>

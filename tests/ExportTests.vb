@@ -1,9 +1,9 @@
 Imports System.ComponentModel
 
 ''' <summary>
-''' Batch export and print of vouchers and expense receipts through frmExporter (J96, J97, J108,
-''' J109) and the statistics groups and report of frmMovementsAnalisys (J174, J175), in one data
-''' file with an active year, two income vouchers and two ΑΠ.Δ.
+''' Batch export and print of vouchers and expense receipts through frmExporter and the statistics
+''' groups and report of frmMovementsAnalisys, in one data file with an active year, two income
+''' vouchers and two ΑΠ.Δ.
 ''' </summary>
 <TestFixture, Apartment(Threading.ApartmentState.STA)>
 Public Class ExportTests
@@ -154,7 +154,7 @@ Public Class ExportTests
 #End Region
 
 #Region "L/M. Batch export and print"
-    ''' <summary>J96: Εξαγωγή σε PDF of the income vouchers writes Income_&lt;id&gt;.pdf for each, with its amount.</summary>
+    ''' <summary>Εξαγωγή σε PDF of the income vouchers writes Income_&lt;id&gt;.pdf for each, with its amount.</summary>
     <Test>
     Public Sub VouchersExported()
         OpenIncomeVouchers()
@@ -173,7 +173,7 @@ Public Class ExportTests
         Next
         Directory.Delete(Dir, True)
     End Sub
-    ''' <summary>J97: Εκτύπωση of the income vouchers: the printer dialog, the confirmation naming the count, each voucher sent to the printer.</summary>
+    ''' <summary>Εκτύπωση of the income vouchers: the printer dialog, the confirmation naming the count, each voucher sent to the printer.</summary>
     <Test>
     Public Sub VouchersPrinted()
         OpenIncomeVouchers()
@@ -199,7 +199,7 @@ Public Class ExportTests
         End If
     End Sub
 
-    ''' <summary>J108: Εξαγωγή σε PDF of the ΑΠ.Δ. writes APD_&lt;id&gt;.pdf for each, with its supplier.</summary>
+    ''' <summary>Εξαγωγή σε PDF of the ΑΠ.Δ. writes APD_&lt;id&gt;.pdf for each, with its supplier.</summary>
     <Test>
     Public Sub APDsExported()
         OpenAPDs()
@@ -218,7 +218,7 @@ Public Class ExportTests
         Directory.Delete(Dir, True)
     End Sub
 
-    ''' <summary>J109: Εκτύπωση of the ΑΠ.Δ.: the printer dialog, the confirmation naming the count, each one sent to the printer.</summary>
+    ''' <summary>Εκτύπωση of the ΑΠ.Δ.: the printer dialog, the confirmation naming the count, each one sent to the printer.</summary>
     <Test>
     Public Sub APDsPrinted()
         OpenAPDs()
@@ -262,7 +262,7 @@ Public Class ExportTests
         Return Group
     End Function
 
-    ''' <summary>J174: a new income group with two codes pasted in is stored and shown under its node; the codes leave the list.</summary>
+    ''' <summary>A new income group with two codes pasted in is stored and shown under its node; the codes leave the list.</summary>
     <Test>
     Public Sub StatisticsGroupDefined()
         Dim Group As TreeNode = DefineGroup("Συνδρομές", Function(I) I.Index < 2 AndAlso Not I.SubItems(1).Text.Contains("Δωρεές"))
@@ -274,7 +274,7 @@ Public Class ExportTests
         Assert.IsFalse(Rows.Rows.Cast(Of DataRow).Any(Function(R) Listed.Contains(CInt(R("idDrawingBudget")))))
     End Sub
 
-    ''' <summary>J175: Εκτέλεση αναφοράς for this year's incomes shows the group with its vouchers' total.</summary>
+    ''' <summary>Εκτέλεση αναφοράς for this year's incomes shows the group with its vouchers' total.</summary>
     <Test>
     Public Sub StatisticsReportShown()
         DefineGroup("Δωρεές και χορηγίες", Function(I) I.SubItems(1).Text.Contains("Δωρεές"))

@@ -1,4 +1,4 @@
-''' <summary>The friends list (jobs J54–J66): the members' forms opened for friends from the main window's friends menu.</summary>
+''' <summary>The friends list: the members' forms opened for friends from the main window's friends menu.</summary>
 <TestFixture, Apartment(Threading.ApartmentState.STA)>
 Public Class FriendTests
     Const Reason As String = "Εισφορά φίλων"
@@ -120,7 +120,7 @@ Public Class FriendTests
         Return Index
     End Function
 
-    ''' <summary>J54: a photo chosen in the friend's photo window is stored as frn_&lt;id&gt;.jpg on save, and removed.</summary>
+    ''' <summary>A photo chosen in the friend's photo window is stored as frn_&lt;id&gt;.jpg on save, and removed.</summary>
     <Test>
     Public Sub FriendPhoto()
         Dim Jpg As String = Path.Combine(Path.GetTempPath(), "zr-friend.jpg")
@@ -163,7 +163,7 @@ Public Class FriendTests
         Assert.AreEqual("Αίτηση", Docs.Items(0).Text)
     End Sub
 
-    ''' <summary>J56: a friends' fee ticked on the friend's form with its own start date is kept in FriendPrices.</summary>
+    ''' <summary>A friends' fee ticked on the friend's form with its own start date is kept in FriendPrices.</summary>
     <Test, Category("Year")>
     Public Sub FriendFeeWithStartDate()
         FriendFee("Ετήσια εισφορά φίλων", 20)
@@ -182,7 +182,7 @@ Public Class FriendTests
         Assert.AreEqual(0, Query("SELECT COUNT(*) FROM MemberPrices").Rows(0)(0))
     End Sub
 
-    ''' <summary>J59: the friends list report shows the friends of the last search.</summary>
+    ''' <summary>The friends list report shows the friends of the last search.</summary>
     <Test>
     Public Sub FriendsReport()
         Dim Index As frmMembersIndex = OpenIndex()
@@ -193,7 +193,7 @@ Public Class FriendTests
         StringAssert.Contains("Αναφοράς", ReportText(fFriendsReport))
     End Sub
 
-    ''' <summary>J60: labels for the friends of the last search.</summary>
+    ''' <summary>Labels for the friends of the last search.</summary>
     <Test>
     Public Sub FriendLabels()
         Dim Index As frmMembersIndex = OpenIndex()
@@ -204,7 +204,7 @@ Public Class FriendTests
         StringAssert.Contains("Οδός Φίλων 7", ReportText(fLabels))
     End Sub
 
-    ''' <summary>J61/J62: the friend's card shows manual charges (usp_SaveCharge, isMember=0) in the due amount; one is edited, one deleted.</summary>
+    ''' <summary>The friend's card shows manual charges (usp_SaveCharge, isMember=0) in the due amount; one is edited, one deleted.</summary>
     <Test, Category("Year")>
     Public Sub ChargesOnFriendRecord()
         ChargedFriend("Χρεώσεων", "10")
@@ -230,7 +230,7 @@ Public Class FriendTests
         Assert.AreEqual(0, Query("SELECT COUNT(*) FROM Charges WHERE isMember=1").Rows(0)(0))
     End Sub
 
-    ''' <summary>J63: the ledger of the listed friends shows each friend's charges.</summary>
+    ''' <summary>The ledger of the listed friends shows each friend's charges.</summary>
     <Test, Category("Year")>
     Public Sub LedgerOfListedFriends()
         Dim Index As frmMembersIndex = ChargedFriend("Καθολικού", "15")
@@ -241,7 +241,7 @@ Public Class FriendTests
         StringAssert.Contains("15", Text)
     End Sub
 
-    ''' <summary>J64: the summary of friend charges for a period.</summary>
+    ''' <summary>The summary of friend charges for a period.</summary>
     <Test, Category("Year")>
     Public Sub FriendChargesSummary()
         Dim Index As frmMembersIndex = ChargedFriend("Συγκεντρωτικής", "25")
@@ -251,7 +251,7 @@ Public Class FriendTests
         StringAssert.Contains("Συγκεντρωτικής", ReportText(fChargesReport, "vwStatement"))
     End Sub
 
-    ''' <summary>J65: friends' fees copied in the price list are pasted onto the selected friends (FriendPrices).</summary>
+    ''' <summary>Friends' fees copied in the price list are pasted onto the selected friends (FriendPrices).</summary>
     <Test, Category("Year")>
     Public Sub PasteFeesOntoFriends()
         Dim Index As frmMembersIndex = OpenIndex()
@@ -272,7 +272,7 @@ Public Class FriendTests
         Assert.AreEqual(0, Query("SELECT COUNT(*) FROM MemberPrices").Rows(0)(0))
     End Sub
 
-    ''' <summary>J66: unticking a column in the friends list's settings hides it in the grid.</summary>
+    ''' <summary>Unticking a column in the friends list's settings hides it in the grid.</summary>
     <Test>
     Public Sub ChooseFriendsColumns()
         Dim Index As frmMembersIndex = OpenIndex()

@@ -1,4 +1,4 @@
-''' <summary>Members and friends registers (jobs J33–J68) and the fees price list (J146–J150).</summary>
+''' <summary>Members and friends registers and the fees price list.</summary>
 <TestFixture, Apartment(Threading.ApartmentState.STA)>
 Public Class MemberTests
     <SetUp>
@@ -65,7 +65,7 @@ Public Class MemberTests
         Ctl(Of CheckBox)(F, "REQTXT" & Name).Checked = Required
     End Sub
 
-    ''' <summary>J33/J34: a new member is saved from the register's New, found by its surname, edited from the grid.</summary>
+    ''' <summary>A new member is saved from the register's New, found by its surname, edited from the grid.</summary>
     <Test>
     Public Sub CreateSearchAndEditMember()
         Dim Index As frmMembersIndex = OpenIndex()
@@ -83,7 +83,7 @@ Public Class MemberTests
         Assert.AreEqual("2101234567", Query("SELECT Phone FROM tblMembers WHERE LastName='Δοκιμάκης'").Rows(0)(0))
     End Sub
 
-    ''' <summary>J35: only the member with the highest number can be deleted.</summary>
+    ''' <summary>Only the member with the highest number can be deleted.</summary>
     <Test>
     Public Sub DeleteOnlyTheLastMember()
         Dim Index As frmMembersIndex = OpenIndex()
@@ -100,7 +100,7 @@ Public Class MemberTests
         Assert.AreEqual(1, Grid.Rows.Count)
     End Sub
 
-    ''' <summary>J36: a photo chosen in the photo window is stored as mem_&lt;id&gt;.jpg on save, and removed with its link.</summary>
+    ''' <summary>A photo chosen in the photo window is stored as mem_&lt;id&gt;.jpg on save, and removed with its link.</summary>
     <Test>
     Public Sub MemberPhoto()
         Dim Jpg As String = Path.Combine(Path.GetTempPath(), "zr-photo.jpg")
@@ -130,7 +130,7 @@ Public Class MemberTests
         Assert.IsFalse(File.Exists(Stored))
     End Sub
 
-    ''' <summary>J41: the register's report shows the members of the last search.</summary>
+    ''' <summary>The register's report shows the members of the last search.</summary>
     <Test>
     Public Sub MembersReport()
         Dim Index As frmMembersIndex = OpenIndex()
@@ -141,7 +141,7 @@ Public Class MemberTests
         StringAssert.Contains("Αναφοράς", ReportText(fMembersReport))
     End Sub
 
-    ''' <summary>J42: labels for the members of the last search.</summary>
+    ''' <summary>Labels for the members of the last search.</summary>
     <Test>
     Public Sub MemberLabels()
         Dim Index As frmMembersIndex = OpenIndex()
@@ -152,7 +152,7 @@ Public Class MemberTests
         StringAssert.Contains("Οδός Ετικετών 5", ReportText(fLabels))
     End Sub
 
-    ''' <summary>J48: unticking a column in the settings hides it in the grid.</summary>
+    ''' <summary>Unticking a column in the settings hides it in the grid.</summary>
     <Test>
     Public Sub ChooseRegisterColumns()
         Dim Index As frmMembersIndex = OpenIndex()
@@ -169,7 +169,7 @@ Public Class MemberTests
         Assert.IsFalse(Grid.Columns("Email").Visible)
     End Sub
 
-    ''' <summary>J50: a designed field with ΑΦΜ validation appears on the member form; an invalid ΑΦΜ is refused, a valid one stored.</summary>
+    ''' <summary>A designed field with ΑΦΜ validation appears on the member form; an invalid ΑΦΜ is refused, a valid one stored.</summary>
     <Test>
     Public Sub DesignMemberFields()
         DesignFields(False, Sub(F) TextField(F, "001", "Α.Φ.Μ.", 1))
@@ -252,7 +252,7 @@ Public Class MemberTests
         Return Index
     End Function
 
-    ''' <summary>J146: a fee is created and edited in the price list.</summary>
+    ''' <summary>A fee is created and edited in the price list.</summary>
     <Test, Category("Year")>
     Public Sub CreateAndEditFee()
         NewFee("Ετήσια συνδρομή", 30)
@@ -272,7 +272,7 @@ Public Class MemberTests
         StringAssert.DoesNotContain("already open", String.Join("|", Messages))
     End Sub
 
-    ''' <summary>J147: a selected fee is deleted with the toolbar's Delete.</summary>
+    ''' <summary>A selected fee is deleted with the toolbar's Delete.</summary>
     <Test, Category("Year")>
     Public Sub DeleteFee()
         NewFee("Εγγραφή", 10)
@@ -282,7 +282,7 @@ Public Class MemberTests
         Assert.AreEqual(0, SelectFees().Rows.Count)
     End Sub
 
-    ''' <summary>J148/J38: a fee assigned to all members shows ticked on an active member's form; removed from all again.</summary>
+    ''' <summary>A fee assigned to all members shows ticked on an active member's form; removed from all again.</summary>
     <Test, Category("Year")>
     Public Sub AssignFeeToAllMembers()
         Dim Index As frmMembersIndex = OpenIndex()
@@ -305,7 +305,7 @@ Public Class MemberTests
         Assert.AreEqual(0, Query("SELECT COUNT(*) FROM MemberPrices").Rows(0)(0))
     End Sub
 
-    ''' <summary>J149/J47: fees copied in the price list are pasted onto the selected members.</summary>
+    ''' <summary>Fees copied in the price list are pasted onto the selected members.</summary>
     <Test, Category("Year")>
     Public Sub CopyAndPasteFees()
         Dim Index As frmMembersIndex = OpenIndex()
@@ -329,7 +329,7 @@ Public Class MemberTests
         Assert.AreEqual(2, Query("SELECT COUNT(*) FROM MemberPrices").Rows(0)(0))
     End Sub
 
-    ''' <summary>J150: the price-list report lists the fees.</summary>
+    ''' <summary>The price-list report lists the fees.</summary>
     <Test, Category("Year")>
     Public Sub PriceListReport()
         NewFee("Ετήσια συνδρομή", 30)
@@ -338,7 +338,7 @@ Public Class MemberTests
         StringAssert.Contains("Ετήσια συνδρομή", ReportText(fPriceListReport))
     End Sub
 
-    ''' <summary>J38: a fee ticked on the member's form with its own start date is kept in MemberPrices.</summary>
+    ''' <summary>A fee ticked on the member's form with its own start date is kept in MemberPrices.</summary>
     <Test, Category("Year")>
     Public Sub MemberFeeWithStartDate()
         NewFee("Ετήσια συνδρομή", 30)
@@ -357,7 +357,7 @@ Public Class MemberTests
         Assert.AreEqual(Organization.Budget.IdBudget, CInt(Row("idBudget")))
     End Sub
 
-    ''' <summary>J43/J44: charges of an unpredictable fee (once, then twice) show on the card and raise the due amount; one is deleted, one edited; the card prints.</summary>
+    ''' <summary>Charges of an unpredictable fee (once, then twice) show on the card and raise the due amount; one is deleted, one edited; the card prints.</summary>
     <Test, Category("Year")>
     Public Sub ChargesOnMemberRecord()
         ChargedMember("Χρεώσεων", "10")
@@ -387,7 +387,7 @@ Public Class MemberTests
         StringAssert.Contains("Έκτακτη εισφορά", ReportText(fMemberRecordReport, "vwStatement"))
     End Sub
 
-    ''' <summary>J45: the ledger of the listed members shows each member's charges.</summary>
+    ''' <summary>The ledger of the listed members shows each member's charges.</summary>
     <Test, Category("Year")>
     Public Sub LedgerOfListedMembers()
         Dim Index As frmMembersIndex = ChargedMember("Καθολικού", "15")
@@ -398,7 +398,7 @@ Public Class MemberTests
         StringAssert.Contains("15", Text)
     End Sub
 
-    ''' <summary>J46: the summary of charges for a period.</summary>
+    ''' <summary>The summary of charges for a period.</summary>
     <Test, Category("Year")>
     Public Sub ChargesSummary()
         Dim Index As frmMembersIndex = ChargedMember("Συγκεντρωτικής", "25")
@@ -408,7 +408,7 @@ Public Class MemberTests
         StringAssert.Contains("Συγκεντρωτικής", ReportText(fChargesReport, "vwStatement"))
     End Sub
 
-    ''' <summary>J49: the contributions index lists a member with a fee.</summary>
+    ''' <summary>The contributions index lists a member with a fee.</summary>
     <Test, Category("Year")>
     Public Sub ContributionsIndex()
         NewFee("Ετήσια συνδρομή", 30)
@@ -507,7 +507,7 @@ Public Class MemberTests
         Assert.AreEqual({100, 101}, Query("SELECT idMember FROM tblMembers ORDER BY idMember").Rows.Cast(Of DataRow).Select(Function(R) CInt(R(0))).ToArray())
     End Sub
 
-    ''' <summary>J51/J52: a friend is saved from the friends list's New (usp_CreateFriend), found and edited.</summary>
+    ''' <summary>A friend is saved from the friends list's New (usp_CreateFriend), found and edited.</summary>
     <Test>
     Public Sub CreateSearchAndEditFriend()
         Dim Index As frmMembersIndex = OpenIndex(True)
@@ -522,7 +522,7 @@ Public Class MemberTests
         Assert.AreEqual(0, Query("SELECT COUNT(*) FROM tblMembers").Rows(0)(0))
     End Sub
 
-    ''' <summary>J53: any friend without payments can be deleted (no last-number rule).</summary>
+    ''' <summary>Any friend without payments can be deleted (no last-number rule).</summary>
     <Test>
     Public Sub DeleteFriend()
         Dim Index As frmMembersIndex = OpenIndex(True)
@@ -537,7 +537,7 @@ Public Class MemberTests
         Assert.AreEqual("Δεύτερη", Grid.Rows.Cast(Of DataGridViewRow).Single().Cells("LastName").Value)
     End Sub
 
-    ''' <summary>J68: the friends list's own fields (FriendFields) with e-mail validation on the friend form.</summary>
+    ''' <summary>The friends list's own fields (FriendFields) with e-mail validation on the friend form.</summary>
     <Test>
     Public Sub DesignFriendFields()
         DesignFields(True, Sub(F) TextField(F, "003", "Δεύτερο email", 2))
@@ -585,7 +585,7 @@ Public Class MemberTests
         StringAssert.Contains("6,00", Ctl(Of Label)(fMemberRecord, "lblDue").Text)
     End Sub
 
-    ''' <summary>J67: the friends' contributions index runs for the friends (Εργαλεία → Ευρετήριο → Εισφορών φίλων).</summary>
+    ''' <summary>The friends' contributions index runs for the friends (Εργαλεία → Ευρετήριο → Εισφορών φίλων).</summary>
     <Test, Category("Year")>
     Public Sub FriendsContributionsIndex()
         NewPerson(OpenIndex(True), "Ρένα", "Φιλική")

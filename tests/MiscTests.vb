@@ -1,6 +1,6 @@
 ''' <summary>
 ''' Switching years and windows, the organisation logo, SQL scripts, the action-log report and the
-''' updates window from the tray (J15, J18, J20, J22, J27, J231), behind the licence check.
+''' updates window from the tray, behind the licence check.
 ''' </summary>
 <TestFixture, Apartment(Threading.ApartmentState.STA)>
 Public Class MiscTests
@@ -16,7 +16,7 @@ Public Class MiscTests
         Disconnect()
     End Sub
 
-    ''' <summary>J15: choosing the other year in the toolbar combo closes the open windows and opens that year.</summary>
+    ''' <summary>Choosing the other year in the toolbar combo closes the open windows and opens that year.</summary>
     <Test>
     Public Sub ToolbarComboSwitchesYear()
         Dim AFM As String = NewDataFile()
@@ -36,7 +36,7 @@ Public Class MiscTests
         StringAssert.Contains("2026", CType(Field(fMain, "stBudgetYear"), ToolStripItem).Text)
     End Sub
 
-    ''' <summary>J18: the Παράθυρο menu lists the open windows; choosing one activates it.</summary>
+    ''' <summary>The Παράθυρο menu lists the open windows; choosing one activates it.</summary>
     <Test>
     Public Sub WindowMenuActivatesWindow()
         Connect(NewDataFile())
@@ -54,7 +54,7 @@ Public Class MiscTests
     End Sub
 
     ''' <summary>
-    ''' J20: a chosen logo is copied beside the data file and saved in frmOrganization; removing it
+    ''' A chosen logo is copied beside the data file and saved in frmOrganization; removing it
     ''' and saving clears it. An image above 160×160 is refused.
     ''' </summary>
     <Test>
@@ -89,7 +89,7 @@ Public Class MiscTests
         Assert.AreEqual(Organization.AFM & ".png", Query("SELECT LogoImage FROM tblOrganization").Rows(0)(0))
     End Sub
 
-    ''' <summary>J22: Διαχείριση → Εκτέλεση SQL Script runs the script after the warning.</summary>
+    ''' <summary>Διαχείριση → Εκτέλεση SQL Script runs the script after the warning.</summary>
     <Test>
     Public Sub SqlScriptIsRun()
         Connect(NewDataFile())
@@ -103,7 +103,7 @@ Public Class MiscTests
         F.Close()
     End Sub
 
-    ''' <summary>J27: frmLogger's Επισκόπηση shows the report of the entries found.</summary>
+    ''' <summary>frmLogger's Επισκόπηση shows the report of the entries found.</summary>
     <Test>
     Public Sub ActionLogReportShowsEntries()
         Connect(NewDataFile())
@@ -117,7 +117,7 @@ Public Class MiscTests
         Assert.IsTrue(CType(Field(fMain, "btnPrint"), ToolStripItem).Enabled)
     End Sub
 
-    ''' <summary>J231: a click on the tray balloon opens the updates window.</summary>
+    ''' <summary>A click on the tray balloon opens the updates window.</summary>
     <Test>
     Public Sub TrayBalloonOpensUpdates()
         fMain.Notify("Η οικονομική χρήση δεν έχει κλείσει", "Υπενθύμιση", frmMain.InfoTypes.Warning)

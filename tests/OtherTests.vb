@@ -1,6 +1,6 @@
 ''' <summary>
-''' Deposits and withdrawals (P, J136–J145), fixed assets (X, J201–J208), the lending library
-''' (Y, J209–J215) and the workflow with external units (Z, J216–J229), behind the licence check.
+''' Deposits and withdrawals, fixed assets, the lending library and the workflow with external
+''' units, behind the licence check.
 ''' </summary>
 <TestFixture, Apartment(Threading.ApartmentState.STA)>
 Public Class OtherTests
@@ -99,7 +99,7 @@ Public Class OtherTests
         Return Ctl(Of DataGridView)(Index, "grdBooks")
     End Function
 
-    ''' <summary>J210: a new book with its author and tag, then edited through the index's Edit.</summary>
+    ''' <summary>A new book with its author and tag, then edited through the index's Edit.</summary>
     <Test>
     Public Sub BookNewAndEdit()
         Connected()
@@ -124,7 +124,7 @@ Public Class OtherTests
         Assert.AreEqual("Ιλιάς", Grid.Rows(0).Cells("Title").Value)
     End Sub
 
-    ''' <summary>J209: search by keyword in the title and by author.</summary>
+    ''' <summary>Search by keyword in the title and by author.</summary>
     <Test>
     Public Sub BookSearch()
         Connected()
@@ -141,7 +141,7 @@ Public Class OtherTests
         Assert.AreEqual("Αντιγόνη", Search(Index).Rows.Cast(Of DataGridViewRow).Single().Cells("Title").Value)
     End Sub
 
-    ''' <summary>J211: deleting a book removes it and its author and tag links.</summary>
+    ''' <summary>Deleting a book removes it and its author and tag links.</summary>
     <Test>
     Public Sub BookDelete()
         Connected()
@@ -184,7 +184,7 @@ Public Class OtherTests
         Exec("INSERT INTO tblMembers (idMember, FirstName, LastName, DateInsert) VALUES (1, 'Νίκος', 'Παππάς', @p0)", Date.Today)
     End Sub
 
-    ''' <summary>J212: a book lent to a member shows as lent; reopened, it offers its return with the borrower.</summary>
+    ''' <summary>A book lent to a member shows as lent; reopened, it offers its return with the borrower.</summary>
     <Test>
     Public Sub BookLendAndReturn()
         Connected()
@@ -256,7 +256,7 @@ Public Class OtherTests
         Assert.AreEqual(1, Query("SELECT COUNT(*) FROM BookBorrows").Rows(0)(0))
     End Sub
 
-    ''' <summary>J213: the books report lists the searched books with their authors.</summary>
+    ''' <summary>The books report lists the searched books with their authors.</summary>
     <Test>
     Public Sub BooksReport()
         Connected()
@@ -269,7 +269,7 @@ Public Class OtherTests
         StringAssert.Contains("Ευριπίδης", Text)
     End Sub
 
-    ''' <summary>J214: the borrowing history report shows who borrowed which book.</summary>
+    ''' <summary>The borrowing history report shows who borrowed which book.</summary>
     <Test>
     Public Sub BorrowsReport()
         Connected()
@@ -313,7 +313,7 @@ Public Class OtherTests
         Return Ctl(Of DataGridView)(Index, "grdAssets")
     End Function
 
-    ''' <summary>J202: a new asset is registered with its labels and history; an edit of its state updates the list row and adds history.</summary>
+    ''' <summary>A new asset is registered with its labels and history; an edit of its state updates the list row and adds history.</summary>
     <Test>
     Public Sub AssetNewAndEdit()
         NewDataFileWithYear()
@@ -355,7 +355,7 @@ Public Class OtherTests
         Assert.AreEqual(Organization.Budget.BudgetYear, CDate(Query("SELECT DateAcquisition FROM tblAssets WHERE idAsset=" & Id).Rows(0)(0)).Year)
     End Sub
 
-    ''' <summary>J201: the register's search by keyword in the description and by state.</summary>
+    ''' <summary>The register's search by keyword in the description and by state.</summary>
     <Test>
     Public Sub AssetSearch()
         NewDataFileWithYear()
@@ -374,7 +374,7 @@ Public Class OtherTests
         Assert.AreEqual("Γραφείο", SearchAssets(Index).Rows.Cast(Of DataGridViewRow).Single().Cells("Description").Value)
     End Sub
 
-    ''' <summary>J203: assets added to the draft, the draft saved, then all registered in one go.</summary>
+    ''' <summary>Assets added to the draft, the draft saved, then all registered in one go.</summary>
     <Test>
     Public Sub AssetDraftRegistered()
         NewDataFileWithYear()
@@ -393,7 +393,7 @@ Public Class OtherTests
         Assert.AreEqual(1, Query("SELECT COUNT(*) FROM tblAssets WHERE Descr='Τραπέζι'").Rows(0)(0))
     End Sub
 
-    ''' <summary>J204: the last asset is deleted with its history.</summary>
+    ''' <summary>The last asset is deleted with its history.</summary>
     <Test>
     Public Sub AssetDeleteLast()
         NewDataFileWithYear()
@@ -408,7 +408,7 @@ Public Class OtherTests
         Assert.AreEqual(0, Ctl(Of DataGridView)(Index, "grdAssets").Rows.Count)
     End Sub
 
-    ''' <summary>J207 and J208: the register report and the change-history report show the searched assets.</summary>
+    ''' <summary>The register report and the change-history report show the searched assets.</summary>
     <Test>
     Public Sub AssetReports()
         NewDataFileWithYear()
@@ -479,7 +479,7 @@ Public Class OtherTests
         Return Ctl(Of DataGridView)(Index, Grid)
     End Function
 
-    ''' <summary>J137 and J136: a deposit to a new account is saved and found by a search with its total; an edit refreshes its row.</summary>
+    ''' <summary>A deposit to a new account is saved and found by a search with its total; an edit refreshes its row.</summary>
     <Test>
     Public Sub DepositRecordAndSearch()
         NewDataFileWithYear()
@@ -500,7 +500,7 @@ Public Class OtherTests
         Assert.AreEqual(1, Query("SELECT COUNT(*) FROM Deposits").Rows(0)(0))
     End Sub
 
-    ''' <summary>J138: the selected deposits are deleted; the rows left, count and total recalculated.</summary>
+    ''' <summary>The selected deposits are deleted; the rows left, count and total recalculated.</summary>
     <Test>
     Public Sub DepositDelete()
         NewDataFileWithYear()
@@ -517,7 +517,7 @@ Public Class OtherTests
         StringAssert.EndsWith(250.5D.ToString("C"), Ctl(Of Label)(Index, "lblDeposits").Text)
     End Sub
 
-    ''' <summary>J139: the deposits report shows the last search.</summary>
+    ''' <summary>The deposits report shows the last search.</summary>
     <Test>
     Public Sub DepositsReport()
         NewDataFileWithYear()
@@ -528,7 +528,7 @@ Public Class OtherTests
         StringAssert.Contains("Εθνική 123", ViewerText(Shown(Of frmDepositsReport)()))
     End Sub
 
-    ''' <summary>J142 and J141: a withdrawal by a member chosen in the members index, found by a search.</summary>
+    ''' <summary>A withdrawal by a member chosen in the members index, found by a search.</summary>
     <Test>
     Public Sub WithdrawalRecordAndSearch()
         NewDataFileWithYear()
@@ -541,7 +541,7 @@ Public Class OtherTests
         StringAssert.StartsWith("Αναλήψεις: 1 ", Ctl(Of Label)(Index, "lblWithdraws").Text)
     End Sub
 
-    ''' <summary>J143: the selected withdrawals are deleted; the rows left and the total recalculated.</summary>
+    ''' <summary>The selected withdrawals are deleted; the rows left and the total recalculated.</summary>
     <Test>
     Public Sub WithdrawalDelete()
         NewDataFileWithYear()
@@ -558,7 +558,7 @@ Public Class OtherTests
         StringAssert.EndsWith(30D.ToString("C"), Ctl(Of Label)(Index, "lblWithdraws").Text)
     End Sub
 
-    ''' <summary>J144: the withdrawals report shows the last search with the member.</summary>
+    ''' <summary>The withdrawals report shows the last search with the member.</summary>
     <Test>
     Public Sub WithdrawalsReport()
         NewDataFileWithYear()
@@ -637,7 +637,7 @@ Public Class OtherTests
         Return F
     End Function
 
-    ''' <summary>J216: a new unit is saved and appears in the tree.</summary>
+    ''' <summary>A new unit is saved and appears in the tree.</summary>
     <Test>
     Public Sub WorkflowUnitCreated()
         NewDataFileWithYear()
@@ -648,7 +648,7 @@ Public Class OtherTests
         Assert.IsTrue(Ctl(Of TreeView)(F, "trAssignments").Nodes.Cast(Of TreeNode).Any(Function(N) N.Text.Contains("Τμήμα Α")))
     End Sub
 
-    ''' <summary>J217: two codes copied and pasted on a unit become its assignments.</summary>
+    ''' <summary>Two codes copied and pasted on a unit become its assignments.</summary>
     <Test>
     Public Sub WorkflowCodesAssigned()
         NewDataFileWithYear()
@@ -658,7 +658,7 @@ Public Class OtherTests
         Assert.AreEqual(2, Unit.Nodes.Count)
     End Sub
 
-    ''' <summary>J220: the units and assignments are uploaded to the workflow service and marked uploaded.</summary>
+    ''' <summary>The units and assignments are uploaded to the workflow service and marked uploaded.</summary>
     <Test>
     Public Sub WorkflowUploaded()
         NewDataFileWithYear()
@@ -699,7 +699,7 @@ Public Class OtherTests
         Return F
     End Function
 
-    ''' <summary>J224: an outcome submitted by a unit is received, stored with its supplier and shown in the list.</summary>
+    ''' <summary>An outcome submitted by a unit is received, stored with its supplier and shown in the list.</summary>
     <Test>
     Public Sub WorkflowSubmissionReceived()
         NewDataFileWithYear()
@@ -713,7 +713,7 @@ Public Class OtherTests
         Assert.AreEqual(1, Ctl(Of DataGridView)(F, "grdItems").Rows.Count)
     End Sub
 
-    ''' <summary>J229: a received submission's state (here rejected) is sent back to the service.</summary>
+    ''' <summary>A received submission's state (here rejected) is sent back to the service.</summary>
     <Test>
     Public Sub WorkflowStateSentBack()
         NewDataFileWithYear()

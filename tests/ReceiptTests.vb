@@ -1,5 +1,5 @@
 ''' <summary>
-''' Collection receipts and their templates (jobs J114–J127), through their forms, on a data file
+''' Collection receipts and their templates, through their forms, on a data file
 ''' with an active financial year.
 ''' </summary>
 <TestFixture, Apartment(Threading.ApartmentState.STA)>
@@ -81,7 +81,7 @@ Public Class ReceiptTests
         Return CInt(Query("SELECT MAX(idTemplate) FROM ReceiptTemplates").Rows(0)(0))
     End Function
 
-    ''' <summary>J125: a template designed and saved is listed, with its member and money fields.</summary>
+    ''' <summary>A template designed and saved is listed, with its member and money fields.</summary>
     <Test>
     Public Sub CreateReceiptTemplate()
         Dim Id As Integer = MakeTemplate("Συνδρομή", 30D)
@@ -94,7 +94,7 @@ Public Class ReceiptTests
         Assert.IsTrue(Ctl(Of ListView)(fReceipTemplates, "lstTemplates").Items.Cast(Of ListViewItem).Any(Function(I) CInt(I.Tag) = Id))
     End Sub
 
-    ''' <summary>J125: editing a template reloads it in the designer and saves the change in place.</summary>
+    ''' <summary>Editing a template reloads it in the designer and saves the change in place.</summary>
     <Test>
     Public Sub EditReceiptTemplate()
         Dim Id As Integer = MakeTemplate("Εγγραφή", 10D)
@@ -122,7 +122,7 @@ Public Class ReceiptTests
         Assert.AreEqual(Before + 1, CInt(Query("SELECT COUNT(*) FROM ReceiptTemplates").Rows(0)(0)))
     End Sub
 
-    ''' <summary>J125 rules: a template with no title, no member field and no money field is refused with all three reasons.</summary>
+    ''' <summary>Rules: a template with no title, no member field and no money field is refused with all three reasons.</summary>
     <Test>
     Public Sub EmptyTemplateIsRefused()
         Dim Before As Integer = CInt(Query("SELECT COUNT(*) FROM ReceiptTemplates").Rows(0)(0))
@@ -139,7 +139,7 @@ Public Class ReceiptTests
         Assert.AreEqual(Before, CInt(Query("SELECT COUNT(*) FROM ReceiptTemplates").Rows(0)(0)))
     End Sub
 
-    ''' <summary>J126: cloning a template adds a copy in the same group with the same fields.</summary>
+    ''' <summary>Cloning a template adds a copy in the same group with the same fields.</summary>
     <Test>
     Public Sub CloneReceiptTemplate()
         Dim Id As Integer = MakeTemplate("Δωρεά", 5D, 7D)
@@ -155,7 +155,7 @@ Public Class ReceiptTests
         Assert.IsTrue(List.Items.Cast(Of ListViewItem).Any(Function(I) CInt(I.Tag) = CInt(Copy("idTemplate"))))
     End Sub
 
-    ''' <summary>J127: deleting an unused template removes it with its fields.</summary>
+    ''' <summary>Deleting an unused template removes it with its fields.</summary>
     <Test>
     Public Sub DeleteReceiptTemplate()
         Dim Id As Integer = MakeTemplate("Προς διαγραφή", 1D)
@@ -243,7 +243,7 @@ Public Class ReceiptTests
         Return fReceiptIndex
     End Function
 
-    ''' <summary>J114: a receipt of a members template gets a number and one income voucher per amount; printing shows it.</summary>
+    ''' <summary>A receipt of a members template gets a number and one income voucher per amount; printing shows it.</summary>
     <Test>
     Public Sub IssueAndPrintReceipt()
         Dim Id As Integer = IssueReceipt(FeeTemplate(), {30D, 12.5D}, True)
@@ -259,7 +259,7 @@ Public Class ReceiptTests
         StringAssert.Contains("Εισπράκτορας", ReportText(fReportView))
     End Sub
 
-    ''' <summary>J115/J116: the index finds the receipt, and Επισκόπηση shows it in the report window.</summary>
+    ''' <summary>The index finds the receipt, and Επισκόπηση shows it in the report window.</summary>
     <Test>
     Public Sub SearchAndPreviewReceipt()
         Dim Id As Integer = IssueReceipt(FeeTemplate(), {20D})
@@ -268,7 +268,7 @@ Public Class ReceiptTests
         StringAssert.Contains("Εισπράκτορας", ReportText(fReportView))
     End Sub
 
-    ''' <summary>J115/J114: Επεξεργασία from the index shows both amounts; a changed amount is saved to the receipt and its voucher.</summary>
+    ''' <summary>Επεξεργασία from the index shows both amounts; a changed amount is saved to the receipt and its voucher.</summary>
     <Test>
     Public Sub EditReceiptFromIndex()
         Dim Id As Integer = IssueReceipt(FeeTemplate(), {40D, 10D})
@@ -284,7 +284,7 @@ Public Class ReceiptTests
         Assert.AreEqual(45D, CDec(Query("SELECT Amount FROM tblIncomes WHERE ReceptField = 'AMT001' AND idReceipt = " & Id).Rows(0)(0)))
     End Sub
 
-    ''' <summary>J122: the last receipt is deleted with its income vouchers.</summary>
+    ''' <summary>The last receipt is deleted with its income vouchers.</summary>
     <Test>
     Public Sub DeleteLastReceipt()
         Dim Id As Integer = IssueReceipt(FeeTemplate(), {15D})
@@ -294,7 +294,7 @@ Public Class ReceiptTests
     End Sub
 
     ''' <summary>
-    ''' J114/J122 rules: numbers run on per template group; an earlier receipt may not be deleted;
+    ''' Rules: numbers run on per template group; an earlier receipt may not be deleted;
     ''' a receipt with no positive amount is refused.
     ''' </summary>
     <Test>

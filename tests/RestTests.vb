@@ -1,7 +1,7 @@
 ''' <summary>
-''' The rest of the workflow with external units (Z: J218, J219, J221–J223, J225, J226, J228) and of
-''' the collection receipts (N: J117–J120, J123, J124), behind the licence check, on data files with
-''' an active financial year. J121 (receipts to Excel) needs Jet OLE DB, which Mono lacks: no test.
+''' The rest of the workflow with external units and of the collection receipts, behind the
+''' licence check, on data files with an active financial year. Receipts to Excel need Jet OLE DB,
+''' which Mono lacks: no test.
 ''' </summary>
 <TestFixture, Apartment(Threading.ApartmentState.STA)>
 Public Class RestTests
@@ -140,7 +140,7 @@ Public Class RestTests
         Return Row
     End Function
 
-    ''' <summary>J218: a unit is disabled and enabled again, and an assigned code marked for monitoring (offered by the tree's menu).</summary>
+    ''' <summary>A unit is disabled and enabled again, and an assigned code marked for monitoring (offered by the tree's menu).</summary>
     <Test>
     Public Sub WorkflowEnableAndMonitor()
         NewDataFileWithYear()
@@ -165,7 +165,7 @@ Public Class RestTests
     End Sub
 
     ''' <summary>
-    ''' J219: an assigned code and then the unit itself are deleted before upload; once uploaded, a
+    ''' An assigned code and then the unit itself are deleted before upload; once uploaded, a
     ''' unit is not deleted.
     ''' </summary>
     <Test>
@@ -190,7 +190,7 @@ Public Class RestTests
         Assert.AreEqual(1, Count("SELECT COUNT(*) FROM WorkFlowLabors"))
     End Sub
 
-    ''' <summary>J221: Επαναφορά όλων (two confirmations) resets the service and deletes the received submissions.</summary>
+    ''' <summary>Επαναφορά όλων (two confirmations) resets the service and deletes the received submissions.</summary>
     <Test>
     Public Sub WorkflowReset()
         Submissions(80D)
@@ -201,7 +201,7 @@ Public Class RestTests
         Assert.AreEqual(0, Ctl(Of DataGridView)(fWFSendReceive, "grdItems").Rows.Count)
     End Sub
 
-    ''' <summary>J222: the unit's login details go to the clipboard.</summary>
+    ''' <summary>The unit's login details go to the clipboard.</summary>
     <Test>
     Public Sub WorkflowCopyLogin()
         NewDataFileWithYear()
@@ -216,7 +216,7 @@ Public Class RestTests
         StringAssert.EndsWith("Συνθηματικό: secret1", Text)
     End Sub
 
-    ''' <summary>J223: the submissions are found by budget code and by date; deleted ones only when asked for (J228).</summary>
+    ''' <summary>The submissions are found by budget code and by date; deleted ones only when asked for.</summary>
     <Test>
     Public Sub WorkflowSearchAndDelete()
         Dim F As frmWFSendReceive = Submissions(80D, 25D)
@@ -236,7 +236,7 @@ Public Class RestTests
         Assert.AreEqual(0, Grid.Rows.Count)
         Ctl(Of Button)(F, "btnClear").PerformClick()
         Search(F)
-        ' J228: Διαγραφή marks it deleted (answer No to sending now); it leaves the list.
+        ' Διαγραφή marks it deleted (answer No to sending now); it leaves the list.
         SelectRow(F, 80D)
         Answer(DialogResult.Yes, DialogResult.No)
         F.Delete()
@@ -250,7 +250,7 @@ Public Class RestTests
         StringAssert.Contains("ΔΙΑΓΡΑΦΗΚΕ", CStr(Grid.Rows.Cast(Of DataGridViewRow).First(Function(R) CDec(R.Cells("Amount").Value) = 80D).Cells("STATE").Value))
     End Sub
 
-    ''' <summary>J226: Ενταλματοποίηση turns a received submission into a payment voucher and marks it approved.</summary>
+    ''' <summary>Ενταλματοποίηση turns a received submission into a payment voucher and marks it approved.</summary>
     <Test>
     Public Sub WorkflowSubmissionToVoucher()
         Dim F As frmWFSendReceive = Submissions(80D)
@@ -270,7 +270,7 @@ Public Class RestTests
     End Sub
 
     ''' <summary>
-    ''' J226/J228 rules: a voucher dated outside the financial year is refused and the submission stays
+    ''' Rules: a voucher dated outside the financial year is refused and the submission stays
     ''' pending; once approved, a submission is neither deleted nor rejected.
     ''' </summary>
     <Test>
@@ -340,7 +340,7 @@ Public Class RestTests
     End Function
 
     ''' <summary>
-    ''' J225: a unit's zip is imported as its submission, with its supplier. Refused: a zip whose
+    ''' A unit's zip is imported as its submission, with its supplier. Refused: a zip whose
     ''' unit password does not match, and one with no identity.
     ''' </summary>
     <Test>
@@ -456,7 +456,7 @@ Public Class RestTests
         Return Folder
     End Function
 
-    ''' <summary>J117: Εξαγωγή σε PDF writes one Rcpt_&lt;num&gt;_Member_&lt;id&gt;.pdf per receipt in the list.</summary>
+    ''' <summary>Εξαγωγή σε PDF writes one Rcpt_&lt;num&gt;_Member_&lt;id&gt;.pdf per receipt in the list.</summary>
     <Test>
     Public Sub ReceiptsExportedToPdf()
         Dim Id As Integer = IssueReceipt(30D)
@@ -472,7 +472,7 @@ Public Class RestTests
     End Sub
 
     ''' <summary>
-    ''' J118: Εκτύπωση renders every receipt of the search and sends it to the chosen printer. This
+    ''' Εκτύπωση renders every receipt of the search and sends it to the chosen printer. This
     ''' machine has no printer, so the print step ends with the system's "No printers are installed".
     ''' </summary>
     <Test>
@@ -491,7 +491,7 @@ Public Class RestTests
         WaitFor(Function() Ctl(Of Label)(X, "lblInfo").Text = "Ολοκληρώθηκε" OrElse Messages.Contains("No printers are installed."), 30, "printing")
     End Sub
 
-    ''' <summary>J119: the income vouchers behind a receipt are exported as Income_&lt;id&gt;.pdf.</summary>
+    ''' <summary>The income vouchers behind a receipt are exported as Income_&lt;id&gt;.pdf.</summary>
     <Test>
     Public Sub ReceiptIncomesExported()
         Dim Id As Integer = IssueReceipt(32D)
@@ -502,7 +502,7 @@ Public Class RestTests
         Assert.IsTrue(File.Exists(Path.Combine(Folder, "Income_" & Income & ".pdf")), String.Join(", ", Directory.GetFiles(Folder)))
     End Sub
 
-    ''' <summary>J120: Επισκόπηση πίνακα αποδείξεων shows the searched receipts with their member.</summary>
+    ''' <summary>Επισκόπηση πίνακα αποδείξεων shows the searched receipts with their member.</summary>
     <Test>
     Public Sub ReceiptsTableReport()
         Dim Id As Integer = IssueReceipt(33D)
@@ -524,7 +524,7 @@ Public Class RestTests
         Pump()
     End Sub
 
-    ''' <summary>J123: a cancelled receipt gets its cancellation note, and its income vouchers are cancelled.</summary>
+    ''' <summary>A cancelled receipt gets its cancellation note, and its income vouchers are cancelled.</summary>
     <Test>
     Public Sub ReceiptCancelled()
         Dim Id As Integer = IssueReceipt(34D)
@@ -536,7 +536,7 @@ Public Class RestTests
     End Sub
 
     ''' <summary>
-    ''' J123 rules: a cancellation dated after today is refused and the receipt stays valid; a
+    ''' Rules: a cancellation dated after today is refused and the receipt stays valid; a
     ''' cancelled receipt is no longer offered for cancellation but offers its notes.
     ''' </summary>
     <Test>
@@ -560,7 +560,7 @@ Public Class RestTests
         Assert.IsTrue(CType(Field(Index, "mnuCancelReport"), ToolStripItem).Enabled)
     End Sub
 
-    ''' <summary>J124: Ακυρωτικό σημείωμα shows the note with its reason; Εξαγωγή ακυρωτικών writes the receipt's and its vouchers' notes.</summary>
+    ''' <summary>Ακυρωτικό σημείωμα shows the note with its reason; Εξαγωγή ακυρωτικών writes the receipt's and its vouchers' notes.</summary>
     <Test>
     Public Sub ReceiptCancellationNotes()
         Dim Id As Integer = IssueReceipt(35D)

@@ -2,7 +2,7 @@ Imports System.Runtime.InteropServices
 
 ''' <summary>
 ''' Start-up, licence, data folder, data files and the session, organisation, users and logs,
-''' document templates, updates and help (jobs J01–J32, J200, J230–J232), behind the licence check.
+''' document templates, updates and help, behind the licence check.
 ''' </summary>
 <TestFixture, Apartment(Threading.ApartmentState.STA)>
 Public Class StartTests
@@ -19,7 +19,7 @@ Public Class StartTests
         Disconnect()
     End Sub
 
-    ''' <summary>J01: the main window opens disconnected, with the title and version.</summary>
+    ''' <summary>The main window opens disconnected, with the title and version.</summary>
     <Test>
     Public Sub MainWindowOpensDisconnected()
         StringAssert.Contains("(Έκδοση ", fMain.Text)
@@ -28,7 +28,7 @@ Public Class StartTests
     End Sub
 
     ''' <summary>
-    ''' J02 (the gate): the handler the program hooks to the main window's Shown shows frmRegister
+    ''' The licence gate: the handler the program hooks to the main window's Shown shows frmRegister
     ''' over a disabled main window; it reports the licence service's refusal, offers no trial, and
     ''' closing it asks first (No keeps it open and the main window blocked).
     ''' </summary>
@@ -58,7 +58,7 @@ Public Class StartTests
     End Sub
 
     ''' <summary>
-    ''' J02/J17: ZenraLia.exe started as a program shows frmRegister with the refusal; closing it
+    ''' ZenraLia.exe started as a program shows frmRegister with the refusal; closing it
     ''' (the window manager's close) and confirming ends the program.
     ''' </summary>
     <Test>
@@ -82,7 +82,7 @@ Public Class StartTests
         End Using
     End Sub
 
-    ''' <summary>J03: Help → Άδεια χρήσης shows the unlicensed state.</summary>
+    ''' <summary>Help → Άδεια χρήσης shows the unlicensed state.</summary>
     <Test>
     Public Sub LicenceInformationShowsUnlicensed()
         Menu("mnuLicense")
@@ -91,7 +91,7 @@ Public Class StartTests
         fRegistrationInfo.Close()
     End Sub
 
-    ''' <summary>J04: Help → Θέση αρχείων δεδομένων refuses a missing folder (naming it) and saves the chosen folder in dsParams.xsd.</summary>
+    ''' <summary>Help → Θέση αρχείων δεδομένων refuses a missing folder (naming it) and saves the chosen folder in dsParams.xsd.</summary>
     <Test>
     Public Sub DataFolderIsSaved()
         Dim Folder As String = ClientsPath, Missing As String = Folder & "missing\"
@@ -113,7 +113,7 @@ Public Class StartTests
         Assert.AreEqual(Folder, ClientsPath)
     End Sub
 
-    ''' <summary>J05: the clients list narrows to the title searched.</summary>
+    ''' <summary>The clients list narrows to the title searched.</summary>
     <Test>
     Public Sub ClientsListSearchesByTitle()
         Dim AFM As String = NewDataFile(Title:="Σύλλογος Αναζήτησης")
@@ -125,7 +125,7 @@ Public Class StartTests
         Assert.AreEqual(AFM, CStr(Items(0).Tag))
     End Sub
 
-    ''' <summary>J06/J12: a new data file from the empty template, connected with no users (administrator).</summary>
+    ''' <summary>A new data file from the empty template, connected with no users (administrator).</summary>
     <Test>
     Public Sub NewDataFileFromEmptyTemplateConnects()
         Dim AFM As String = NewDataFile()
@@ -141,7 +141,7 @@ Public Class StartTests
         Assert.IsEmpty(Messages)
     End Sub
 
-    ''' <summary>J06: a new data file from a built-in chart (Εμπορικός σύλλογος) holds its rows.</summary>
+    ''' <summary>A new data file from a built-in chart (Εμπορικός σύλλογος) holds its rows.</summary>
     <Test>
     Public Sub NewDataFileFromBuiltInTemplateHasItsChart()
         Connect(NewDataFile("empsyllog"))
@@ -150,7 +150,7 @@ Public Class StartTests
         Assert.AreEqual(1, Query("SELECT COUNT(*) FROM tblOrganization").Rows(0)(0))
     End Sub
 
-    ''' <summary>J11: a data file saved as a user template (without its suppliers) makes a new file with its chart.</summary>
+    ''' <summary>A data file saved as a user template (without its suppliers) makes a new file with its chart.</summary>
     <Test>
     Public Sub UserTemplateMakesNewDataFile()
         Dim AFM As String = NewDataFile("empsyllog")
@@ -174,7 +174,7 @@ Public Class StartTests
         Assert.AreEqual(0, Query("SELECT COUNT(*) FROM LookupSuppliers").Rows(0)(0))
     End Sub
 
-    ''' <summary>J08: editing a data file's title writes it into the file and the list.</summary>
+    ''' <summary>Editing a data file's title writes it into the file and the list.</summary>
     <Test>
     Public Sub EditClientUpdatesFileAndList()
         Dim AFM As String = NewDataFile()
@@ -190,7 +190,7 @@ Public Class StartTests
         Assert.AreEqual("Νέα Επωνυμία", Organization.Title)
     End Sub
 
-    ''' <summary>J09: deleting a data file removes the file and its list row.</summary>
+    ''' <summary>Deleting a data file removes the file and its list row.</summary>
     <Test>
     Public Sub DeleteClientRemovesFileAndRow()
         Dim AFM As String = NewDataFile()
@@ -200,7 +200,7 @@ Public Class StartTests
         Assert.AreEqual(0, ClientsList.Tables("tblClients").Select("AFM='" & AFM & "'").Length)
     End Sub
 
-    ''' <summary>J10: importing a .vdb4 from elsewhere lists it under its ΑΦΜ and copies it in.</summary>
+    ''' <summary>Importing a .vdb4 from elsewhere lists it under its ΑΦΜ and copies it in.</summary>
     <Test>
     Public Sub ImportDataFileAddsIt()
         Dim AFM As String = NewDataFile(Title:="Εισαγόμενος")
@@ -217,7 +217,7 @@ Public Class StartTests
     End Sub
 
     ''' <summary>
-    ''' J12 (bringing a file up to date): an older file lacking a table, a column and with an old
+    ''' Bringing a file up to date: an older file lacking a table, a column and with an old
     ''' procedure gets them back when it is opened.
     ''' </summary>
     <Test>
@@ -239,7 +239,7 @@ Public Class StartTests
         Assert.IsTrue(Query("SELECT * FROM tblUsers WHERE 1=0").Columns.Contains("designers"))
     End Sub
 
-    ''' <summary>J23/J13: a user added in frmUsers must log in: a wrong password is refused, the right one enters.</summary>
+    ''' <summary>A user added in frmUsers must log in: a wrong password is refused, the right one enters.</summary>
     <Test>
     Public Sub UserLogsInWithPassword()
         Dim AFM As String = NewDataFile()
@@ -260,7 +260,7 @@ Public Class StartTests
         StringAssert.Contains("Δοκιμαστής Χρήστης", Item("stUser").Text)
     End Sub
 
-    ''' <summary>J23/J24: frmUsers refuses a short password, and deletes a user (not oneself).</summary>
+    ''' <summary>frmUsers refuses a short password, and deletes a user (not oneself).</summary>
     <Test>
     Public Sub UsersRulesAndDelete()
         Connect(NewDataFile())
@@ -278,7 +278,7 @@ Public Class StartTests
         fUsers.Close()
     End Sub
 
-    ''' <summary>J14: choosing the financial year in frmLogin sets the session's year and the menus.</summary>
+    ''' <summary>Choosing the financial year in frmLogin sets the session's year and the menus.</summary>
     <Test>
     Public Sub ChoosingYearOpensIt()
         Dim AFM As String = NewDataFileWithYear()
@@ -293,7 +293,7 @@ Public Class StartTests
         Assert.IsTrue(Item("mnuCashDesk").Enabled)
     End Sub
 
-    ''' <summary>J16: File → Αποσύνδεση closes the windows and ends the session.</summary>
+    ''' <summary>File → Αποσύνδεση closes the windows and ends the session.</summary>
     <Test>
     Public Sub DisconnectEndsSession()
         Connect(NewDataFile())
@@ -306,7 +306,7 @@ Public Class StartTests
         Assert.AreEqual("Χωρίς σύνδεση", Item("stUser").Text)
     End Sub
 
-    ''' <summary>J19: the organisation's phone saved in frmOrganization is kept in the data file.</summary>
+    ''' <summary>The organisation's phone saved in frmOrganization is kept in the data file.</summary>
     <Test>
     Public Sub OrganizationDetailsAreSaved()
         Connect(NewDataFile())
@@ -319,7 +319,7 @@ Public Class StartTests
         Assert.AreEqual("2101234567", Organization.Phone)
     End Sub
 
-    ''' <summary>J21: a renamed signature title is saved in Translations.</summary>
+    ''' <summary>A renamed signature title is saved in Translations.</summary>
     <Test>
     Public Sub TranslationsAreSaved()
         Connect(NewDataFile())
@@ -334,7 +334,7 @@ Public Class StartTests
     End Sub
 
     ''' <summary>
-    ''' J25, J26, J28, J29: logging turned on in frmUsers records actions in tblLog; frmLogger
+    ''' Logging turned on in frmUsers records actions in tblLog; frmLogger
     ''' lists them, deletes one entry and empties the log.
     ''' </summary>
     <Test>
@@ -365,7 +365,7 @@ Public Class StartTests
         Assert.IsEmpty(Errors)
     End Sub
 
-    ''' <summary>J30, J31, J32: logged errors are listed, one is deleted, the rest sent to the support service.</summary>
+    ''' <summary>Logged errors are listed, one is deleted, the rest sent to the support service.</summary>
     <Test>
     Public Sub ErrorLogListsDeletesAndSends()
         Connect(NewDataFile())
@@ -393,7 +393,7 @@ Public Class StartTests
         fErrorLog.Close()
     End Sub
 
-    ''' <summary>J200: Εργαλεία → Υποδείγματα εγγράφων saves the chosen template as a readable .rtf.</summary>
+    ''' <summary>Εργαλεία → Υποδείγματα εγγράφων saves the chosen template as a readable .rtf.</summary>
     <Test>
     Public Sub DocumentTemplateIsSavedAsRtf()
         Dim Doc As ToolStripItem = CType(Item("mnuDocTemplates"), ToolStripMenuItem).DropDownItems.Cast(Of ToolStripItem).First(Function(I) I.Text = "Πρακτικό λήψης αποφάσεων")
@@ -406,7 +406,7 @@ Public Class StartTests
         StringAssert.Contains("Πρακτικό", Box.Text)
     End Sub
 
-    ''' <summary>J230: Help → Έλεγχος για νέες εκδόσεις reports no download for this unlicensed copy.</summary>
+    ''' <summary>Help → Έλεγχος για νέες εκδόσεις reports no download for this unlicensed copy.</summary>
     <Test>
     Public Sub UpdateCheckOffersNothingToUnlicensedCopy()
         Menu("mnuCheckForUpdates")
@@ -418,7 +418,7 @@ Public Class StartTests
         fUpdates.Close()
     End Sub
 
-    ''' <summary>J232: Help → Πληροφορίες λογισμικού shows the program's title and version.</summary>
+    ''' <summary>Help → Πληροφορίες λογισμικού shows the program's title and version.</summary>
     <Test>
     Public Sub AboutShowsTitleAndVersion()
         Menu("mnuAbout")

@@ -7,7 +7,7 @@ End Module
 <TestFixture>
 Public Class StarterTests
     ''' <summary>
-    ''' J234: on the installed program (install.sh), the Starter swaps each .upd into place and starts
+    ''' On the installed program (install.sh), the Starter swaps each .upd into place and starts
     ''' ZenraLia.exe from the data folder, which shows its licence window.
     ''' </summary>
     <Test>

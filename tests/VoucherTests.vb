@@ -1,7 +1,7 @@
 Imports System.ComponentModel
 
 ''' <summary>
-''' The vouchers index and cancellations, expense receipts (ΑΠ.Δ.) and the bills draft (jobs J92–J135),
+''' The vouchers index and cancellations, expense receipts (ΑΠ.Δ.) and the bills draft,
 ''' in one data file with an active year, a supplier and ΑΠ.Δ. numbering from 500.
 ''' </summary>
 <TestFixture, Apartment(Threading.ApartmentState.STA)>
@@ -97,7 +97,7 @@ Public Class VoucherTests
         If Child.Enabled Then Child.SelectedIndex = 1
     End Sub
 
-    ''' <summary>J112's path: frmPDAs → Έκδοση εντάλματος → frmOutcomeAPD, a code, saved. Returns idOutcome.</summary>
+    ''' <summary>Paying an ΑΠ.Δ.: frmPDAs → Έκδοση εντάλματος → frmOutcomeAPD, a code, saved. Returns idOutcome.</summary>
     Private Function PayAPD(ByVal IdAPD As Integer) As Long
         SelectRow(OpenAPDs(), "idAPD", IdAPD)
         ContextClick(fPDAs, "mnuOutcome")
@@ -120,7 +120,7 @@ Public Class VoucherTests
         Return Ctl(Of DataGridView)(fVouchers, "grdVouchers")
     End Function
 
-    ''' <summary>J100's path: the index's Ακύρωση with a reason, confirmed, no note printed.</summary>
+    ''' <summary>Cancelling a voucher: the index's Ακύρωση with a reason, confirmed, no note printed.</summary>
     Private Sub CancelVoucher(ByVal IdOutcome As Long, ByVal Reason As String)
         SelectRow(OpenVouchers(), "idOutcome", IdOutcome)
         WhenShown(Of frmCancellation)(Sub(F)
@@ -170,7 +170,7 @@ Public Class VoucherTests
 #End Region
 
 #Region "M. Expense receipts"
-    ''' <summary>J105: a new ΑΠ.Δ. (100 €, tax 20%, services stamp 3,6%) is stored with its withholdings.</summary>
+    ''' <summary>A new ΑΠ.Δ. (100 €, tax 20%, services stamp 3,6%) is stored with its withholdings.</summary>
     <Test>
     Public Sub APDIssued()
         Dim Id As Integer = NewAPD("100")
@@ -186,7 +186,7 @@ Public Class VoucherTests
         Assert.IsFalse(CBool(R("isPaid")))
     End Sub
 
-    ''' <summary>J105 rules: ΑΠ.Δ. numbers start at idAPDStart and go on by one; the sales stamp makes a sales receipt.</summary>
+    ''' <summary>Rules: ΑΠ.Δ. numbers start at idAPDStart and go on by one; the sales stamp makes a sales receipt.</summary>
     <Test>
     Public Sub APDNumberingAndStampType()
         Dim First As Integer = NewAPD("10")
@@ -197,7 +197,7 @@ Public Class VoucherTests
         Assert.AreEqual(0.24D, Scalar("SELECT StampAmount FROM tblAPDs WHERE idAPD=" & Second))
     End Sub
 
-    ''' <summary>J105 refusals: no supplier, reason or amount; a tax rate not allowed; the supplier's yearly limit.</summary>
+    ''' <summary>Refusals: no supplier, reason or amount; a tax rate not allowed; the supplier's yearly limit.</summary>
     <Test>
     Public Sub APDRefusals()
         Menu("mnuAPD")
@@ -218,7 +218,7 @@ Public Class VoucherTests
         Assert.AreEqual(Before, Scalar("SELECT COUNT(*) FROM tblAPDs"))
     End Sub
 
-    ''' <summary>J106: the ΑΠ.Δ. index lists a new receipt; the paid/unpaid filters keep or drop it.</summary>
+    ''' <summary>The ΑΠ.Δ. index lists a new receipt; the paid/unpaid filters keep or drop it.</summary>
     <Test>
     Public Sub APDIndexFilters()
         Dim Id As Integer = NewAPD("30")
@@ -242,7 +242,7 @@ Public Class VoucherTests
         Assert.IsFalse(Grid.Rows.Cast(Of DataGridViewRow).Any(Function(R) CInt(R.Cells("idAPD").Value) = Id))
     End Sub
 
-    ''' <summary>J107: Επισκόπηση shows the ΑΠ.Δ. with its supplier and amounts.</summary>
+    ''' <summary>Επισκόπηση shows the ΑΠ.Δ. with its supplier and amounts.</summary>
     <Test>
     Public Sub APDPrinted()
         Dim Id As Integer = NewAPD("40")
@@ -254,7 +254,7 @@ Public Class VoucherTests
         StringAssert.Contains(CStr(Id), Text)
     End Sub
 
-    ''' <summary>J106's Επεξεργασία on this ΑΠ.Δ.: Amount typed, taxes worked out, saved (no print) with no error.</summary>
+    ''' <summary>The ΑΠ.Δ. index's Επεξεργασία on this ΑΠ.Δ.: Amount typed, taxes worked out, saved (no print) with no error.</summary>
     Private Sub EditAPD(ByVal Id As Integer, ByVal Amount As String)
         SelectRow(OpenAPDs(), "idAPD", Id)
         ContextClick(fPDAs, "mnuEdit")
@@ -267,7 +267,7 @@ Public Class VoucherTests
         Assert.AreEqual(0, Errors.Count, String.Join("|", Errors))
     End Sub
 
-    ''' <summary>J105 (edit, from J106's Επεξεργασία): the ΑΠ.Δ. changed to 120 € is stored with new withholdings.</summary>
+    ''' <summary>Edited from the ΑΠ.Δ. index: the ΑΠ.Δ. changed to 120 € is stored with new withholdings.</summary>
     <Test>
     Public Sub APDEdited()
         Dim Id As Integer = NewAPD("100")
@@ -279,7 +279,7 @@ Public Class VoucherTests
         Assert.AreEqual(91.68D, R("PureAmount"))
     End Sub
 
-    ''' <summary>J105 (edit of a paid ΑΠ.Δ., from J106): in a past year it and its voucher are dated 31/12, a day past the 12th.</summary>
+    ''' <summary>A paid ΑΠ.Δ. edited from the index: in a past year it and its voucher are dated 31/12, a day past the 12th.</summary>
     <Test>
     Public Sub APDPaidEdited()
         Disconnect()
@@ -294,7 +294,7 @@ Public Class VoucherTests
         Assert.AreEqual(90D, Scalar("SELECT Amount FROM tblAPDs WHERE idAPD=" & Id), String.Join("|", Messages))
     End Sub
 
-    ''' <summary>J111: only the last ΑΠ.Δ. can be deleted; then it is gone.</summary>
+    ''' <summary>Only the last ΑΠ.Δ. can be deleted; then it is gone.</summary>
     <Test>
     Public Sub APDDeleteOnlyTheLast()
         Dim First As Integer = NewAPD("11")
@@ -311,7 +311,7 @@ Public Class VoucherTests
         Assert.AreEqual(1, Query("SELECT * FROM tblAPDs WHERE idAPD=" & First).Rows.Count)
     End Sub
 
-    ''' <summary>J112: the payment voucher of an ΑΠ.Δ. carries its amounts, and the ΑΠ.Δ. is marked paid.</summary>
+    ''' <summary>The payment voucher of an ΑΠ.Δ. carries its amounts, and the ΑΠ.Δ. is marked paid.</summary>
     <Test>
     Public Sub APDPaidByVoucher()
         Dim Id As Integer = NewAPD("100")
@@ -326,7 +326,7 @@ Public Class VoucherTests
         Assert.IsTrue(CBool(Scalar("SELECT isPaid FROM tblAPDs WHERE idAPD=" & Id)))
     End Sub
 
-    ''' <summary>J113: a new ΑΠ.Δ. reason category is stored and offered in frmAPD.</summary>
+    ''' <summary>A new ΑΠ.Δ. reason category is stored and offered in frmAPD.</summary>
     <Test>
     Public Sub APDReasonTemplate()
         Menu("mnuDefaultReason")
@@ -346,7 +346,7 @@ Public Class VoucherTests
 #End Region
 
 #Region "L. Vouchers index and cancellations"
-    ''' <summary>J93: the index lists a payment voucher with its net amount; filters by amount and by cancellation.</summary>
+    ''' <summary>The index lists a payment voucher with its net amount; filters by amount and by cancellation.</summary>
     <Test>
     Public Sub VouchersIndexFilters()
         Dim IdOutcome As Long = PayAPD(NewAPD("50"))
@@ -365,7 +365,7 @@ Public Class VoucherTests
         Assert.AreEqual(0, Errors.Count, String.Join("|", Errors))
     End Sub
 
-    ''' <summary>J94: Επεξεργασία opens an ΑΠ.Δ. voucher in frmOutcomeAPD in edit mode, and it saves again.</summary>
+    ''' <summary>Επεξεργασία opens an ΑΠ.Δ. voucher in frmOutcomeAPD in edit mode, and it saves again.</summary>
     <Test>
     Public Sub VoucherOpenedForEdit()
         Dim IdOutcome As Long = PayAPD(NewAPD("60"))
@@ -402,7 +402,7 @@ Public Class VoucherTests
         Assert.AreEqual("Διόρθωση", Scalar("SELECT Comments FROM tblIncomes WHERE idIncome=" & IdIncome), String.Join("|", Messages))
     End Sub
 
-    ''' <summary>J95: Επισκόπηση shows the voucher with its net amount (gross less withholdings).</summary>
+    ''' <summary>Επισκόπηση shows the voucher with its net amount (gross less withholdings).</summary>
     <Test>
     Public Sub VoucherPrinted()
         Dim IdOutcome As Long = PayAPD(NewAPD("200"))
@@ -414,7 +414,7 @@ Public Class VoucherTests
         Assert.AreEqual(0, Errors.Count, String.Join("|", Errors))
     End Sub
 
-    ''' <summary>J99: only the last voucher can be deleted; deleting it takes its row off the list and frees its ΑΠ.Δ. again.</summary>
+    ''' <summary>Only the last voucher can be deleted; deleting it takes its row off the list and frees its ΑΠ.Δ. again.</summary>
     <Test>
     Public Sub VoucherDeleteOnlyTheLast()
         Dim FirstAPD As Integer = NewAPD("21")
@@ -435,7 +435,7 @@ Public Class VoucherTests
         Assert.IsFalse(CBool(Scalar("SELECT isPaid FROM tblAPDs WHERE idAPD=" & LastAPD)))
     End Sub
 
-    ''' <summary>J100: a cancelled voucher is marked, its cancellation stored; a date before the voucher is refused.</summary>
+    ''' <summary>A cancelled voucher is marked, its cancellation stored; a date before the voucher is refused.</summary>
     <Test>
     Public Sub VoucherCancelled()
         Dim IdOutcome As Long = PayAPD(NewAPD("70"))
@@ -462,7 +462,7 @@ Public Class VoucherTests
         Return CType(Field(fVouchers, "SelVoucher"), DataGridViewRow).Cells(Col).Value
     End Function
 
-    ''' <summary>J101: Ακυρωτικό σημείωμα shows the cancellation with its reason.</summary>
+    ''' <summary>Ακυρωτικό σημείωμα shows the cancellation with its reason.</summary>
     <Test>
     Public Sub CancellationNoteFromVouchers()
         Dim IdOutcome As Long = PayAPD(NewAPD("80"))
@@ -485,7 +485,7 @@ Public Class VoucherTests
         StringAssert.Contains("Λάθος δικαιούχος", ReportText())
     End Sub
 
-    ''' <summary>J102/J104: the cancellations index lists the payment cancellation and previews its note.</summary>
+    ''' <summary>The cancellations index lists the payment cancellation and previews its note.</summary>
     <Test>
     Public Sub CancellationsIndex()
         Dim IdOutcome As Long = PayAPD(NewAPD("90"))
@@ -500,7 +500,7 @@ Public Class VoucherTests
         StringAssert.Contains("Ακύρωση δοκιμής", ReportText())
     End Sub
 
-    ''' <summary>J103: the cancellation's reason is edited from the cancellations index.</summary>
+    ''' <summary>The cancellation's reason is edited from the cancellations index.</summary>
     <Test>
     Public Sub CancellationReasonEdited()
         Dim IdOutcome As Long = PayAPD(NewAPD("95"))
@@ -521,7 +521,7 @@ Public Class VoucherTests
 #End Region
 
 #Region "O. Bills"
-    ''' <summary>J128: a new bill is stored with its type resolved from the typed text, unpaid.</summary>
+    ''' <summary>A new bill is stored with its type resolved from the typed text, unpaid.</summary>
     <Test>
     Public Sub BillRegistered()
         Dim Id As Long = NewBill("150")
@@ -534,7 +534,7 @@ Public Class VoucherTests
         Assert.IsFalse(CBool(R("isPaid")))
     End Sub
 
-    ''' <summary>J128 refusals: no supplier/number, the reserved ΑΠ.Δ. type and a tax rate not allowed.</summary>
+    ''' <summary>Refusals: no supplier/number, the reserved ΑΠ.Δ. type and a tax rate not allowed.</summary>
     <Test>
     Public Sub BillRefusals()
         Menu("mnuBill")
@@ -551,7 +551,7 @@ Public Class VoucherTests
         StringAssert.Contains("Ο συντελεστής παρακράτησης φόρου δεν είναι αποδεκτός.", Text)
     End Sub
 
-    ''' <summary>J129: the bills draft lists a bill; "only unpaid" drops a paid one.</summary>
+    ''' <summary>The bills draft lists a bill; "only unpaid" drops a paid one.</summary>
     <Test>
     Public Sub BillsIndexFilters()
         Dim Id As Long = NewBill("160")
@@ -564,7 +564,7 @@ Public Class VoucherTests
         Assert.AreEqual(0, Errors.Count, String.Join("|", Errors))
     End Sub
 
-    ''' <summary>J130/J92: a bill paid in two vouchers: part payment keeps it unpaid, the second shows the history and pays the rest.</summary>
+    ''' <summary>A bill paid in two vouchers: part payment keeps it unpaid, the second shows the history and pays the rest.</summary>
     <Test>
     Public Sub BillPaidInTwoVouchers()
         Dim Id As Long = NewBill("100", True)
@@ -593,7 +593,7 @@ Public Class VoucherTests
         Assert.AreEqual(2, OpenVouchers().Rows.Cast(Of DataGridViewRow).Count(Function(R) Ids.Contains(CLng(R.Cells("idOutcome").Value))))
     End Sub
 
-    ''' <summary>J131: two budgeted bills paid at once get a voucher each and are marked paid; an unbudgeted one is refused.</summary>
+    ''' <summary>Two budgeted bills paid at once get a voucher each and are marked paid; an unbudgeted one is refused.</summary>
     <Test>
     Public Sub BillsPaidTogether()
         Dim A As Long = NewBill("31", True), B As Long = NewBill("32", True), C As Long = NewBill("33")
@@ -618,7 +618,7 @@ Public Class VoucherTests
         Assert.AreEqual(2, Scalar("SELECT COUNT(*) FROM tblBills WHERE isPaid=1 AND idBill IN (" & A & "," & B & ")"))
     End Sub
 
-    ''' <summary>J132: Διαγραφή removes an unlocked bill.</summary>
+    ''' <summary>Διαγραφή removes an unlocked bill.</summary>
     <Test>
     Public Sub BillDeleted()
         Dim Id As Long = NewBill("170")
@@ -628,7 +628,7 @@ Public Class VoucherTests
         Assert.AreEqual(0, Query("SELECT * FROM tblBills WHERE idBill=" & Id).Rows.Count)
     End Sub
 
-    ''' <summary>J133/J134: the draft report and the payments-history report show the bill.</summary>
+    ''' <summary>The draft report and the payments-history report show the bill.</summary>
     <Test>
     Public Sub BillsReports()
         NewBill("180")

@@ -1,7 +1,7 @@
 Imports System.ComponentModel
 
 ''' <summary>
-''' Withholding-tax, MTPY and IKA–ETAM statements and certificates (jobs J178–J199), through their
+''' Withholding-tax, MTPY and IKA–ETAM statements and certificates, through their
 ''' windows under Εργαλεία → Φόροι και κρατήσεις, on a data file with an active financial year.
 ''' </summary>
 <TestFixture, Apartment(Threading.ApartmentState.STA)>
@@ -146,7 +146,7 @@ Public Class WithholdingTests
         Return Id
     End Function
 
-    ''' <summary>J100's path: Εργαλεία → Ευρετήριο → Ενταλμάτων, the voucher's Ακύρωση with a reason.</summary>
+    ''' <summary>Cancelling a voucher: Εργαλεία → Ευρετήριο → Ενταλμάτων, the voucher's Ακύρωση with a reason.</summary>
     Private Sub CancelVoucher(ByVal IdOutcome As Long)
         If fVouchers Is Nothing Then Menu("mnuVouchers")
         WaitFor(Function() fVouchers IsNot Nothing AndAlso fVouchers.Visible, 10, "frmVouchers")
@@ -209,7 +209,7 @@ Public Class WithholdingTests
 
 #Region " T. Withholding tax "
 
-    ''' <summary>J181: the month's pending tax is listed; Έκδοση νέας δήλωσης saves the voucher and a statement taking it.</summary>
+    ''' <summary>The month's pending tax is listed; Έκδοση νέας δήλωσης saves the voucher and a statement taking it.</summary>
     <Test>
     Public Sub TaxStatementWithVoucher()
         Dim Paid As Long = Pay(TaxSt, "Προμηθευτής Φόρου")
@@ -232,14 +232,14 @@ Public Class WithholdingTests
         Assert.AreEqual(Before + 1, CInt(Scalar("SELECT COUNT(*) FROM tblTaxStatements")), String.Join(" | ", Messages))
     End Sub
 
-    ''' <summary>J182: Επισκόπηση of a tax statement shows its companies table.</summary>
+    ''' <summary>Επισκόπηση of a tax statement shows its companies table.</summary>
     <Test>
     Public Sub ViewTaxStatement()
         Pay(TaxSt, "Προμηθευτής Προβολής")
         ViewStatement(TaxSt, IssueStatement(TaxSt), "Προμηθευτής Προβολής")
     End Sub
 
-    ''' <summary>J183: a tax statement is deleted once its voucher is cancelled, not before.</summary>
+    ''' <summary>A tax statement is deleted once its voucher is cancelled, not before.</summary>
     <Test>
     Public Sub DeleteTaxStatement()
         Dim Paid As Long = Pay(TaxSt, "Προμηθευτής Διαγραφής")
@@ -247,7 +247,7 @@ Public Class WithholdingTests
     End Sub
 
     ''' <summary>
-    ''' J181/J184 rules, on a data file of its own: the monthly statement lists only ordinary-rate
+    ''' Rules, on a data file of its own: the monthly statement lists only ordinary-rate
     ''' tax of the chosen month, the provisional one takes only free-lance (20 %) tax as free-lance income.
     ''' </summary>
     <Test>
@@ -296,7 +296,7 @@ Public Class WithholdingTests
         Return CInt(Scalar("SELECT MAX(idStatement) FROM tblTaxTempStatements"))
     End Function
 
-    ''' <summary>J184: a provisional statement is saved with its remittance voucher of the computed total.</summary>
+    ''' <summary>A provisional statement is saved with its remittance voucher of the computed total.</summary>
     <Test>
     Public Sub TempStatementWithVoucher()
         Dim Id As Integer = IssueTempStatement("Αμοιβές διμήνου")
@@ -308,7 +308,7 @@ Public Class WithholdingTests
         Assert.IsTrue(Has(Ctl(Of DataGridView)(fTaxTempStatements, "grdHistory"), "idStatement", Id))
     End Sub
 
-    ''' <summary>J185: Επισκόπηση of a provisional statement shows it, with the free-lance tax only (not the ordinary-rate one).</summary>
+    ''' <summary>Επισκόπηση of a provisional statement shows it, with the free-lance tax only (not the ordinary-rate one).</summary>
     <Test>
     Public Sub ViewTempStatement()
         Pay(TaxSt, "Προμηθευτής Αγαθών", 500D, "4")
@@ -321,7 +321,7 @@ Public Class WithholdingTests
         StringAssert.Contains(CDec(Scalar("SELECT SUM(TaxAmount) FROM tblOutcomes WHERE isCancelled = 0 AND TaxPercent = 20")).ToString("N2"), Text)
     End Sub
 
-    ''' <summary>J186: Επεξεργασία of a provisional statement saves its details; an empty subject is refused.</summary>
+    ''' <summary>Επεξεργασία of a provisional statement saves its details; an empty subject is refused.</summary>
     <Test>
     Public Sub EditTempStatement()
         Dim Id As Integer = IssueTempStatement("Πριν")
@@ -339,7 +339,7 @@ Public Class WithholdingTests
         Assert.AreEqual("Μετά", Scalar("SELECT Objective FROM tblTaxTempStatements WHERE idStatement = " & Id))
     End Sub
 
-    ''' <summary>J187: a provisional statement is deleted once its voucher is cancelled, not before.</summary>
+    ''' <summary>A provisional statement is deleted once its voucher is cancelled, not before.</summary>
     <Test>
     Public Sub DeleteTempStatement()
         Dim Id As Integer = IssueTempStatement("Προς διαγραφή")
@@ -347,7 +347,7 @@ Public Class WithholdingTests
         DeleteStatement(Temp, Id, 0)
     End Sub
 
-    ''' <summary>J178: a supplier's withheld tax is certified: it moves to Εκδοθείσες and the certificate shows.</summary>
+    ''' <summary>A supplier's withheld tax is certified: it moves to Εκδοθείσες and the certificate shows.</summary>
     <Test>
     Public Sub IssueTaxCertificate()
         Pay(TaxCert, "Βεβαίωση Φόρου")
@@ -357,13 +357,13 @@ Public Class WithholdingTests
         Assert.IsFalse(Has(Ctl(Of DataGridView)(fTaxCertificates, "grdPendings"), "Title", "Βεβαίωση Φόρου"))
     End Sub
 
-    ''' <summary>J179: Επισκόπηση of an issued tax certificate.</summary>
+    ''' <summary>Επισκόπηση of an issued tax certificate.</summary>
     <Test>
     Public Sub ViewTaxCertificate()
         ViewCertificate(TaxCert, "Προβολή Βεβαίωσης Φόρου")
     End Sub
 
-    ''' <summary>J180: deleting a tax certificate puts the supplier back in Μη εκδοθείσες.</summary>
+    ''' <summary>Deleting a tax certificate puts the supplier back in Μη εκδοθείσες.</summary>
     <Test>
     Public Sub DeleteTaxCertificate()
         DeleteCertificate(TaxCert, "Διαγραφή Βεβαίωσης Φόρου")
@@ -388,7 +388,7 @@ Public Class WithholdingTests
     End Sub
 
     ''' <summary>
-    ''' J178 rules: a certificate sums the supplier's withheld tax over its vouchers of the year
+    ''' Rules: a certificate sums the supplier's withheld tax over its vouchers of the year
     ''' (cancelled ones left out), and only that supplier leaves Μη εκδοθείσες.
     ''' </summary>
     <Test>
@@ -412,7 +412,7 @@ Public Class WithholdingTests
 
 #Region " U. MTPY "
 
-    ''' <summary>J188: the pending MTPY deductions are listed; the statement with its voucher takes them.</summary>
+    ''' <summary>The pending MTPY deductions are listed; the statement with its voucher takes them.</summary>
     <Test>
     Public Sub MTPYStatementWithVoucher()
         Dim Paid As Long = Pay(MTPYSt, "Ηλεκτρολόγος Α")
@@ -422,14 +422,14 @@ Public Class WithholdingTests
         Assert.AreEqual(1, CInt(Scalar("SELECT COUNT(*) FROM MTPYStatementItems WHERE idStatement = " & Id & " AND idOutcome = " & Paid)))
     End Sub
 
-    ''' <summary>J189: Επισκόπηση of an MTPY statement lists its vouchers.</summary>
+    ''' <summary>Επισκόπηση of an MTPY statement lists its vouchers.</summary>
     <Test>
     Public Sub ViewMTPYStatement()
         Pay(MTPYSt, "Ηλεκτρολόγος Προβολής")
         ViewStatement(MTPYSt, IssueStatement(MTPYSt), "Ηλεκτρολόγος Προβολής")
     End Sub
 
-    ''' <summary>J190: an MTPY statement is deleted once its voucher is cancelled, not before.</summary>
+    ''' <summary>An MTPY statement is deleted once its voucher is cancelled, not before.</summary>
     <Test>
     Public Sub DeleteMTPYStatement()
         Dim Paid As Long = Pay(MTPYSt, "Ηλεκτρολόγος Διαγραφής")
@@ -438,7 +438,7 @@ Public Class WithholdingTests
     End Sub
 
     ''' <summary>
-    ''' J188 rules: a statement takes every pending deduction and no other (not a cancelled voucher's,
+    ''' Rules: a statement takes every pending deduction and no other (not a cancelled voucher's,
     ''' not one already stated); a stated deduction leaves the pending list; with none pending no
     ''' statement can be started.
     ''' </summary>
@@ -460,7 +460,7 @@ Public Class WithholdingTests
     End Sub
 
     ''' <summary>
-    ''' J188 rules: the remittance voucher is refused without code, reason, supplier, document type
+    ''' Rules: the remittance voucher is refused without code, reason, supplier, document type
     ''' and number (no statement made), and once saved it is not saved again.
     ''' </summary>
     <Test>
@@ -481,7 +481,7 @@ Public Class WithholdingTests
         Assert.AreEqual(Before + 1, CInt(Scalar("SELECT COUNT(*) FROM MTPYStatements")))
     End Sub
 
-    ''' <summary>J191: an MTPY certificate is issued for the supplier and shown.</summary>
+    ''' <summary>An MTPY certificate is issued for the supplier and shown.</summary>
     <Test>
     Public Sub IssueMTPYCertificate()
         Pay(MTPYCert, "Βεβαίωση ΜΤΠΥ")
@@ -489,13 +489,13 @@ Public Class WithholdingTests
         StringAssert.Contains("Βεβαίωση ΜΤΠΥ", ReportText(MTPYCert))
     End Sub
 
-    ''' <summary>J192: Επισκόπηση of an issued MTPY certificate.</summary>
+    ''' <summary>Επισκόπηση of an issued MTPY certificate.</summary>
     <Test>
     Public Sub ViewMTPYCertificate()
         ViewCertificate(MTPYCert, "Προβολή Βεβαίωσης ΜΤΠΥ")
     End Sub
 
-    ''' <summary>J193: deleting an MTPY certificate puts the supplier back in Μη εκδοθείσες.</summary>
+    ''' <summary>Deleting an MTPY certificate puts the supplier back in Μη εκδοθείσες.</summary>
     <Test>
     Public Sub DeleteMTPYCertificate()
         DeleteCertificate(MTPYCert, "Διαγραφή Βεβαίωσης ΜΤΠΥ")
@@ -505,7 +505,7 @@ Public Class WithholdingTests
 
 #Region " V. IKA–ETAM "
 
-    ''' <summary>J194: the pending IKA deductions are listed; the statement with its voucher takes them.</summary>
+    ''' <summary>The pending IKA deductions are listed; the statement with its voucher takes them.</summary>
     <Test>
     Public Sub IKAStatementWithVoucher()
         Dim Paid As Long = Pay(IKASt, "Τεχνίτης Α")
@@ -514,21 +514,21 @@ Public Class WithholdingTests
         Assert.AreEqual(1, CInt(Scalar("SELECT COUNT(*) FROM IKAStatementItems WHERE idStatement = " & Id & " AND idOutcome = " & Paid)))
     End Sub
 
-    ''' <summary>J195: Επισκόπηση of an IKA statement lists its vouchers.</summary>
+    ''' <summary>Επισκόπηση of an IKA statement lists its vouchers.</summary>
     <Test>
     Public Sub ViewIKAStatement()
         Pay(IKASt, "Τεχνίτης Προβολής")
         ViewStatement(IKASt, IssueStatement(IKASt), "Τεχνίτης Προβολής")
     End Sub
 
-    ''' <summary>J196: an IKA statement is deleted once its voucher is cancelled, not before.</summary>
+    ''' <summary>An IKA statement is deleted once its voucher is cancelled, not before.</summary>
     <Test>
     Public Sub DeleteIKAStatement()
         Dim Paid As Long = Pay(IKASt, "Τεχνίτης Διαγραφής")
         DeleteStatement(IKASt, IssueStatement(IKASt), Paid)
     End Sub
 
-    ''' <summary>J197: an IKA certificate is issued for the supplier and shown.</summary>
+    ''' <summary>An IKA certificate is issued for the supplier and shown.</summary>
     <Test>
     Public Sub IssueIKACertificate()
         Pay(IKACert, "Βεβαίωση ΙΚΑ")
@@ -536,13 +536,13 @@ Public Class WithholdingTests
         StringAssert.Contains("Βεβαίωση ΙΚΑ", ReportText(IKACert))
     End Sub
 
-    ''' <summary>J198: Επισκόπηση of an issued IKA certificate.</summary>
+    ''' <summary>Επισκόπηση of an issued IKA certificate.</summary>
     <Test>
     Public Sub ViewIKACertificate()
         ViewCertificate(IKACert, "Προβολή Βεβαίωσης ΙΚΑ")
     End Sub
 
-    ''' <summary>J199: deleting an IKA certificate puts the supplier back in Μη εκδοθείσες.</summary>
+    ''' <summary>Deleting an IKA certificate puts the supplier back in Μη εκδοθείσες.</summary>
     <Test>
     Public Sub DeleteIKACertificate()
         DeleteCertificate(IKACert, "Διαγραφή Βεβαίωσης ΙΚΑ")
