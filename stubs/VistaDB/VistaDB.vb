@@ -211,7 +211,7 @@ Namespace VistaDB.Provider
         Default Public ReadOnly Property Item(ByVal parameterName As String) As VistaDBParameter
             Get
                 Dim i As Integer = IndexOf(parameterName)
-                If i < 0 Then Return Nothing ' callers test a name with Is Nothing (frmWFSendReceive.vb:800)
+                If i < 0 Then Return Nothing ' callers test a name with Is Nothing (frmWFSendReceive)
                 Return m_List(i)
             End Get
         End Property
