@@ -27,9 +27,9 @@ Public Class frmMain
 
         icntr = 0
         Try
-            For Each Foo As Diagnostics.Process In System.Diagnostics.Process.GetProcesses
+            For Each Proc As Diagnostics.Process In System.Diagnostics.Process.GetProcesses
                 ' Process names omit ".exe", so this must match MainFile without its extension.
-                If Foo.ProcessName = "ZenraLia" Then iAppCounter = iAppCounter + 1
+                If Proc.ProcessName = "ZenraLia" Then iAppCounter = iAppCounter + 1
             Next
             If iAppCounter = 0 Then
                 'Check For updates
