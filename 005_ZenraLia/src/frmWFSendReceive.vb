@@ -15,7 +15,7 @@ Imports System.Web.Services.Protocols
 Public Class frmWFSendReceive
     Public Enum WorkerStates
         Idle = 0
-        CheckForUpdates = 1
+        CheckForNewData = 1
         GetData = 2
         UploadData = 3
     End Enum
@@ -713,7 +713,7 @@ Public Class frmWFSendReceive
         IsWorking = True
         isPopulating = True
         btnSearch.Enabled = False
-        WorkerState = WorkerStates.CheckForUpdates
+        WorkerState = WorkerStates.CheckForNewData
         btnReceive.Enabled = False
         btnSendAll.Enabled = False
 
@@ -762,7 +762,7 @@ Public Class frmWFSendReceive
         DS = Nothing
         Dim Rq As DataGridViewRow
         Exc = ""
-        If WorkerState = WorkerStates.CheckForUpdates Then
+        If WorkerState = WorkerStates.CheckForNewData Then
             Try
                 UpdateProgress("Σύνδεση με ηλεκτρονική υπηρεσία...")
                 Thread.Sleep(500)
@@ -1008,7 +1008,7 @@ Public Class frmWFSendReceive
         isPopulating = False
         btnSearch.Enabled = True
         If Exc.Length = 0 Then
-            If WorkerState = WorkerStates.CheckForUpdates Then
+            If WorkerState = WorkerStates.CheckForNewData Then
                 If Not DSResponse Is Nothing Then
                     If DSResponse.Tables.Count = 2 Then
                         If DSResponse.Tables("Outcomes").Rows.Count > 0 Then
