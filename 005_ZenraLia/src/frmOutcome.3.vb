@@ -228,12 +228,12 @@ Partial Public Class frmOutcome
         Dim row As DataRow = Nothing
         Dim MTPYPercent, IKAEmployerPercent, IKAEmployeePercent, TaxPercent As Decimal
         Exc = ""
-        Dim TmpHand As clsTaxCalculator = Nothing
+        Dim DraftTaxes As clsTaxCalculator = Nothing
 
         Try
             ClearDataset()
             ' One calculator is reused; SetValues overwrites all its inputs for each row.
-            TmpHand = New clsTaxCalculator(0, 0, 0, 0, 0, 0)
+            DraftTaxes = New clsTaxCalculator(0, 0, 0, 0, 0, 0)
             ' Reset first, so a failure further down leaves the title empty and not stale.
             APDTypeTitle = ""
             param.Value = Organization.Budget.IdBudget
@@ -286,12 +286,12 @@ Partial Public Class frmOutcome
                 IKAEmployerPercent = CDec(row("IKAEmployerPercent"))
                 IKAEmployeePercent = CDec(row("IKAEmployeePercent"))
                 TaxPercent = CDec(row("TaxPercent"))
-                TmpHand.SetValues(CDec(row("Amount")), CDec(row("FPA")), TaxPercent, MTPYPercent, IKAEmployerPercent, IKAEmployeePercent)
+                DraftTaxes.SetValues(CDec(row("Amount")), CDec(row("FPA")), TaxPercent, MTPYPercent, IKAEmployerPercent, IKAEmployeePercent)
                 'Calculate values
-                TmpHand.CalculateTaxes()
+                DraftTaxes.CalculateTaxes()
                 'Populate Oucome and Deduction values to temp grid datasource
-                row("OutcomeAmount") = row("Amount") - (TmpHand.TaxAmount + TmpHand.MTPYTotal + TmpHand.IKAEmployeeAmount)
-                row("Deductions") = TmpHand.MTPYTotal + TmpHand.IKAEmployeeAmount
+                row("OutcomeAmount") = row("Amount") - (DraftTaxes.TaxAmount + DraftTaxes.MTPYTotal + DraftTaxes.IKAEmployeeAmount)
+                row("Deductions") = DraftTaxes.MTPYTotal + DraftTaxes.IKAEmployeeAmount
                 TempOutcomeID += 1
                 row("idOutcome") = TempOutcomeID
             Next
