@@ -400,7 +400,7 @@ Partial Public Class frmOutcome
     ''' This locks the form and the main toolbar before the worker starts, so the draft cannot
     ''' change while it is saved and checked.
     ''' </summary>
-    Private Sub PrepareToCreateIncomeInvoices()
+    Private Sub PrepareToCreateOutcomeInvoices()
 
         PROG.Show()
         PROG.Hint = "Προετοιμασία. Παρακαλώ περιμένετε..."

@@ -389,7 +389,7 @@ Partial Public Class frmOutcome
         End If
     End Sub
 
-    Private Sub ClearTempIncomes()
+    Private Sub ClearTempOutcomes()
         Exc = ""
         Try
             ' Only the in-memory drafts are cleared; the draft table in the database is not

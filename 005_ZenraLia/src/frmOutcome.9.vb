@@ -349,7 +349,7 @@ Partial Public Class frmOutcome
     End Sub
 
     Private Sub mnuEmpty_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuEmpty.Click
-        If MsgBox("Πρόκειται να αδειάσει το πρόχειρο. Ωστόσο, το πρόχειρο θα ενημερωθεί μόνο όταν θα κάνετε Αποθήκευση προχείρου." & vbNewLine & MSGSure, MsgBoxStyle.YesNo, MSGActConfirm) = MsgBoxResult.Yes Then ClearTempIncomes()
+        If MsgBox("Πρόκειται να αδειάσει το πρόχειρο. Ωστόσο, το πρόχειρο θα ενημερωθεί μόνο όταν θα κάνετε Αποθήκευση προχείρου." & vbNewLine & MSGSure, MsgBoxStyle.YesNo, MSGActConfirm) = MsgBoxResult.Yes Then ClearTempOutcomes()
     End Sub
 
     Private Sub cboChild_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboChild.SelectedIndexChanged
@@ -384,7 +384,7 @@ Partial Public Class frmOutcome
     Private Sub mnuCreateInvoices_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuCreateInvoices.Click
         Dim msg As String
         msg = "Έχετε επιλέξει την ενταλματοποίηση όλων των ενταλμάτων πληρωμής από το πρόχειρο. Τα εντάλματα πληρωμής θα καταχωρηθούν με βάση την ημερομηνία κατά αύξουσα σειρά. Πριν την ενταλματοποίηση θα πραγματοποιηθεί έλεγχος εγκυρότητας και υπέρβασης των προβλέψεων." & vbNewLine & vbNewLine & "Προτείνουμε να δημιουργήσετε αντίγραφο ασφαλείας πριν την ενέργεια αυτή." & vbNewLine & "Θέλετε να συνεχίσετε;"
-        If MsgBox(msg, MsgBoxStyle.YesNo, myMod.MSGActConfirm) = MsgBoxResult.Yes Then PrepareToCreateIncomeInvoices()
+        If MsgBox(msg, MsgBoxStyle.YesNo, myMod.MSGActConfirm) = MsgBoxResult.Yes Then PrepareToCreateOutcomeInvoices()
     End Sub
 
     Private Sub grdInvoices_DataBindingComplete(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewBindingCompleteEventArgs) Handles grdInvoices.DataBindingComplete
