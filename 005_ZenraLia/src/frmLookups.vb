@@ -94,7 +94,7 @@ Public Class frmLookups
         ActivatedForm = Me
         ButtonStates()
         If Not SelItem Is Nothing Then
-            fMain.btnDelete.Enabled = CBool(SelItem.Used = 0)
+            fMain.btnDelete.Enabled = (SelItem.Used = 0)
         End If
     End Sub
     ''' <summary>
@@ -559,7 +559,7 @@ Public Class frmLookups
         If lstItems.SelectedItems.Count = 1 Then
             mnuEdit.Enabled = True
             ' Delete is offered only for a single item that is neither locked nor in use.
-            mnuDelete.Enabled = CBool(Not (CType(lstItems.SelectedItems(0), cLookupItem).Locked) And (CType(lstItems.SelectedItems(0), cLookupItem).Used = 0))
+            mnuDelete.Enabled = Not (CType(lstItems.SelectedItems(0), cLookupItem).Locked) And (CType(lstItems.SelectedItems(0), cLookupItem).Used = 0)
         Else
             mnuEdit.Enabled = False
             mnuDelete.Enabled = False
