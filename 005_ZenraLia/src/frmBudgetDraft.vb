@@ -65,7 +65,7 @@ Public Class frmBudgetDraft
     Public Sub GetBudgetCodes()
         Dim aRows() As DataRow
         Dim dr As DataRow
-        Dim adParam As New VistaDBParameter("@idBudget", VistaDBType.Int, 4, CStr(1))
+        Dim adParam As New VistaDBParameter("@idBudget", VistaDBType.Int, 4, "1")
         Dim tblForecasts As DataTable = Nothing
         Dim RowsR() As DataRow = Nothing
         Dim tblParams As DataTable = Nothing

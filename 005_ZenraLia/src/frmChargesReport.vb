@@ -60,8 +60,8 @@ Public Class frmChargesReport
     End Sub
 
     Private Sub LoadData()
-        Dim idBudget As New VistaDBParameter("@idBudget", VistaDBType.Int, 4, CStr(1))
-        Dim forMembers As New VistaDBParameter("@forMembers", VistaDBType.Bit, 1, CStr(1))
+        Dim idBudget As New VistaDBParameter("@idBudget", VistaDBType.Int, 4, "1")
+        Dim forMembers As New VistaDBParameter("@forMembers", VistaDBType.Bit, 1, "1")
         Dim DateFr As New VistaDBParameter("@DateFrom", VistaDBType.DateTime)
         Dim DateTo As New VistaDBParameter("@DateTo", VistaDBType.DateTime)
 

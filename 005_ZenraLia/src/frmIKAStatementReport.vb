@@ -41,7 +41,7 @@ Public Class frmIKAStatementReport
     End Sub
 
     Private Sub LoadCertificate()
-        Dim idSatmt As New VistaDBParameter("@idSatetement", VistaDBType.Int, 4, CStr(1))
+        Dim idSatmt As New VistaDBParameter("@idSatetement", VistaDBType.Int, 4, "1")
         Dim thisRow As DataRow = Nothing
         Dim rowCtr As Integer = 0
 

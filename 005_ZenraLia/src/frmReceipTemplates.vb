@@ -142,7 +142,7 @@ Public Class frmReceipTemplates
         End If
 
         ' The initial value is replaced by the selected template's Tag before the call runs.
-        Dim prmTemplate As New VistaDB.Provider.VistaDBParameter("@idTemplate",VistaDB.VistaDBType.Int,4,CStr(1))
+        Dim prmTemplate As New VistaDB.Provider.VistaDBParameter("@idTemplate",VistaDB.VistaDBType.Int,4,"1")
 
         Exc = ""
         Try

@@ -93,9 +93,9 @@ Public Class frmTaxStatements
     Dim TaxTotal As Decimal
 
     'sql Parameters
-    Dim paramBudget As New VistaDBParameter("@idBudget", VistaDBType.Int, 4, CStr(1))
-    Dim paramTax As New VistaDBParameter("@TaxPurpose", VistaDBType.Int, 4, CStr(1))
-    Dim paramMonth As New VistaDBParameter("@Month", VistaDBType.Int, 4, CStr(1))
+    Dim paramBudget As New VistaDBParameter("@idBudget", VistaDBType.Int, 4, "1")
+    Dim paramTax As New VistaDBParameter("@TaxPurpose", VistaDBType.Int, 4, "1")
+    Dim paramMonth As New VistaDBParameter("@Month", VistaDBType.Int, 4, "1")
 
     'Initialized or Reset
     ChildRow = Nothing : OutcomeRows = Nothing : CumulateToRows = Nothing : AccumulatorRow = Nothing
@@ -313,7 +313,7 @@ Public Class frmTaxStatements
   Private Sub DeleteStatement()
     'Variables
     Dim DR As DataGridViewRow = Nothing
-    Dim paramStatement As New VistaDBParameter("@idStatement", VistaDBType.Int, 4, CStr(1))
+    Dim paramStatement As New VistaDBParameter("@idStatement", VistaDBType.Int, 4, "1")
 
     Exc = ""
     Try

@@ -60,7 +60,7 @@ Public Class frmTranslations
             ' "1" is a placeholder replaced below. A key that is missing here makes the lookup by
             ' name below throw.
             For Each sKey As Object In DefaultNames.Keys
-                cmdSP.Parameters.Add(New VistaDB.Provider.VistaDBParameter("@" & sKey, VistaDB.VistaDBType.VarChar, 30, CStr(1)))
+                cmdSP.Parameters.Add(New VistaDB.Provider.VistaDBParameter("@" & sKey, VistaDB.VistaDBType.VarChar, 30, "1"))
             Next
             ' txtLabelOutcome and txtLabelIncome are disabled, so they resend whatever was loaded.
             cmdSP.Parameters("@LabelOutcome").Value = Trim(txtLabelOutcome.Text)
