@@ -25,7 +25,6 @@ Public Class frmMain
         Dim icntr As Integer
         Dim iAppCounter As Integer = 0
 
-        icntr = 0
         Try
             For Each Proc As Diagnostics.Process In System.Diagnostics.Process.GetProcesses
                 ' Process names omit ".exe", so this must match MainFile without its extension.
