@@ -416,7 +416,7 @@ Public Class CashTests
         Assert.AreEqual(0, Draft(fIncome).Rows.Count)
     End Sub
 
-    ''' <summary>J88: with logging on, issuing the draft records in the log the range of vouchers issued.</summary>
+    ''' <summary>With logging on, issuing the draft records in the log the range of vouchers issued.</summary>
     <Test>
     Public Sub IncomeDraftIssuedIsLogged()
         NewDataFileWithYear()
@@ -454,7 +454,7 @@ Public Class CashTests
         Assert.AreEqual(0, Query("SELECT COUNT(*) FROM OutcomesTemp").Rows(0)(0))
     End Sub
 
-    ''' <summary>J91: the same line (12,34 € with 20% tax, so a tax of 2,468 stored as 2,47) added twice is caught as a duplicate.</summary>
+    ''' <summary>The same line (12,34 € with 20% tax, so a tax of 2,468 stored as 2,47) added twice is caught as a duplicate.</summary>
     <Test>
     Public Sub PaymentDraftDuplicateAsked()
         NewDataFileWithYear()
@@ -557,7 +557,7 @@ Public Class CashTests
         Assert.AreEqual(1, Query("SELECT COUNT(*) FROM LookupSuppliers").Rows(0)(0))
     End Sub
 
-    ''' <summary>J89: a reason typed again from inside the voucher is refused under its sub-chapter and not stored twice.</summary>
+    ''' <summary>A reason typed again from inside the voucher is refused under its sub-chapter and not stored twice.</summary>
     <Test>
     Public Sub IncomeReasonFromVoucherDuplicateRefused()
         NewDataFileWithYear()
@@ -660,7 +660,7 @@ Public Class CashTests
         StringAssert.Contains("ΟΦΕΙΛΟΜΕΝΑ: " & 60D.ToString("C"), Text)
     End Sub
 
-    ''' <summary>J92/J129: Νέο on a bill opened from the bills draft enters a second bill; the opened one stays.</summary>
+    ''' <summary>Νέο on a bill opened from the bills draft enters a second bill; the opened one stays.</summary>
     <Test>
     Public Sub NewBillAfterEditedBill()
         NewDataFileWithYear()

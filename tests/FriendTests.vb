@@ -140,7 +140,7 @@ Public Class FriendTests
         Assert.IsFalse(File.Exists(Stored))
     End Sub
 
-    ''' <summary>J55: a document kept on a friend (Νέο... on the documents tab) is listed when the friend is loaded again.</summary>
+    ''' <summary>A document kept on a friend (Νέο... on the documents tab) is listed when the friend is loaded again.</summary>
     <Test>
     Public Sub FriendDocumentListed()
         Dim Pdf As String = Path.Combine(Path.GetTempPath(), "zr-friend-doc.pdf")

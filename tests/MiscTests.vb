@@ -76,7 +76,7 @@ Public Class MiscTests
         Assert.AreEqual("", Organization.LogoImage)
     End Sub
 
-    ''' <summary>J20: an image above 160×160 chosen over a stored logo is refused, and the stored logo stays on save.</summary>
+    ''' <summary>An image above 160×160 chosen over a stored logo is refused, and the stored logo stays on save.</summary>
     <Test>
     Public Sub OversizedLogoKeepsStoredLogo()
         Connect(NewDataFile())

@@ -207,7 +207,7 @@ Public Class OtherTests
         Assert.IsFalse(CBool(Query("SELECT isBorrowed FROM tblBooks").Rows(0)(0)))
     End Sub
 
-    ''' <summary>J212: a member picked in the members index after the radio was turned to friend is lent as a member.</summary>
+    ''' <summary>A member picked in the members index after the radio was turned to friend is lent as a member.</summary>
     <Test>
     Public Sub BookLentToMemberPickedAfterFriendRadio()
         Connected()
@@ -338,7 +338,7 @@ Public Class OtherTests
         Assert.AreEqual(2, Query("SELECT COUNT(*) FROM tblAssetHistory WHERE idAsset=" & Id).Rows(0)(0))
     End Sub
 
-    ''' <summary>J202: the only asset, edited to a date before the year's 1/1, is refused and keeps its date.</summary>
+    ''' <summary>The only asset, edited to a date before the year's 1/1, is refused and keeps its date.</summary>
     <Test>
     Public Sub AssetEditRefusesDateBeforeYear()
         NewDataFileWithYear()

@@ -110,7 +110,7 @@ Public Class ReceiptTests
         Assert.AreEqual(1, Query("SELECT COUNT(*) FROM ReceiptFields WHERE idTemplate = " & Id).Rows(0)(0))
     End Sub
 
-    ''' <summary>J125: a new template saved a second time is updated, not stored twice.</summary>
+    ''' <summary>A new template saved a second time is updated, not stored twice.</summary>
     <Test>
     Public Sub NewTemplateSavedTwiceIsOne()
         Dim Before As Integer = CInt(Query("SELECT COUNT(*) FROM ReceiptTemplates").Rows(0)(0))

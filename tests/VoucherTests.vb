@@ -231,7 +231,7 @@ Public Class VoucherTests
         Assert.AreEqual(0, Errors.Count, String.Join("|", Errors))
     End Sub
 
-    ''' <summary>J106: an amount "έως" of one digit (9) leaves out a receipt of 30 €.</summary>
+    ''' <summary>An amount "έως" of one digit (9) leaves out a receipt of 30 €.</summary>
     <Test>
     Public Sub APDIndexAmountFilter()
         Dim Id As Integer = NewAPD("30")
@@ -474,7 +474,7 @@ Public Class VoucherTests
         StringAssert.Contains(CStr(IdOutcome), Text)
     End Sub
 
-    ''' <summary>J101: with a voucher's preview already open, Ακυρωτικό σημείωμα shows the note in that window.</summary>
+    ''' <summary>With a voucher's preview already open, Ακυρωτικό σημείωμα shows the note in that window.</summary>
     <Test>
     Public Sub CancellationNoteInOpenPreview()
         Dim IdOutcome As Long = PayAPD(NewAPD("85"))

@@ -219,7 +219,7 @@ Public Class WithholdingTests
         Assert.AreEqual(Date.Now.Month, CInt(Scalar("SELECT StatmentMonth FROM tblTaxStatements WHERE idStatement = " & Id)))
     End Sub
 
-    ''' <summary>J181: the remittance voucher is saved with its document dated on the voucher's own day (date box ticked).</summary>
+    ''' <summary>The remittance voucher is saved with its document dated on the voucher's own day (date box ticked).</summary>
     <Test>
     Public Sub TaxVoucherWithSameDayDocument()
         Pay(TaxSt, "Προμηθευτής Αυθημερόν")
