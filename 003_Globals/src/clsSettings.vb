@@ -36,46 +36,44 @@ Public Class clsSettings
     Public Shared BuyNowURL As String = "http://www.jalsaren.gr"
     Public Shared HelpURL As String = "http://www.jalsaren.gr/help.aspx?assembly=zenralia"
     Public Shared Function GetTimeStamp() As String
-        Dim Res As String = ""
         Dim ts() As String = {DateTime.Now.Day.ToString("00"), DateTime.Now.Month.ToString("00"), DateTime.Now.Year.ToString("0000"), _
                               DateTime.Now.Hour.ToString("00"), DateTime.Now.Minute.ToString("00"), DateTime.Now.Second.ToString("00")}
-        Res = ts(0) & ts(1) & ts(2) & ts(3) & ts(4) & ts(5)
-        Return Res
+        Return ts(0) & ts(1) & ts(2) & ts(3) & ts(4) & ts(5)
     End Function
     Public Shared Function CompareVersions(ByVal CurrentVersion As String, ByVal RemoteVersion As String) As clsSettings.Versions
         Dim Result As clsSettings.Versions = Versions.Unknown
         Dim CurV() As String = CurrentVersion.Split(".")
         Dim RemV() As String = RemoteVersion.Split(".")
-        Dim CurrentBuild As Integer = CurV(0)
-        Dim CurrentMajor As Integer = CurV(1)
-        Dim CurrentMinor As Integer = CurV(2)
+        Dim CurrentMajor As Integer = CurV(0)
+        Dim CurrentMinor As Integer = CurV(1)
+        Dim CurrentBuild As Integer = CurV(2)
         Dim CurrentRevision As Integer = CurV(3)
-        Dim RemoteBuild As Integer = RemV(0)
-        Dim RemoteMajor As Integer = RemV(1)
-        Dim RemoteMinor As Integer = RemV(2)
+        Dim RemoteMajor As Integer = RemV(0)
+        Dim RemoteMinor As Integer = RemV(1)
+        Dim RemoteBuild As Integer = RemV(2)
         Dim RemoteRevision As Integer = RemV(3)
         Try
-            If RemoteBuild > CurrentBuild Then
+            If RemoteMajor > CurrentMajor Then
                 Result = Versions.Newer
                 Return Result
-            ElseIf RemoteBuild < CurrentBuild Then
+            ElseIf RemoteMajor < CurrentMajor Then
                 Result = Versions.Older
                 Return Result
-            ElseIf RemoteBuild = CurrentBuild Then
-                If RemoteMajor > CurrentMajor Then
+            ElseIf RemoteMajor = CurrentMajor Then
+                If RemoteMinor > CurrentMinor Then
                     Result = Versions.Newer
                     Return Result
-                ElseIf RemoteMajor < CurrentMajor Then
+                ElseIf RemoteMinor < CurrentMinor Then
                     Result = Versions.Older
                     Return Result
-                ElseIf RemoteMajor = CurrentMajor Then
-                    If RemoteMinor > CurrentMinor Then
+                ElseIf RemoteMinor = CurrentMinor Then
+                    If RemoteBuild > CurrentBuild Then
                         Result = Versions.Newer
                         Return Result
-                    ElseIf RemoteMinor < CurrentMinor Then
+                    ElseIf RemoteBuild < CurrentBuild Then
                         Result = Versions.Older
                         Return Result
-                    ElseIf RemoteMinor = CurrentMinor Then
+                    ElseIf RemoteBuild = CurrentBuild Then
                         If RemoteRevision > CurrentRevision Then
                             Result = Versions.Newer
                             Return Result
