@@ -14,7 +14,6 @@ Public Class clsAmoutText
     Public Function LongToEuroFullText(ByVal AmountToConvert As Decimal, ByVal TextFormat As EuroTextFormats) As String
         Dim euro As String = ""
         Dim cent As String
-        Dim strText As String = ""
         Dim tempStr As String
         ' Every word helper reads this field instead of taking a parameter, so it must be set
         ' before convNumToText runs. One instance holds one format at a time, and each call
@@ -38,8 +37,7 @@ Public Class clsAmoutText
             cent = "0"
         End If
 
-        strText = convNumToText(euro, cent)
-        Return strText
+        Return convNumToText(euro, cent)
     End Function
 
     ''' <summary>
