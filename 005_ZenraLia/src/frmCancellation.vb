@@ -195,10 +195,10 @@ Public Class frmCancellation
             prmDateCancel.Value = DateCancel.Value
             If mSelectedRow.Cells("isOutcome").Value Then
                 prmidItem.Value = mSelectedRow.Cells("idOutcome").Value
-                prmisOutcome.Value = CInt(1)
+                prmisOutcome.Value = 1
             Else
                 prmidItem.Value = mSelectedRow.Cells("idIncome").Value
-                prmisOutcome.Value = CInt(0)
+                prmisOutcome.Value = 0
             End If
 
             cmdSP.CommandText = "usp_CancelInvoice"

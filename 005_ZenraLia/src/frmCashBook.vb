@@ -61,7 +61,7 @@ Public Class frmCashBook
 #Region "Public Functions"
 
     Private Sub LoadData()
-        Dim paramBudget As New VistaDBParameter("@idBudget", VistaDBType.Int, 4, CStr(1))
+        Dim paramBudget As New VistaDBParameter("@idBudget", VistaDBType.Int, 4, "1")
         Dim rowdetail() As DataRow = Nothing
         Dim rowMember As DataRow = Nothing
         Exc = ""

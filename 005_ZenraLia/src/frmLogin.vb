@@ -207,7 +207,7 @@ Public Class frmLogin
 
     Private Sub btnEnter_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnEnter.Click
         Dim IdBudgetParam As _
-            New VistaDB.Provider.VistaDBParameter("@idBudget", VistaDB.VistaDBType.Int, 4, CStr(1))
+            New VistaDB.Provider.VistaDBParameter("@idBudget", VistaDB.VistaDBType.Int, 4, "1")
         Dim dr As DataRow = Nothing
 
         ' The selection is copied into Budget before the query, so the closing handler sees it

@@ -930,11 +930,11 @@ Public Class frmReceptDesigner
 
         lblGroup.Text = "..."
         chkIsActive.Checked = True
-        FL001.Value = CDec(100)
-        FL002.Value = CDec(100)
-        FL003.Value = CDec(100)
-        FL004.Value = CDec(100)
-        FL005.Value = CDec(100)
+        FL001.Value = 100
+        FL002.Value = 100
+        FL003.Value = 100
+        FL004.Value = 100
+        FL005.Value = 100
 
         REQTXT001.Checked = False
         REQTXT002.Checked = False
