@@ -11,15 +11,15 @@ Partial Public Class frmMember
     Private Function IsFileOpen(ByVal file As FileInfo) As Boolean
         Dim stream As FileStream = Nothing
         'Returns a value indicating if the file is IO-locked.
-        Dim fileExists As Boolean
-        fileExists = False
+        Dim isOpen As Boolean
+        isOpen = False
 
         Try
             stream = file.Open(FileMode.Open, FileAccess.ReadWrite, FileShare.None)
         Catch ex As Exception
             'Throws an IOException if the file does not exists or is locked.
             If TypeOf ex Is IO.IOException AndAlso IsFileLocked(ex) Then
-                fileExists = True
+                isOpen = True
             End If
         End Try
         Try
@@ -27,7 +27,7 @@ Partial Public Class frmMember
         Catch
         End Try
 
-        Return fileExists
+        Return isOpen
     End Function
 
     Private Shared Function IsFileLocked(ByVal exception As Exception) As Boolean
