@@ -172,7 +172,7 @@ Public Class frmWFAssignments
       Dim drLaborItem As DataRow = Nothing
       Dim drLaborFil() As DataRow = Nothing
       Dim drLabor As DataRow = Nothing
-      Dim TVRitem As ListViewItem = Nothing
+      Dim CodeItem As ListViewItem = Nothing
       Dim Node As clsLabor = Nothing
       Dim NodeVert As clsLabor = Nothing
 
@@ -183,9 +183,9 @@ Public Class frmWFAssignments
 
          If ClearBudgetCodes Then
             For Each drCode In tblCodes.Rows
-               TVRitem = lstBudgetCodes.Items.Add(drCode.Item("BudgetCode"))
-               TVRitem.SubItems.Add(drCode.Item("Title"))
-               TVRitem.Tag = drCode("idDrawingBudget")
+               CodeItem = lstBudgetCodes.Items.Add(drCode.Item("BudgetCode"))
+               CodeItem.SubItems.Add(drCode.Item("Title"))
+               CodeItem.Tag = drCode("idDrawingBudget")
             Next
          End If
 
@@ -378,7 +378,7 @@ Public Class frmWFAssignments
    End Sub
 
    Private Sub PasteBudgetCodes()
-      Dim TVic As ListViewItem = Nothing
+      Dim CopiedCode As ListViewItem = Nothing
       Dim Node As clsLabor = Nothing
       Dim IntLabor As New VistaDB.Provider.VistaDBParameter("@idLabor", VistaDB.VistaDBType.Int, 4, 1)
       Dim IntCode As New VistaDB.Provider.VistaDBParameter("@idDrawingBudget", VistaDB.VistaDBType.Int, 4, 1)
@@ -397,8 +397,8 @@ Public Class frmWFAssignments
          If Node.NodeType = clsLabor.NodeTypes.Labor Then
             ' One usp_CreateWFItem call is made per copied code. If a call fails, rows inserted
             ' before it remain and the rest are skipped.
-            For Each TVic In CopiedCodes
-               IntCode.Value = TVic.Tag
+            For Each CopiedCode In CopiedCodes
+               IntCode.Value = CopiedCode.Tag
                cmdSP.ExecuteNonQuery()
             Next
          End If
@@ -941,7 +941,7 @@ Public Class frmWFAssignments
 
       Dim drCodes() As DataRow = Nothing
       Dim drCode As DataRow = Nothing
-      Dim TVRitem As ListViewItem = Nothing
+      Dim CodeItem As ListViewItem = Nothing
 
       Exc = ""
 
@@ -951,18 +951,18 @@ Public Class frmWFAssignments
          If Trim(txtFilter.Text).Length = 0 Then
             drCodes = tblCodes.Select("")
             For Each drCode In drCodes
-               TVRitem = lstBudgetCodes.Items.Add(drCode.Item("BudgetCode"))
-               TVRitem.SubItems.Add(drCode.Item("Title"))
-               TVRitem.Tag = drCode("idDrawingBudget")
+               CodeItem = lstBudgetCodes.Items.Add(drCode.Item("BudgetCode"))
+               CodeItem.SubItems.Add(drCode.Item("Title"))
+               CodeItem.Tag = drCode("idDrawingBudget")
             Next
          ElseIf Not Trim(LCase(txtFilter.Text)).Equals(LCase(FilterDefault)) Then
             ' Single quotes are doubled for the DataTable expression, e.g. a'b becomes Title LIKE
             ' '%a''b%'.
             drCodes = tblCodes.Select("Title LIKE '%" & Trim(txtFilter.Text).Replace("'", "''") & "%'")
             For Each drCode In drCodes
-               TVRitem = lstBudgetCodes.Items.Add(drCode.Item("BudgetCode"))
-               TVRitem.SubItems.Add(drCode.Item("Title"))
-               TVRitem.Tag = drCode("idDrawingBudget")
+               CodeItem = lstBudgetCodes.Items.Add(drCode.Item("BudgetCode"))
+               CodeItem.SubItems.Add(drCode.Item("Title"))
+               CodeItem.Tag = drCode("idDrawingBudget")
             Next
          End If
          lstBudgetCodes.EndUpdate()
