@@ -231,9 +231,13 @@ Public Module Harness
     ''' <summary>Answers the next file dialog (Mono's own dialog form) with this file.</summary>
     Public Sub ChooseFile(ByVal FileName As String)
         Dim T As New Timer With {.Interval = 50}
+        Dim Ticks As Integer = 0
         AddHandler T.Tick, Sub()
                                Dim D As Form = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(X) X.GetType().Name = "DialogForm" AndAlso X.Visible)
                                If D Is Nothing Then Return
+                               ' Mono's dialog can deadlock when closed while it still reads the folder: it gets a second first.
+                               Ticks += 1
+                               If Ticks < 20 Then Return
                                T.Stop()
                                Dim Dialog As Object = Field(D, "owner")
                                CType(Field(Dialog, "fileNameComboBox"), ComboBox).Text = FileName
