@@ -1,4 +1,4 @@
-''' <summary>Suppliers, lookup lists, income and payment vouchers (jobs J69–J92), behind the licence check.</summary>
+''' <summary>Suppliers, lookup lists, income and payment vouchers, behind the licence check.</summary>
 <TestFixture, Apartment(Threading.ApartmentState.STA)>
 Public Class CashTests
     <SetUp>
@@ -47,7 +47,7 @@ Public Class CashTests
         Pump(50)
     End Sub
 
-    ''' <summary>J69: the list opens from the toolbar button and its search filters by title and by ΑΦΜ.</summary>
+    ''' <summary>The list opens from the toolbar button and its search filters by title and by ΑΦΜ.</summary>
     <Test>
     Public Sub SuppliersListSearches()
         Connect(NewDataFile())
@@ -64,7 +64,7 @@ Public Class CashTests
         Assert.AreEqual("Ηλεκτρική Α.Ε.", Grid().Rows.Cast(Of DataGridViewRow).Single().Cells("Title").Value)
     End Sub
 
-    ''' <summary>J70: New on the list opens frmSupplier (typed profession created); a double click edits the row.</summary>
+    ''' <summary>New on the list opens frmSupplier (typed profession created); a double click edits the row.</summary>
     <Test>
     Public Sub SupplierCreatedAndEdited()
         Connect(NewDataFile())
@@ -85,7 +85,7 @@ Public Class CashTests
         Assert.AreEqual("Ηλεκτρική Β.Ε.", Grid().Rows(0).Cells("Title").Value)
     End Sub
 
-    ''' <summary>J71: toolbar Διαγραφή on the list deletes the chosen unused supplier after confirmation.</summary>
+    ''' <summary>Toolbar Διαγραφή on the list deletes the chosen unused supplier after confirmation.</summary>
     <Test>
     Public Sub SupplierDeleted()
         Connect(NewDataFile())
@@ -119,19 +119,19 @@ Public Class CashTests
     End Sub
 
     ''' <summary>
-    ''' J75–J77, J80–J86: a lookup list from its menu item (disabled while open): Νέο... then typing
+    ''' A lookup list from its menu item (disabled while open): Νέο... then typing
     ''' a name creates it, Επεξεργασία renames it, Διαγραφή deletes it.
     ''' </summary>
-    <TestCase("mnuSupplierCategories", "LookupSupplierCategories", "Title", TestName:="J75 professions")>
-    <TestCase("mnuFundSources", "LookupFundSources", "Title", TestName:="J76 fund-balance names")>
-    <TestCase("mnuIncomeSources", "LookupIncomeSources", "Title", TestName:="J77 income sources")>
-    <TestCase("mnuInvoiceTypes", "LookupInvoiceTypes", "Title", TestName:="J80 invoice types")>
-    <TestCase("mnuBankAccounts", "BankAccounts", "BankAccount", TestName:="J81 bank accounts")>
-    <TestCase("mnuAssetStates", "LookupAssetStates", "Label", TestName:="J82 asset states")>
-    <TestCase("mnuAssetSources", "LookupAssetSources", "Label", TestName:="J83 asset sources")>
-    <TestCase("mnuAssetCategories", "LookupAssetCategory", "Label", TestName:="J84 asset categories")>
-    <TestCase("mnuAuthors", "LookupAuthors", "Label", TestName:="J85 authors")>
-    <TestCase("mnuTags", "LookupBookTags", "Label", TestName:="J86 tags")>
+    <TestCase("mnuSupplierCategories", "LookupSupplierCategories", "Title", TestName:="professions")>
+    <TestCase("mnuFundSources", "LookupFundSources", "Title", TestName:="fund-balance names")>
+    <TestCase("mnuIncomeSources", "LookupIncomeSources", "Title", TestName:="income sources")>
+    <TestCase("mnuInvoiceTypes", "LookupInvoiceTypes", "Title", TestName:="invoice types")>
+    <TestCase("mnuBankAccounts", "BankAccounts", "BankAccount", TestName:="bank accounts")>
+    <TestCase("mnuAssetStates", "LookupAssetStates", "Label", TestName:="asset states")>
+    <TestCase("mnuAssetSources", "LookupAssetSources", "Label", TestName:="asset sources")>
+    <TestCase("mnuAssetCategories", "LookupAssetCategory", "Label", TestName:="asset categories")>
+    <TestCase("mnuAuthors", "LookupAuthors", "Label", TestName:="authors")>
+    <TestCase("mnuTags", "LookupBookTags", "Label", TestName:="tags")>
     Public Sub LookupListEdited(ByVal MenuName As String, ByVal Table As String, ByVal Column As String)
         Connect(NewDataFile())
         Dim F As frmLookups = OpenLookup(MenuName)
@@ -258,7 +258,7 @@ Public Class CashTests
         Invoke(F, "txtAmount_Leave", Nothing, EventArgs.Empty)
     End Sub
 
-    ''' <summary>J90/J74: a new payment voucher: supplier from the "…" picker, typed reason and invoice type, saved.</summary>
+    ''' <summary>A new payment voucher: supplier from the "…" picker, typed reason and invoice type, saved.</summary>
     <Test>
     Public Sub PaymentVoucherIssued()
         NewDataFileWithYear()
@@ -284,7 +284,7 @@ Public Class CashTests
         Pump(50)
     End Sub
 
-    ''' <summary>J78: Αιτιολογιών ενταλμάτων είσπραξης → Νέο... opens frmIncomeReason; the reason is bound to its chapter and flags.</summary>
+    ''' <summary>Αιτιολογιών ενταλμάτων είσπραξης → Νέο... opens frmIncomeReason; the reason is bound to its chapter and flags.</summary>
     <Test>
     Public Sub IncomeReasonCreated()
         NewDataFileWithYear()
@@ -306,7 +306,7 @@ Public Class CashTests
         Assert.AreEqual("Κατάλογο Προμηθευτών - Πελατών", Item.SubItems(1).Text)
     End Sub
 
-    ''' <summary>J79: Αιτιολογιών ενταλμάτων πληρωμής → Νέο... opens frmOutcomeReason; the reason is bound to its chapter.</summary>
+    ''' <summary>Αιτιολογιών ενταλμάτων πληρωμής → Νέο... opens frmOutcomeReason; the reason is bound to its chapter.</summary>
     <Test>
     Public Sub OutcomeReasonCreated()
         NewDataFileWithYear()
@@ -335,7 +335,7 @@ Public Class CashTests
         Return fIncome
     End Function
 
-    ''' <summary>J87: a new income voucher with a typed new source (created in LookupIncomeSources), saved.</summary>
+    ''' <summary>A new income voucher with a typed new source (created in LookupIncomeSources), saved.</summary>
     <Test>
     Public Sub IncomeVoucherIssued()
         NewDataFileWithYear()
@@ -352,7 +352,7 @@ Public Class CashTests
     End Sub
 
     ''' <summary>
-    ''' J89/J74: a new customer reason from inside the voucher (frmIncomeReason), selected at once; the
+    ''' A new customer reason from inside the voucher (frmIncomeReason), selected at once; the
     ''' customer comes from the "…" picker (SetSupplier → SetCustomer) and is saved with the voucher.
     ''' </summary>
     <Test>
@@ -394,7 +394,7 @@ Public Class CashTests
         WaitFor(Function() Messages.Count > 0 AndAlso Messages.Last().StartsWith(Done), 60, Done)
     End Sub
 
-    ''' <summary>J88: two income lines added to the draft, the draft saved and reopened, then all issued at once.</summary>
+    ''' <summary>Two income lines added to the draft, the draft saved and reopened, then all issued at once.</summary>
     <Test>
     Public Sub IncomeDraftIssued()
         NewDataFileWithYear()
@@ -416,7 +416,22 @@ Public Class CashTests
         Assert.AreEqual(0, Draft(fIncome).Rows.Count)
     End Sub
 
-    ''' <summary>J91: two payment lines added to the draft, saved and reopened, then all issued at once.</summary>
+    ''' <summary>With logging on, issuing the draft records in the log the range of vouchers issued.</summary>
+    <Test>
+    Public Sub IncomeDraftIssuedIsLogged()
+        NewDataFileWithYear()
+        EnableLogging = True
+        For Each Amount As String In {"10", "15"}
+            NewIncome("Δωρεές", "Δωρεές και χορηγίες", Amount)
+            Ctl(Of ComboBox)(fIncome, "cboIncomeSource").Text = "Εκδήλωση"
+            Ctl(Of Button)(fIncome, "btnAddToTemp").PerformClick()
+            Pump()
+        Next
+        DraftCommand(fIncome, "mnuCreateInvoices", "Όλα τα εντάλματα είσπραξης καταχωρήθηκαν με επιτυχία.")
+        Assert.AreEqual(1, Query("SELECT COUNT(*) FROM tblLog WHERE Action=" & CInt(UserActions.CreateIncomesFromTemp)).Rows(0)(0))
+    End Sub
+
+    ''' <summary>Two payment lines added to the draft, saved and reopened, then all issued at once.</summary>
     <Test>
     Public Sub PaymentDraftIssued()
         NewDataFileWithYear()
@@ -437,6 +452,28 @@ Public Class CashTests
         DraftCommand(fOutcome, "mnuCreateInvoices", "Όλα τα εντάλματα πληρωμής καταχωρήθηκαν με επιτυχία.")
         Assert.AreEqual(70D, CDec(Query("SELECT SUM(Amount) FROM tblOutcomes").Rows(0)(0)))
         Assert.AreEqual(0, Query("SELECT COUNT(*) FROM OutcomesTemp").Rows(0)(0))
+    End Sub
+
+    ''' <summary>The same line (12,34 € with 20% tax, so a tax of 2,468 stored as 2,47) added twice is caught as a duplicate.</summary>
+    <Test>
+    Public Sub PaymentDraftDuplicateAsked()
+        NewDataFileWithYear()
+        AddSupplier("Ηλεκτρική Α.Ε.")
+        fSupplier.Close()
+        fSuppliers.Close()
+        For Each Second As Boolean In {False, True}
+            NewOutcome("12,34")
+            Ctl(Of TextBox)(fOutcome, "txtTaxPercent").Text = "20"
+            Ctl(Of DateTimePicker)(fOutcome, "DateBill").Checked = True
+            Ctl(Of DateTimePicker)(fOutcome, "DateBill").Value = Ctl(Of DateTimePicker)(fOutcome, "DateOutcome").Value
+            Invoke(fOutcome, "CalculateTaxes")
+            Messages.Clear()
+            If Second Then Answer(DialogResult.No)
+            Ctl(Of Button)(fOutcome, "btnAddToTemp").PerformClick()
+            Pump()
+        Next
+        StringAssert.StartsWith("Υπάρχει στο πρόχειρο ήδη μία εγγραφή με τα ίδια ακριβώς στοιχεία.", String.Join(" | ", Messages))
+        Assert.AreEqual(1, Draft(fOutcome).Rows.Count)
     End Sub
 
     ''' <summary>
@@ -520,6 +557,22 @@ Public Class CashTests
         Assert.AreEqual(1, Query("SELECT COUNT(*) FROM LookupSuppliers").Rows(0)(0))
     End Sub
 
+    ''' <summary>A reason typed again from inside the voucher is refused under its sub-chapter and not stored twice.</summary>
+    <Test>
+    Public Sub IncomeReasonFromVoucherDuplicateRefused()
+        NewDataFileWithYear()
+        Dim F As frmIncome = NewIncome("Δωρεές", Nothing, "50")
+        WhenShown(Of frmIncomeReason)(Sub(D)
+                                          Ctl(Of TextBox)(D, "txtTitle").Text = "Δωρεές και χορηγίες"
+                                          Ctl(Of Button)(D, "btnSave").PerformClick()
+                                          If D.Visible Then D.Close()
+                                      End Sub)
+        Ctl(Of Button)(F, "btnNewType").PerformClick()
+        Pump()
+        StringAssert.Contains("Η Αιτιολογία έχει ήδη καταχωρηθεί.", Messages.Last())
+        Assert.AreEqual(1, Query("SELECT COUNT(*) FROM LookupIncomeTypes WHERE Title='Δωρεές και χορηγίες'").Rows(0)(0))
+    End Sub
+
     ''' <summary>
     ''' Income voucher refusals: no chapter or reason, a zero or too large amount, no source; a
     ''' customer reason without customer, receipt or VAT; a date before the last voucher's.
@@ -563,7 +616,7 @@ Public Class CashTests
     End Sub
 
     ''' <summary>
-    ''' J92: a bill (Ταμείο → Παραστατικό, its supplier made meanwhile in frmSupplier, which tells the
+    ''' A bill (Ταμείο → Παραστατικό, its supplier made meanwhile in frmSupplier, which tells the
     ''' open bill) paid in part from the bills draft; the next voucher for it shows the payment history.
     ''' </summary>
     <Test>
@@ -605,6 +658,33 @@ Public Class CashTests
         Dim Text As String = Ctl(Of TextBox)(fBillHistory, "lblBill").Text
         StringAssert.Contains("ΕΝΤΑΛΜΑ " & Query("SELECT idOutcome FROM tblOutcomes").Rows(0)(0).ToString(), Text)
         StringAssert.Contains("ΟΦΕΙΛΟΜΕΝΑ: " & 60D.ToString("C"), Text)
+    End Sub
+
+    ''' <summary>Νέο on a bill opened from the bills draft enters a second bill; the opened one stays.</summary>
+    <Test>
+    Public Sub NewBillAfterEditedBill()
+        NewDataFileWithYear()
+        Menu("mnuBill")
+        WaitFor(Function() fBill IsNot Nothing AndAlso fBill.Visible, 10, "frmBill")
+        For Each Receipt As String In {"B-1", "B-2"}
+            AddSupplier("Ηλεκτρική " & Receipt)
+            fSupplier.Close()
+            fSuppliers.Close()
+            Ctl(Of ComboBox)(fBill, "cboInvoiceType").Text = "Τιμολόγιο παροχής υπηρεσιών"
+            Ctl(Of TextBox)(fBill, "txtReceipt").Text = Receipt
+            Ctl(Of TextBox)(fBill, "txtFPA").Text = "0"
+            TypeAmount(fBill, "100")
+            fBill.Save()
+            If Receipt = "B-2" Then Exit For
+            Menu("mnuBills")
+            WaitFor(Function() fBills IsNot Nothing AndAlso fBills.Visible, 10, "frmBills")
+            Ctl(Of Button)(fBills, "btnSearch").PerformClick()
+            Ctl(Of DataGridView)(fBills, "grdBills").Rows(0).Selected = True
+            Pump(50)
+            CType(Field(fBills, "mnuEdit"), ToolStripMenuItem).PerformClick()
+            Toolbar(fBill, "btnNew")
+        Next
+        Assert.AreEqual("B-1|B-2", String.Join("|", Query("SELECT Receipt FROM tblBills ORDER BY idBill").Rows.Cast(Of DataRow).Select(Function(R) CStr(R(0)))))
     End Sub
 
     ''' <summary>

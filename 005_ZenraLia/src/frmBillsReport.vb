@@ -59,8 +59,11 @@ Public Class frmBillsReport
 
     Private Sub frmBillsReport_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         ReportRendered = False
+        Me.KeyPreview = True
         Me.MdiParent = fMain
-        StiConfig.LoadLocalization(Assembly.GetExecutingAssembly.GetManifestResourceStream("ZenraLia.grk.xml"))
+        Using rs As IO.Stream = Assembly.GetExecutingAssembly.GetManifestResourceStream("ZenraLia.grk.xml")
+            StiConfig.LoadLocalization(rs)
+        End Using
         fMain.btnPrint.Enabled = False
         fMain.btnSave.Enabled = False
         LoadedForms.Add(Me, "fBillsReport")

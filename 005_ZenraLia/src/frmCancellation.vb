@@ -195,10 +195,10 @@ Public Class frmCancellation
             prmDateCancel.Value = DateCancel.Value
             If mSelectedRow.Cells("isOutcome").Value Then
                 prmidItem.Value = mSelectedRow.Cells("idOutcome").Value
-                prmisOutcome.Value = CInt(1)
+                prmisOutcome.Value = 1
             Else
                 prmidItem.Value = mSelectedRow.Cells("idIncome").Value
-                prmisOutcome.Value = CInt(0)
+                prmisOutcome.Value = 0
             End If
 
             cmdSP.CommandText = "usp_CancelInvoice"
@@ -247,10 +247,10 @@ Public Class frmCancellation
                 mSelectedRow.Cells("isCancelled").Value = True
 
                 ' Each dependent form is refreshed only if it is currently open.
-                If Not fOutcome Is Nothing Then
+                If CBool(mSelectedRow.Cells("isOutcome").Value) AndAlso Not fOutcome Is Nothing Then
                     fOutcome.SetOutcomeCancelled()
                 End If
-                If Not fOutcomeAPD Is Nothing Then
+                If CBool(mSelectedRow.Cells("isOutcome").Value) AndAlso Not fOutcomeAPD Is Nothing Then
                     fOutcomeAPD.SetOutcomeCancelled()
                 End If
 

@@ -46,7 +46,9 @@ Public Class frmCashBook
         ' Greek viewer texts load from an embedded resource. The resource name must match the
         ' assembly's default namespace.
         Me.MdiParent = fMain
-        StiConfig.LoadLocalization(Assembly.GetExecutingAssembly.GetManifestResourceStream("ZenraLia.grk.xml"))
+        Using rs As IO.Stream = Assembly.GetExecutingAssembly.GetManifestResourceStream("ZenraLia.grk.xml")
+            StiConfig.LoadLocalization(rs)
+        End Using
         fMain.mnuCashBook.Enabled = False
         fMain.btnCashBook.Enabled = False
         fMain.btnPrint.Enabled = False
@@ -59,7 +61,7 @@ Public Class frmCashBook
 #Region "Public Functions"
 
     Private Sub LoadData()
-        Dim paramBudget As New VistaDBParameter("@idBudget", VistaDBType.Int, 4, CStr(1))
+        Dim paramBudget As New VistaDBParameter("@idBudget", VistaDBType.Int, 4, "1")
         Dim rowdetail() As DataRow = Nothing
         Dim rowMember As DataRow = Nothing
         Exc = ""
@@ -122,6 +124,8 @@ Public Class frmCashBook
         End If
         Try
             LoadReports()
+            ' LoadReports reports its own errors.
+            Exc = ""
         Catch exp As Exception
             Exc = exp.Message
         End Try

@@ -73,7 +73,9 @@ Public Class frmLabels
     MdiParent = fMain
 
     'Stimulsoft library settings
-    StiConfig.LoadLocalization(Reflection.Assembly.GetExecutingAssembly.GetManifestResourceStream("ZenraLia.grk.xml"))
+    Using rs As IO.Stream = Reflection.Assembly.GetExecutingAssembly.GetManifestResourceStream("ZenraLia.grk.xml")
+        StiConfig.LoadLocalization(rs)
+    End Using
     fMain.btnPrint.Enabled = False
     fMain.btnSave.Enabled = False
     LoadedForms.Add(Me, "fLabels", Nothing, Nothing)
@@ -127,9 +129,9 @@ Public Class frmLabels
         Label = ""
         ' The name is in bold, then the address follows with each comma turned into a line break.
         ' "Main St 5, Athens" becomes "Main St 5<br> Athens", keeping the space. A DBNull Address
-        ' makes CStr throw and stops the whole report.
+        ' gives an empty address.
         Label = "<b>" & rowM("LastName") & " " & rowM("FirstName") & "</b><br>"
-        Label += CStr(rowM("Address")).Replace(",", "<br>")
+        Label += rowM("Address").ToString.Replace(",", "<br>")
         rowL("label") = Label
         tblLabels.Rows.Add(rowL)
       Next
@@ -152,6 +154,7 @@ Public Class frmLabels
     Catch ex As Exception
       Exc = ex.Message
     Finally
+      Conn.Close()
     End Try
     If Exc.Length > 0 Then
       LogError(New StackTrace, Me.Name, Exc, "")

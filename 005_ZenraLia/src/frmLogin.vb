@@ -207,15 +207,17 @@ Public Class frmLogin
 
     Private Sub btnEnter_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnEnter.Click
         Dim IdBudgetParam As _
-            New VistaDB.Provider.VistaDBParameter("@idBudget", VistaDB.VistaDBType.Int, 4, CStr(1))
+            New VistaDB.Provider.VistaDBParameter("@idBudget", VistaDB.VistaDBType.Int, 4, "1")
         Dim dr As DataRow = Nothing
 
         ' The selection is copied into Budget before the query, so the closing handler sees it
         ' even if loading fails.
+        If cboBudgetYear.SelectedItem Is Nothing Then Exit Sub
         Organization.Budget.BudgetYear = CType(cboBudgetYear.SelectedItem, cComboItem).Tag
         Organization.Budget.IdBudget = CType(cboBudgetYear.SelectedItem, cComboItem).ID
         Organization.Budget.IsActive = CType(cboBudgetYear.SelectedItem, cComboItem).IsActive
         Organization.Budget.IsClosed = CType(cboBudgetYear.SelectedItem, cComboItem).IsClosed
+        Exc = ""
         Try
             FirstBudgetSelected = (cboBudgetYear.SelectedIndex = 0)
             ClearDataset()
@@ -250,6 +252,7 @@ Public Class frmLogin
             LogError(New System.Diagnostics.StackTrace, Me.Name, Exc, "")
             MsgBox(Exc, MsgBoxStyle.Critical, MSGError)
             Me.Close()
+            Exit Sub
         End If
         ' Active and not closed shows as active, and closed and not active shows as closed. Any
         ' other combination is shown as not activated.

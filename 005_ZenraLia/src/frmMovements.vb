@@ -20,7 +20,9 @@ Public Class frmMovements
         Me.Text = "Έσοδα - Έξοδα"
 
         Me.MdiParent = fMain
-        Stimulsoft.Report.StiConfig.LoadLocalization(System.Reflection.Assembly.GetExecutingAssembly.GetManifestResourceStream("ZenraLia.grk.xml"))
+        Using rs As IO.Stream = System.Reflection.Assembly.GetExecutingAssembly.GetManifestResourceStream("ZenraLia.grk.xml")
+            Stimulsoft.Report.StiConfig.LoadLocalization(rs)
+        End Using
         ' The menu item stays disabled while this window is open and is re-enabled in FormClosing.
         fMain.mnuMovements.Enabled = False
         fMain.btnPrint.Enabled = False
@@ -101,7 +103,7 @@ Public Class frmMovements
             tblRep.Columns.Add("AmountsIN", Type.GetType("System.Decimal"))
             tblRep.Columns.Add("AmountsOUT", Type.GetType("System.Decimal"))
 
-            For i = 1 To tblMoves.Compute("MAX(AmountMonth)", "")
+            For i = 1 To NullDecimal(tblMoves.Compute("MAX(AmountMonth)", ""))
                 rowsOUT = tblMoves.Select("isOutcome=0 AND AmountMonth=" & i)
                 rowsIN = tblMoves.Select("isOutcome=1 AND AmountMonth=" & i)
                 aimRows = tblRep.Select("AmountMonth=" & i)

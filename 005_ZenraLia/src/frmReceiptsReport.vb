@@ -58,7 +58,9 @@ Public Class frmReceiptsReport
         ReportRendered = False
         MdiParent = fMain
 
-        StiConfig.LoadLocalization(System.Reflection.Assembly.GetExecutingAssembly.GetManifestResourceStream("ZenraLia.grk.xml")) ' Greek translation
+        Using rs As IO.Stream = System.Reflection.Assembly.GetExecutingAssembly.GetManifestResourceStream("ZenraLia.grk.xml") ' Greek translation
+            StiConfig.LoadLocalization(rs)
+        End Using
         fMain.btnPrint.Enabled = False
         fMain.btnSave.Enabled = False
         LoadedForms.Add(Me, "fReceiptsReport", Nothing, Nothing)
@@ -89,6 +91,7 @@ Public Class frmReceiptsReport
     Private Sub LoadData()
         Dim dr As System.Data.DataRow = Nothing
 
+        Exc = ""
         Try
             ReportRendered = False
             Focus()
@@ -118,6 +121,7 @@ Public Class frmReceiptsReport
         Catch ex As Exception
             Exc = ex.Message()
         Finally
+            Conn.Close()
         End Try
         If Exc.Length > 0 Then
             LogError(New System.Diagnostics.StackTrace(), Name, Exc, "")

@@ -82,7 +82,7 @@ Public Class frmVouchers
         SearchPanelClosed = 25
         ' The open height and the 32-pixel row spacing below are scaled by DPIFactor. At factor 1
         ' the panel is 250 high.
-        SearchPanelOpen = 250 * DPIFactor
+        SearchPanelOpen = CInt(250 * DPIFactor)
         ' This must run before pnlOutcome moves, because it reads the outcome panel's designer
         ' position (161). The outcome panel then moves up onto the income panel (26), so the two
         ' overlap and SwitchPanels shows only one. At DPIFactor 1 the amount row lands at 193 and
@@ -433,7 +433,7 @@ Public Class frmVouchers
         ' literal. Under a comma culture, "1.234,50" becomes 1234.50 through CDec, prints as
         ' "1234,50" and ends as "1234.50". Under a dot culture the value prints as "1234.50" and
         ' any commas are removed.
-        If Trim(txtAmountFrom.Text).Length > 1 Then
+        If Trim(txtAmountFrom.Text).Length > 0 Then
             If NFI = "," Then
                 StrAmFr = CDec(txtAmountFrom.Text).ToString.Replace(".", "")
                 StrAmFr = StrAmFr.Replace(",", ".")
@@ -459,7 +459,7 @@ Public Class frmVouchers
         End If
 
         ' Same conversion and same compared expressions as the lower bound above.
-        If Trim(txtAmountTo.Text).Length > 1 Then
+        If Trim(txtAmountTo.Text).Length > 0 Then
             If NFI = "," Then
                 StrAmTo = CDec(txtAmountTo.Text).ToString.Replace(".", "")
                 StrAmTo = StrAmTo.Replace(",", ".")
@@ -638,6 +638,7 @@ Public Class frmVouchers
                         If rdoOutcome.Checked Then
                             DGR.Cells("Supplier").Value = dr!Supplier
                             DGR.Cells("Amount").Value = CDec(dr!Amount)
+                            DGR.Cells("OutcomeAmount").Value = dr!OutcomeAmount
                             DGR.Cells("InvoiceType").Value = dr!InvoiceType
                             DGR.Cells("OutcomeType").Value = dr!OutcomeType
                             DGR.Cells("BudgetCode").Value = dr!BudgetCode
@@ -948,7 +949,7 @@ Public Class frmVouchers
         Try
             If grdVouchers.Rows.Count > 0 Then
                 For Each DGR As DataGridViewRow In grdVouchers.Rows
-                    If Not DGR.Cells("isOutcome").Value Then
+                    If DGR.Cells("isOutcome").Value = 0 Then
                         If CancelledVouchers.Select("idIncome=" & DGR.Cells("idIncome").Value).Length = 1 Then
                             DGR.Cells("isCancelled").Value = True
                             DGR.DefaultCellStyle.ForeColor = Color.Gray
@@ -979,10 +980,12 @@ Public Class frmVouchers
         Dim DGR As DataGridViewRow = Nothing
         Dim Total As Decimal = 0
 
+        Exc = ""
+
         Try
             If grdVouchers.Rows.Count > 0 Then
                 DGR = grdVouchers.Rows(0)
-                If Not DGR.Cells("isOutcome").Value Then
+                If DGR.Cells("isOutcome").Value = 0 Then
                     For Each ID As Integer In IDs
                         For Each row1 As DataGridViewRow In grdVouchers.Rows
                             If row1.Cells("idIncome").Value = ID Then
@@ -1698,6 +1701,8 @@ Public Class frmVouchers
 
         Dim idCancel As Integer = 0
 
+        Exc = ""
+
         Try
             If SelVoucher.Cells("isOutcome").Value = 1 Then
                 cmdTXT.CommandText = "SELECT idCancel FROM tblInvoiceCancellations WHERE isOutcome=1 AND idInvoice=" & _
@@ -1719,6 +1724,8 @@ Public Class frmVouchers
                 fReportView.StartPosition = FormStartPosition.CenterScreen
                 fReportView.MdiParent = fMain
                 fReportView.Show()
+            Else
+                fReportView.LoadInvoice(idCancel, frmReportView.ReportTypes.InvoiceCancellation)
             End If
         Else
             LogError(New System.Diagnostics.StackTrace, Me.Name, Exc, "")

@@ -157,6 +157,9 @@ Public Class frmWFAssignments
          cmdSP.Parameters.Clear()
       End Try
       If Exc.Length > 0 Then
+         lstBudgetCodes.EndUpdate()
+         trAssignments.EndUpdate()
+         isPopulating = False
          LogError(New StackTrace, Me.Name, Exc, "")
          MsgBox(Exc, MsgBoxStyle.Critical, MSGError)
       Else
@@ -169,7 +172,7 @@ Public Class frmWFAssignments
       Dim drLaborItem As DataRow = Nothing
       Dim drLaborFil() As DataRow = Nothing
       Dim drLabor As DataRow = Nothing
-      Dim TVRitem As ListViewItem = Nothing
+      Dim CodeItem As ListViewItem = Nothing
       Dim Node As clsLabor = Nothing
       Dim NodeVert As clsLabor = Nothing
 
@@ -180,9 +183,9 @@ Public Class frmWFAssignments
 
          If ClearBudgetCodes Then
             For Each drCode In tblCodes.Rows
-               TVRitem = lstBudgetCodes.Items.Add(drCode.Item("BudgetCode"))
-               TVRitem.SubItems.Add(drCode.Item("Title"))
-               TVRitem.Tag = drCode("idDrawingBudget")
+               CodeItem = lstBudgetCodes.Items.Add(drCode.Item("BudgetCode"))
+               CodeItem.SubItems.Add(drCode.Item("Title"))
+               CodeItem.Tag = drCode("idDrawingBudget")
             Next
          End If
 
@@ -231,6 +234,9 @@ Public Class frmWFAssignments
       End Try
 
       If Exc.Length > 0 Then
+         lstBudgetCodes.EndUpdate()
+         trAssignments.EndUpdate()
+         isPopulating = False
          LogError(New StackTrace, Me.Name, Exc, "")
          MsgBox(Exc, MsgBoxStyle.Critical, MSGError)
       End If
@@ -372,7 +378,7 @@ Public Class frmWFAssignments
    End Sub
 
    Private Sub PasteBudgetCodes()
-      Dim TVic As ListViewItem = Nothing
+      Dim CopiedCode As ListViewItem = Nothing
       Dim Node As clsLabor = Nothing
       Dim IntLabor As New VistaDB.Provider.VistaDBParameter("@idLabor", VistaDB.VistaDBType.Int, 4, 1)
       Dim IntCode As New VistaDB.Provider.VistaDBParameter("@idDrawingBudget", VistaDB.VistaDBType.Int, 4, 1)
@@ -391,8 +397,8 @@ Public Class frmWFAssignments
          If Node.NodeType = clsLabor.NodeTypes.Labor Then
             ' One usp_CreateWFItem call is made per copied code. If a call fails, rows inserted
             ' before it remain and the rest are skipped.
-            For Each TVic In CopiedCodes
-               IntCode.Value = TVic.Tag
+            For Each CopiedCode In CopiedCodes
+               IntCode.Value = CopiedCode.Tag
                cmdSP.ExecuteNonQuery()
             Next
          End If
@@ -556,7 +562,7 @@ Public Class frmWFAssignments
       ElseIf trAssignments.Focused Then
          mnuNew.Enabled = LoggedUser.IsAdmin Or LoggedUser.EditData
          mnuSendChanges.Enabled = trAssignments.Nodes.Count > 0
-         mnuResetWorkFlow.Enabled = trAssignments.Nodes.Count > 0
+         mnuResetWorkFlow.Enabled = trAssignments.Nodes.Count > 0 And (LoggedUser.IsAdmin Or LoggedUser.EditData)
          If trAssignments.SelectedNode IsNot Nothing Then
             Node = trAssignments.SelectedNode
 
@@ -652,7 +658,7 @@ Public Class frmWFAssignments
 
    Private Sub trAssignments_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles trAssignments.KeyUp
       If trAssignments.SelectedNode IsNot Nothing Then
-         If e.KeyCode = Keys.Delete Then
+         If e.KeyCode = Keys.Delete And (LoggedUser.IsAdmin Or LoggedUser.EditData) Then
             Delete()
          End If
       End If
@@ -682,7 +688,8 @@ Public Class frmWFAssignments
    ''' <summary>
    ''' Runs on the worker thread, so UI access goes only through UpdateProgress and UpdateTreeNodes.
    ''' There are three phases: collect, send, finalise. Each runs only while the shared Exc is still
-   ''' empty, and RunWorkerCompleted reads Exc to report the result.
+   ''' empty, finalise also needs a good service reply, and RunWorkerCompleted reads Exc to report
+   ''' the result.
    ''' </summary>
    Private Sub BGW_DoWork(sender As Object, e As System.ComponentModel.DoWorkEventArgs) Handles BGW.DoWork
       Dim ds As DataSet = Nothing
@@ -769,7 +776,7 @@ Public Class frmWFAssignments
          End Try
       End If
 
-      If Exc.Length = 0 Then
+      If Exc.Length = 0 AndAlso DSResponse IsNot Nothing AndAlso DSResponse.Tables.Count = 1 AndAlso DSResponse.Tables(0).Rows.Count = 1 AndAlso CStr(DSResponse.Tables(0).Rows(0).Item("Error")).Length = 0 Then
          Try
             UpdateProgress("Οριστικοποίηση...")
             System.Threading.Thread.Sleep(500)
@@ -838,7 +845,7 @@ Public Class frmWFAssignments
 
    ''' <summary>
    ''' Runs on a worker thread. Local LaborOutcomes rows are deleted only when Ping matches and
-   ''' ResetWorkFlow returns without throwing, whatever text ResetResponse holds. Conn is opened
+   ''' ResetWorkFlow returns "OK". Conn is opened
    ''' even when Ping does not match, so the Finally close always has an open connection to close.
    ''' </summary>
    Private Sub BGWReset_DoWork(sender As Object, e As System.ComponentModel.DoWorkEventArgs) Handles BGWReset.DoWork
@@ -856,8 +863,10 @@ Public Class frmWFAssignments
             UpdateProgress("Επαναφορά ηλεκτρονικής υπηρεσίας...")
             ResetResponse = WFSercice.ResetWorkFlow(Organization.AFM, Organization.WFAccessCode, WFPassword)
             System.Threading.Thread.Sleep(500)
-            cmdTXT.CommandText = "DELETE FROM LaborOutcomes"
-            cmdTXT.ExecuteNonQuery()
+            If ResetResponse.Equals("OK") Then
+               cmdTXT.CommandText = "DELETE FROM LaborOutcomes"
+               cmdTXT.ExecuteNonQuery()
+            End If
          End If
       Catch ex As Exception
          Exc = ex.Message
@@ -932,7 +941,7 @@ Public Class frmWFAssignments
 
       Dim drCodes() As DataRow = Nothing
       Dim drCode As DataRow = Nothing
-      Dim TVRitem As ListViewItem = Nothing
+      Dim CodeItem As ListViewItem = Nothing
 
       Exc = ""
 
@@ -942,18 +951,18 @@ Public Class frmWFAssignments
          If Trim(txtFilter.Text).Length = 0 Then
             drCodes = tblCodes.Select("")
             For Each drCode In drCodes
-               TVRitem = lstBudgetCodes.Items.Add(drCode.Item("BudgetCode"))
-               TVRitem.SubItems.Add(drCode.Item("Title"))
-               TVRitem.Tag = drCode("idDrawingBudget")
+               CodeItem = lstBudgetCodes.Items.Add(drCode.Item("BudgetCode"))
+               CodeItem.SubItems.Add(drCode.Item("Title"))
+               CodeItem.Tag = drCode("idDrawingBudget")
             Next
          ElseIf Not Trim(LCase(txtFilter.Text)).Equals(LCase(FilterDefault)) Then
             ' Single quotes are doubled for the DataTable expression, e.g. a'b becomes Title LIKE
             ' '%a''b%'.
             drCodes = tblCodes.Select("Title LIKE '%" & Trim(txtFilter.Text).Replace("'", "''") & "%'")
             For Each drCode In drCodes
-               TVRitem = lstBudgetCodes.Items.Add(drCode.Item("BudgetCode"))
-               TVRitem.SubItems.Add(drCode.Item("Title"))
-               TVRitem.Tag = drCode("idDrawingBudget")
+               CodeItem = lstBudgetCodes.Items.Add(drCode.Item("BudgetCode"))
+               CodeItem.SubItems.Add(drCode.Item("Title"))
+               CodeItem.Tag = drCode("idDrawingBudget")
             Next
          End If
          lstBudgetCodes.EndUpdate()
@@ -962,6 +971,7 @@ Public Class frmWFAssignments
       End Try
 
       If Exc.Length > 0 Then
+         lstBudgetCodes.EndUpdate()
          MsgBox(Exc, MsgBoxStyle.Exclamation, "ΣΦΑΛΜΑ!")
       End If
    End Sub

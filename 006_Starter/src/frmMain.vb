@@ -25,11 +25,10 @@ Public Class frmMain
         Dim icntr As Integer
         Dim iAppCounter As Integer = 0
 
-        icntr = 0
         Try
-            For Each Foo As Diagnostics.Process In System.Diagnostics.Process.GetProcesses
+            For Each Proc As Diagnostics.Process In System.Diagnostics.Process.GetProcesses
                 ' Process names omit ".exe", so this must match MainFile without its extension.
-                If Foo.ProcessName = "ZenraLia" Then iAppCounter = iAppCounter + 1
+                If Proc.ProcessName = "ZenraLia" Then iAppCounter = iAppCounter + 1
             Next
             If iAppCounter = 0 Then
                 'Check For updates
