@@ -331,10 +331,12 @@ Public Class OtherTests
         Dim F As frmAsset = Shown(Of frmAsset)()
         Assert.AreEqual("Φωτοτυπικό", Ctl(Of TextBox)(F, "txtDescr").Text)
         Ctl(Of ComboBox)(F, "cboState").Text = "Χαλασμένο"
+        Ctl(Of TextBox)(F, "txtComments").Text = "Στο αρχείο"
         F.Save()
         Pump()
         Assert.AreEqual(1, Query("SELECT COUNT(*) FROM tblAssets").Rows(0)(0))
         Assert.AreEqual("Χαλασμένο", Grid.Rows(0).Cells("State").Value)
+        Assert.AreEqual("Στο αρχείο", Grid.Rows(0).Cells("Comments").Value)
         Assert.AreEqual(2, Query("SELECT COUNT(*) FROM tblAssetHistory WHERE idAsset=" & Id).Rows(0)(0))
     End Sub
 

@@ -481,6 +481,7 @@ Public Class frmAssetsIndex
                         Row.Cells("State").Value = DRAsset("State")
                         Row.Cells("Source").Value = DRAsset("Source")
                         Row.Cells("Category").Value = DRAsset("Category")
+                        Row.Cells("Comments").Value = DRAsset("Comments")
                         Exit For
                     End If
                 Next
