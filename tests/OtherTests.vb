@@ -376,6 +376,28 @@ Public Class OtherTests
         Assert.AreEqual("Γραφείο", SearchAssets(Index).Rows.Cast(Of DataGridViewRow).Single().Cells("Description").Value)
     End Sub
 
+    ''' <summary>A keyword searched in both the description and the comments finds an asset that has it in either, within the chosen state.</summary>
+    <Test>
+    Public Sub AssetSearchKeywordInEitherField()
+        NewDataFileWithYear()
+        Dim Index As frmAssetsIndex = Open(Of frmAssetsIndex)("mnuAssets")
+        NewAsset(Index, "Φωτοτυπικό", "Μεταχειρισμένο")
+        Index.CreateNew()
+        Dim F As frmAsset = FillAsset("Καρέκλα", "Καλή")
+        Ctl(Of TextBox)(F, "txtComments").Text = "Δίπλα στο Φωτοτυπικό"
+        F.Save()
+        Pump()
+        fAsset.Close()
+        Index.Close()
+        Index = Open(Of frmAssetsIndex)("mnuAssets")
+        Ctl(Of TextBox)(Index, "txtKeyword").Text = "*Φωτοτυπικό*"
+        Ctl(Of CheckBox)(Index, "chkInComments").Checked = True
+        Assert.AreEqual(2, SearchAssets(Index).Rows.Count)
+        Dim States As ComboBox = Ctl(Of ComboBox)(Index, "cboAssetStates")
+        States.SelectedItem = States.Items.Cast(Of cComboItem).First(Function(I) I.Text = "Καλή")
+        Assert.AreEqual("Καρέκλα", SearchAssets(Index).Rows.Cast(Of DataGridViewRow).Single().Cells("Description").Value)
+    End Sub
+
     ''' <summary>Assets added to the draft, the draft saved, then all registered in one go.</summary>
     <Test>
     Public Sub AssetDraftRegistered()

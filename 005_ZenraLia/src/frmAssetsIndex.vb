@@ -256,7 +256,7 @@ Public Class frmAssetsIndex
                 If StrCriteria.Length = 0 Then
                     StrCriteria.Append(" Comments LIKE '" & KeyWord & "' ")
                 Else
-                    StrCriteria.Append(" AND Comments LIKE '" & KeyWord & "' ")
+                    StrCriteria.Insert(0, " (").Append(" OR Comments LIKE '" & KeyWord & "') ")
                 End If
             End If
         End If
