@@ -206,6 +206,8 @@ Public Class frmAssetsIndex
                 Filter += "ΠΡΟΕΛΕΥΣΗ: " & cboAssetSources.Text
             ElseIf CType(cboAssetStates.SelectedItem, cComboItem).ID > 0 Then
                 Filter += ", ΠΡΟΕΛΕΥΣΗ: " & cboAssetSources.Text
+            Else
+                Filter += "<br>ΠΡΟΕΛΕΥΣΗ: " & cboAssetSources.Text
             End If
         End If
 
