@@ -445,6 +445,30 @@ Public Class OtherTests
         StringAssert.Contains("Καλή", ViewerText(Shown(Of frmAssetsHistoryReport)()))
     End Sub
 
+    ''' <summary>With a date period set and the state left at all, the report names the chosen source, and then the chosen category.</summary>
+    <Test>
+    Public Sub AssetReportCriteria()
+        NewDataFileWithYear()
+        Dim Index As frmAssetsIndex = Open(Of frmAssetsIndex)("mnuAssets")
+        NewAsset(Index, "Φωτοτυπικό")
+        fAsset.Close()
+        Index.Close()
+        Index = Open(Of frmAssetsIndex)("mnuAssets")
+        Ctl(Of DateTimePicker)(Index, "DateFrom").Checked = True
+        Dim Sources As ComboBox = Ctl(Of ComboBox)(Index, "cboAssetSources")
+        Sources.SelectedItem = Sources.Items.Cast(Of cComboItem).First(Function(I) I.Text = "Αγορά")
+        SearchAssets(Index)
+        Invoke(Index, "mnuPrint_Click", Nothing, EventArgs.Empty)
+        StringAssert.Contains("ΠΡΟΕΛΕΥΣΗ: Αγορά", ViewerText(Shown(Of frmAssetsReport)()))
+        fAssetsReport.Close()
+        Sources.SelectedIndex = 0
+        Dim Categories As ComboBox = Ctl(Of ComboBox)(Index, "cboAssetCategories")
+        Categories.SelectedItem = Categories.Items.Cast(Of cComboItem).First(Function(I) I.Text = "Εξοπλισμός γραφείου")
+        SearchAssets(Index)
+        Invoke(Index, "mnuPrint_Click", Nothing, EventArgs.Empty)
+        StringAssert.Contains("ΣΚΟΠΟΣ: Εξοπλισμός γραφείου", ViewerText(Shown(Of frmAssetsReport)()))
+    End Sub
+
     ''' <summary>
     ''' Asset numbering and refusals: numbers start at the organisation's idAssetStart (set in
     ''' frmOrganization) and go up by one; an asset with no description is refused; an asset that is

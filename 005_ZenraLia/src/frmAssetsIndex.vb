@@ -220,6 +220,8 @@ Public Class frmAssetsIndex
                 Filter += ", ΣΚΟΠΟΣ: " & cboAssetCategories.Text
             ElseIf CType(cboAssetStates.SelectedItem, cComboItem).ID > 0 And CType(cboAssetSources.SelectedItem, cComboItem).ID > 0 Then
                 Filter += "<br>ΣΚΟΠΟΣ: " & cboAssetCategories.Text
+            Else
+                Filter += "<br>ΣΚΟΠΟΣ: " & cboAssetCategories.Text
             End If
         End If
 
