@@ -331,10 +331,12 @@ Public Class OtherTests
         Dim F As frmAsset = Shown(Of frmAsset)()
         Assert.AreEqual("Φωτοτυπικό", Ctl(Of TextBox)(F, "txtDescr").Text)
         Ctl(Of ComboBox)(F, "cboState").Text = "Χαλασμένο"
+        Ctl(Of TextBox)(F, "txtComments").Text = "Στο αρχείο"
         F.Save()
         Pump()
         Assert.AreEqual(1, Query("SELECT COUNT(*) FROM tblAssets").Rows(0)(0))
         Assert.AreEqual("Χαλασμένο", Grid.Rows(0).Cells("State").Value)
+        Assert.AreEqual("Στο αρχείο", Grid.Rows(0).Cells("Comments").Value)
         Assert.AreEqual(2, Query("SELECT COUNT(*) FROM tblAssetHistory WHERE idAsset=" & Id).Rows(0)(0))
     End Sub
 
@@ -372,6 +374,28 @@ Public Class OtherTests
         Dim States As ComboBox = Ctl(Of ComboBox)(Index, "cboAssetStates")
         States.SelectedItem = States.Items.Cast(Of cComboItem).First(Function(I) I.Text = "Μεταχειρισμένο")
         Assert.AreEqual("Γραφείο", SearchAssets(Index).Rows.Cast(Of DataGridViewRow).Single().Cells("Description").Value)
+    End Sub
+
+    ''' <summary>A keyword searched in both the description and the comments finds an asset that has it in either, within the chosen state.</summary>
+    <Test>
+    Public Sub AssetSearchKeywordInEitherField()
+        NewDataFileWithYear()
+        Dim Index As frmAssetsIndex = Open(Of frmAssetsIndex)("mnuAssets")
+        NewAsset(Index, "Φωτοτυπικό", "Μεταχειρισμένο")
+        Index.CreateNew()
+        Dim F As frmAsset = FillAsset("Καρέκλα", "Καλή")
+        Ctl(Of TextBox)(F, "txtComments").Text = "Δίπλα στο Φωτοτυπικό"
+        F.Save()
+        Pump()
+        fAsset.Close()
+        Index.Close()
+        Index = Open(Of frmAssetsIndex)("mnuAssets")
+        Ctl(Of TextBox)(Index, "txtKeyword").Text = "*Φωτοτυπικό*"
+        Ctl(Of CheckBox)(Index, "chkInComments").Checked = True
+        Assert.AreEqual(2, SearchAssets(Index).Rows.Count)
+        Dim States As ComboBox = Ctl(Of ComboBox)(Index, "cboAssetStates")
+        States.SelectedItem = States.Items.Cast(Of cComboItem).First(Function(I) I.Text = "Καλή")
+        Assert.AreEqual("Καρέκλα", SearchAssets(Index).Rows.Cast(Of DataGridViewRow).Single().Cells("Description").Value)
     End Sub
 
     ''' <summary>Assets added to the draft, the draft saved, then all registered in one go.</summary>
@@ -419,6 +443,30 @@ Public Class OtherTests
         StringAssert.Contains("Φωτοτυπικό", ViewerText(Shown(Of frmAssetsReport)()))
         Invoke(Index, "mnuPrintHistory_Click", Nothing, EventArgs.Empty)
         StringAssert.Contains("Καλή", ViewerText(Shown(Of frmAssetsHistoryReport)()))
+    End Sub
+
+    ''' <summary>With a date period set and the state left at all, the report names the chosen source, and then the chosen category.</summary>
+    <Test>
+    Public Sub AssetReportCriteria()
+        NewDataFileWithYear()
+        Dim Index As frmAssetsIndex = Open(Of frmAssetsIndex)("mnuAssets")
+        NewAsset(Index, "Φωτοτυπικό")
+        fAsset.Close()
+        Index.Close()
+        Index = Open(Of frmAssetsIndex)("mnuAssets")
+        Ctl(Of DateTimePicker)(Index, "DateFrom").Checked = True
+        Dim Sources As ComboBox = Ctl(Of ComboBox)(Index, "cboAssetSources")
+        Sources.SelectedItem = Sources.Items.Cast(Of cComboItem).First(Function(I) I.Text = "Αγορά")
+        SearchAssets(Index)
+        Invoke(Index, "mnuPrint_Click", Nothing, EventArgs.Empty)
+        StringAssert.Contains("ΠΡΟΕΛΕΥΣΗ: Αγορά", ViewerText(Shown(Of frmAssetsReport)()))
+        fAssetsReport.Close()
+        Sources.SelectedIndex = 0
+        Dim Categories As ComboBox = Ctl(Of ComboBox)(Index, "cboAssetCategories")
+        Categories.SelectedItem = Categories.Items.Cast(Of cComboItem).First(Function(I) I.Text = "Εξοπλισμός γραφείου")
+        SearchAssets(Index)
+        Invoke(Index, "mnuPrint_Click", Nothing, EventArgs.Empty)
+        StringAssert.Contains("ΣΚΟΠΟΣ: Εξοπλισμός γραφείου", ViewerText(Shown(Of frmAssetsReport)()))
     End Sub
 
     ''' <summary>

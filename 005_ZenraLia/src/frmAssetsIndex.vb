@@ -206,6 +206,8 @@ Public Class frmAssetsIndex
                 Filter += "ΠΡΟΕΛΕΥΣΗ: " & cboAssetSources.Text
             ElseIf CType(cboAssetStates.SelectedItem, cComboItem).ID > 0 Then
                 Filter += ", ΠΡΟΕΛΕΥΣΗ: " & cboAssetSources.Text
+            Else
+                Filter += "<br>ΠΡΟΕΛΕΥΣΗ: " & cboAssetSources.Text
             End If
         End If
 
@@ -217,6 +219,8 @@ Public Class frmAssetsIndex
             ElseIf CType(cboAssetStates.SelectedItem, cComboItem).ID = 0 And CType(cboAssetSources.SelectedItem, cComboItem).ID > 0 Then
                 Filter += ", ΣΚΟΠΟΣ: " & cboAssetCategories.Text
             ElseIf CType(cboAssetStates.SelectedItem, cComboItem).ID > 0 And CType(cboAssetSources.SelectedItem, cComboItem).ID > 0 Then
+                Filter += "<br>ΣΚΟΠΟΣ: " & cboAssetCategories.Text
+            Else
                 Filter += "<br>ΣΚΟΠΟΣ: " & cboAssetCategories.Text
             End If
         End If
@@ -256,7 +260,7 @@ Public Class frmAssetsIndex
                 If StrCriteria.Length = 0 Then
                     StrCriteria.Append(" Comments LIKE '" & KeyWord & "' ")
                 Else
-                    StrCriteria.Append(" AND Comments LIKE '" & KeyWord & "' ")
+                    StrCriteria.Insert(0, " (").Append(" OR Comments LIKE '" & KeyWord & "') ")
                 End If
             End If
         End If
@@ -481,6 +485,7 @@ Public Class frmAssetsIndex
                         Row.Cells("State").Value = DRAsset("State")
                         Row.Cells("Source").Value = DRAsset("Source")
                         Row.Cells("Category").Value = DRAsset("Category")
+                        Row.Cells("Comments").Value = DRAsset("Comments")
                         Exit For
                     End If
                 Next
