@@ -658,6 +658,37 @@ Public Class OtherTests
         Assert.AreEqual(2, Unit.Nodes.Count)
     End Sub
 
+    ''' <summary>
+    ''' Paste inserts the codes selected when they were copied, after the list's selection changed
+    ''' and after a filter emptied the list.
+    ''' </summary>
+    <Test>
+    Public Sub WorkflowCopiedCodesKept()
+        NewDataFileWithYear()
+        Dim F As frmWFAssignments = Open(Of frmWFAssignments)("mnuAssignments")
+        NewUnit(F, "Τμήμα Α", "TA01")
+        NewUnit(F, "Τμήμα Β", "TB01", "secret2")
+        Dim Codes As ListView = Ctl(Of ListView)(F, "lstBudgetCodes")
+        Dim Copied As String = String.Join(",", {CLng(Codes.Items(0).Tag), CLng(Codes.Items(1).Tag)}.OrderBy(Function(C) C))
+        Codes.Items(0).Selected = True
+        Codes.Items(1).Selected = True
+        Invoke(F, "mnuCopy_Click", Nothing, EventArgs.Empty)
+        Codes.SelectedItems.Clear()
+        Codes.Items(2).Selected = True
+        Dim Tree As TreeView = Ctl(Of TreeView)(F, "trAssignments")
+        Tree.SelectedNode = Tree.Nodes.Cast(Of TreeNode).First(Function(N) N.Text.Contains("Τμήμα Α"))
+        Invoke(F, "mnuPaste_Click", Nothing, EventArgs.Empty)
+        Ctl(Of TextBox)(F, "txtFilter").Text = "κανένας τέτοιος τίτλος"
+        Invoke(F, "RefillCodesList")
+        Tree.SelectedNode = Tree.Nodes.Cast(Of TreeNode).First(Function(N) N.Text.Contains("Τμήμα Β"))
+        Invoke(F, "mnuPaste_Click", Nothing, EventArgs.Empty)
+        Pump()
+        For Each Unit As String In {"TA01", "TB01"}
+            Dim Items As DataTable = Query("SELECT I.idDrawingBudget FROM WorkFlowItems I JOIN WorkFlowLabors L ON I.idLabor=L.idLabor WHERE L.Code='" & Unit & "'")
+            Assert.AreEqual(Copied, String.Join(",", Items.Rows.Cast(Of DataRow).Select(Function(R) CLng(R(0))).OrderBy(Function(C) C)), Unit)
+        Next
+    End Sub
+
     ''' <summary>The units and assignments are uploaded to the workflow service and marked uploaded.</summary>
     <Test>
     Public Sub WorkflowUploaded()

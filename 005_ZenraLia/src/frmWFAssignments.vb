@@ -8,10 +8,10 @@ Public Class frmWFAssignments
    Private tblLabors As DataTable
    Private tbllaborItems As DataTable
    ''' <summary>
-   ''' A SelectedListViewItemCollection follows the list's current selection rather than freezing
-   ''' it. Paste therefore inserts whatever codes are selected in lstBudgetCodes at paste time.
+   ''' The items selected in lstBudgetCodes when Copy was chosen, copied into an array so Paste
+   ''' inserts them whatever the list's selection or filter is at paste time.
    ''' </summary>
-   Private CopiedCodes As ListView.SelectedListViewItemCollection
+   Private CopiedCodes() As ListViewItem
    ''' <summary>
    ''' Keys are CStr(idLabor) of expanded labor nodes, so expansion survives the tree being rebuilt
    ''' by LoadWorkflow. Item nodes have no children and never expand.
@@ -621,7 +621,8 @@ Public Class frmWFAssignments
 
    Private Sub mnuCopy_Click(sender As System.Object, e As System.EventArgs) Handles mnuCopy.Click
       CopiedCodes = Nothing
-      CopiedCodes = lstBudgetCodes.SelectedItems
+      ReDim CopiedCodes(lstBudgetCodes.SelectedItems.Count - 1)
+      lstBudgetCodes.SelectedItems.CopyTo(CopiedCodes, 0)
    End Sub
 
    Private Sub mnuPaste_Click(sender As System.Object, e As System.EventArgs) Handles mnuPaste.Click
