@@ -278,6 +278,26 @@ Public Class CashTests
         Assert.AreEqual("Τιμολόγιο παροχής υπηρεσιών", Row("IType"))
     End Sub
 
+    ''' <summary>A supplier left without a category (re-imported from Excel with that cell empty) cannot be read: the voucher is refused as having no supplier.</summary>
+    <Test>
+    Public Sub PaymentVoucherRefusedForUnreadableSupplier()
+        NewDataFileWithYear()
+        AddSupplier("Ηλεκτρική Α.Ε.")
+        fSupplier.Close()
+        fSuppliers.Close()
+        Dim F As frmOutcome = NewOutcome("100")
+        Dim Command As New VistaDB.Provider.VistaDBCommand With {.Connection = Conn, .CommandText = "UPDATE LookupSuppliers SET idCategory=0"}
+        Conn.Open()
+        Command.ExecuteNonQuery()
+        Conn.Close()
+        F.InitSupplier(CInt(Query("SELECT idSupplier FROM LookupSuppliers").Rows(0)(0)))
+        Answer(DialogResult.Yes, DialogResult.No)
+        F.Save()
+        Pump()
+        StringAssert.Contains("Δεν έχετε επιλέξει προμηθευτή.", String.Join(" | ", Messages))
+        Assert.AreEqual(0, Query("SELECT COUNT(*) FROM tblOutcomes").Rows(0)(0))
+    End Sub
+
     ''' <summary>Picks the first item of a combo whose text contains Part.</summary>
     Private Sub Choose(ByVal Box As ComboBox, ByVal Part As String)
         Box.SelectedItem = Box.Items.Cast(Of Object).First(Function(I) I.ToString().Contains(Part))

@@ -240,8 +240,8 @@ Partial Public Class frmOutcome
     End Function
 
     ''' <summary>
-    ''' Loads one supplier by ID into Supplier and lblSupplier. Unless exactly one row matches,
-    ''' Supplier is set to Nothing, which FieldsValid reports as no supplier chosen.
+    ''' Loads one supplier by ID into Supplier and lblSupplier. Unless exactly one row matches and
+    ''' is read, Supplier is set to Nothing, which FieldsValid reports as no supplier chosen.
     ''' </summary>
     Public Sub InitSupplier(ByVal IDSupplier As Integer)
 
@@ -274,6 +274,7 @@ Partial Public Class frmOutcome
 
         Catch ex As Exception
             Exc = ex.Message
+            Supplier = Nothing
         Finally
             ' The connection is closed whether or not the query failed.
             Conn.Close()
