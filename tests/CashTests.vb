@@ -710,4 +710,17 @@ Public Class CashTests
         Assert.IsFalse(Types.Items.Cast(Of Object).Any(Function(I) I.ToString().StartsWith("Δελτίο")))
         Assert.AreEqual(0, Errors.Count, String.Join("|", Errors))
     End Sub
+
+    ''' <summary>A supplier just created and then changed in the same editor is updated on the second save, not stored again.</summary>
+    <Test>
+    Public Sub NewSupplierSavedTwiceIsOne()
+        Connect(NewDataFile())
+        AddSupplier("Ηλεκτρική Α.Ε.")
+        Ctl(Of TextBox)(fSupplier, "txtPhone").Text = "2100000000"
+        fSupplier.Save()
+        Pump()
+        StringAssert.Contains("Η ενημέρωση στοιχείων του επιλεγμένου συναλλασσόμενου ολοκληρώθηκε με επιτυχία.", Messages.Last())
+        Assert.AreEqual(1, Query("SELECT COUNT(*) FROM LookupSuppliers").Rows(0)(0))
+        Assert.AreEqual("2100000000", Query("SELECT Phone FROM LookupSuppliers").Rows(0)(0))
+    End Sub
 End Class

@@ -22,6 +22,8 @@ Public Class frmSupplier
 #Region "Class Data Structures"
     Private Supplier As DataRow
     Private mSelSupplier As DataGridViewRow
+    ' The id Save updates: the loaded row's, or the one a create just returned.
+    Private mIdSupplier As Integer
 #End Region
 
 #Region "Class Constructors"
@@ -274,7 +276,7 @@ Public Class frmSupplier
                 cmdSP.CommandText = "usp_CreateSupplier"
                 cmdSP.Parameters.AddRange(New VistaDBParameter() {paramCategory, paramTitle, paramAddress, paramAFM, paramDOY, paramisActive, paramhasInvoices, paramCompanyType, paramRepresentative, paramPhone, paramFax, paramMobile, paramEmail, paramWebSite})
             Else
-                paramIDSupplier.Value = mSelSupplier.Cells("idSupplier").Value
+                paramIDSupplier.Value = mIdSupplier
                 cmdSP.CommandText = "usp_UpdateSupplier"
                 ' The update list carries @idSupplier first and orders the other values
                 ' differently from the create list; each array must stay matched to its own
@@ -324,6 +326,10 @@ Public Class frmSupplier
 
             If mFormState = FormStates.CreateNew Then
                 MsgBox("Η καταχώρηση νέου συναλλασσόμενου ολοκληρώθηκε με επιτυχία.", MsgBoxStyle.Information, "Επιτυχία")
+                ' The new supplier stays in the editor, so the next Save updates it.
+                mIdSupplier = ret
+                mFormState = FormStates.Edit
+                Me.Text = "Συναλλασσόμενος (επεξεργασία εγγραφής)"
             Else
                 MsgBox("Η ενημέρωση στοιχείων του επιλεγμένου συναλλασσόμενου ολοκληρώθηκε με επιτυχία.", MsgBoxStyle.Information, "Επιτυχία")
             End If
@@ -401,6 +407,7 @@ Public Class frmSupplier
 
         Try
             Me.mSelSupplier = SelSupplier
+            mIdSupplier = CInt(Me.mSelSupplier.Cells("idSupplier").Value)
             Me.Text = "Συναλλασσόμενος (επεξεργασία εγγραφής)"
             ClearDataset()
 
