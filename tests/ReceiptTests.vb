@@ -122,6 +122,24 @@ Public Class ReceiptTests
         Assert.AreEqual(Before + 1, CInt(Query("SELECT COUNT(*) FROM ReceiptTemplates").Rows(0)(0)))
     End Sub
 
+    ''' <summary>A friends template opened for editing offers the friend fields, not the member ones.</summary>
+    <Test>
+    Public Sub EditFriendsTemplate()
+        Dim D As frmReceptDesigner = NewDesigner()
+        Ctl(Of RadioButton)(D, "rdoFriends").Checked = True
+        FillTemplate(D, "Δωρεά φίλου", {"FirstName", "LastName"}, 5D)
+        D.Save()
+        D.Close()
+        Dim Id As Integer = CInt(Query("SELECT MAX(idTemplate) FROM ReceiptTemplates").Rows(0)(0))
+        Dim List As ListView = Ctl(Of ListView)(OpenTemplates(), "lstTemplates")
+        List.Items.Cast(Of ListViewItem).First(Function(I) CInt(I.Tag) = Id).Selected = True
+        Click(fReceipTemplates, "mnuEdit")
+        WaitFor(Function() fReceptDesigner IsNot Nothing AndAlso fReceptDesigner.Visible, 10, "frmReceptDesigner")
+        Assert.IsTrue(Ctl(Of RadioButton)(fReceptDesigner, "rdoFriends").Checked)
+        Assert.AreEqual(2, Ctl(Of ListView)(fReceptDesigner, "lstUsedFields").Items.Count)
+        Assert.IsFalse(Ctl(Of ListView)(fReceptDesigner, "lstMemberFields").Items.Cast(Of ListViewItem).Any(Function(I) CStr(I.Tag) = "isHonMember"))
+    End Sub
+
     ''' <summary>Rules: a template with no title, no member field and no money field is refused with all three reasons.</summary>
     <Test>
     Public Sub EmptyTemplateIsRefused()

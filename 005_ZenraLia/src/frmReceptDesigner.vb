@@ -773,6 +773,11 @@ Public Class frmReceptDesigner
                 rdoMembers.Checked = True
             Else
                 rdoFriends.Checked = True
+                ' Clear left the member fields in the left list, so the friend fields are fetched
+                ' before the saved ones are matched; the template's tables are put back after.
+                cmdSP.Parameters.Clear()
+                ReLoadMemberFields()
+                dsGen = row.Table.DataSet
             End If
 
             If rdoMembers.Checked Then
