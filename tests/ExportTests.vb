@@ -286,5 +286,31 @@ Public Class ExportTests
         StringAssert.Contains(50D.ToString("N2"), Text)
         Assert.AreEqual(0, Errors.Count, String.Join("|", Errors) & String.Join("|", Messages))
     End Sub
+
+    ''' <summary>Paste inserts the two codes copied, though another code was selected in the list before pasting.</summary>
+    <Test>
+    Public Sub StatisticsCopiedCodesKept()
+        If fMovementsAnalisys Is Nothing Then Menu("mnuMovementsAnalisys")
+        WaitFor(Function() fMovementsAnalisys IsNot Nothing AndAlso fMovementsAnalisys.Visible, 10, "frmMovementsAnalisys")
+        Dim Tree As TreeView = Ctl(Of TreeView)(fMovementsAnalisys, "trIncomeGroups"), List As ListView = Ctl(Of ListView)(fMovementsAnalisys, "lstIncomeCodes")
+        FocusOn(Tree)
+        ContextClick(fMovementsAnalisys, "mnuNew")
+        Dim Group As TreeNode = CType(Field(fMovementsAnalisys, "TempNode"), TreeNode)
+        Invoke(fMovementsAnalisys, "trIncomeGroups_AfterLabelEdit", Tree, New NodeLabelEditEventArgs(Group, "Αντιγραμμένοι"))
+        ' The last codes, which the other tests leave listed, other than donations: two copied, a third clicked afterwards.
+        Dim Free As List(Of ListViewItem) = List.Items.Cast(Of ListViewItem).Where(Function(I) Not I.SubItems(1).Text.Contains("Δωρεές")).Reverse().ToList()
+        Dim Copied As String = String.Join(",", {CInt(Free(0).Tag), CInt(Free(1).Tag)}.OrderBy(Function(C) C))
+        Free(0).Selected = True
+        Free(1).Selected = True
+        FocusOn(List)
+        ContextClick(fMovementsAnalisys, "mnuCopy")
+        List.SelectedItems.Clear()
+        Free(2).Selected = True
+        Tree.SelectedNode = Group
+        FocusOn(Tree)
+        ContextClick(fMovementsAnalisys, "mnuPaste")
+        Dim Rows As DataTable = Query("SELECT GI.idDrawingBudget FROM InOutGroups G JOIN InOutGroupItems GI ON GI.idGroup=G.idGroup WHERE G.isOutcome=0 AND G.Title='Αντιγραμμένοι'")
+        Assert.AreEqual(Copied, String.Join(",", Rows.Rows.Cast(Of DataRow).Select(Function(R) CInt(R(0))).OrderBy(Function(C) C)))
+    End Sub
 #End Region
 End Class

@@ -13,11 +13,11 @@ Public Class frmMovementsAnalisys
     Private SelIncomeNode As cGroupNode
     Private SelOutcomeNode As cGroupNode
     ''' <summary>
-    ''' Holds the list's live SelectedItems collection, not a copy. A paste therefore works on
-    ''' whatever is selected in the list at paste time. Nothing means no copy is pending.
+    ''' The items selected in the list when Copy was chosen, copied into an array so Paste inserts
+    ''' them whatever is selected in the list at paste time. Nothing means no copy is pending.
     ''' </summary>
-    Private CopiedIncomeCodes As ListView.SelectedListViewItemCollection
-    Private CopiedOutcomeCodes As ListView.SelectedListViewItemCollection
+    Private CopiedIncomeCodes() As ListViewItem
+    Private CopiedOutcomeCodes() As ListViewItem
     ''' <summary>
     ''' A new group node that is in the tree but not yet saved. mnuNew sets it, and it is cleared on
     ''' save or when its label is left empty. While it is set, SaveGroup takes the title from it and
@@ -193,8 +193,8 @@ Public Class frmMovementsAnalisys
         Try
             lstIncomeCodes.Items.Clear()
             lstOutcomeCodes.Items.Clear()
-            ' The copied collections refer to items that are cleared above, so they are dropped
-            ' with them.
+            ' The copied items are cleared from the lists above, so the copies are dropped with
+            ' them.
             CopiedIncomeCodes = Nothing
             CopiedOutcomeCodes = Nothing
 
@@ -483,8 +483,7 @@ Public Class frmMovementsAnalisys
                 ' focus.
                 If CopiedIncomeCodes IsNot Nothing And SelIncomeNode.IsGroup Then
                     prmIdGroup.Value = SelIncomeNode.Tag
-                    ' The code list is rebuilt only after this loop. Removing list items earlier
-                    ' would change this live collection while it is being walked.
+                    ' The code list is rebuilt only after this loop.
                     For Each item In CopiedIncomeCodes
                         prmIdDrawingBudget.Value = item.Tag
 
@@ -937,9 +936,11 @@ Public Class frmMovementsAnalisys
         CopiedOutcomeCodes = Nothing
 
         If lstIncomeCodes.Focused Then
-            CopiedIncomeCodes = lstIncomeCodes.SelectedItems
+            ReDim CopiedIncomeCodes(lstIncomeCodes.SelectedItems.Count - 1)
+            lstIncomeCodes.SelectedItems.CopyTo(CopiedIncomeCodes, 0)
         ElseIf lstOutcomeCodes.Focused Then
-            CopiedOutcomeCodes = lstOutcomeCodes.SelectedItems
+            ReDim CopiedOutcomeCodes(lstOutcomeCodes.SelectedItems.Count - 1)
+            lstOutcomeCodes.SelectedItems.CopyTo(CopiedOutcomeCodes, 0)
         End If
     End Sub
 
