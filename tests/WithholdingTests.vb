@@ -232,6 +232,27 @@ Public Class WithholdingTests
         Assert.AreEqual(Before + 1, CInt(Scalar("SELECT COUNT(*) FROM tblTaxStatements")), String.Join(" | ", Messages))
     End Sub
 
+    ''' <summary>A supplier whose category is gone cannot be read: the remittance voucher is refused as having no supplier.</summary>
+    <Test>
+    Public Sub TaxVoucherRefusedForUnreadableSupplier()
+        Pay(TaxSt, "Προμηθευτής Φόρου")
+        Dim Before As Integer = CInt(Scalar("SELECT COUNT(*) FROM tblTaxStatements"))
+        If fTaxStatements IsNot Nothing Then fTaxStatements.Close()
+        Ctl(Of Button)(Open(TaxSt), "btnCreateStatement").PerformClick()
+        WaitFor(Function() fOutcomeTax IsNot Nothing AndAlso fOutcomeTax.Visible, 10, "frmOutcomeTax")
+        FillVoucher(fOutcomeTax, "Ταμείο Χωρίς Κατηγορία")
+        Dim Command As New VistaDB.Provider.VistaDBCommand With {.Connection = Conn, .CommandText = "UPDATE LookupSuppliers SET idCategory=0 WHERE Title = 'Ταμείο Χωρίς Κατηγορία'"}
+        Conn.Open()
+        Command.ExecuteNonQuery()
+        Conn.Close()
+        fOutcomeTax.InitSupplier(CInt(Scalar("SELECT idSupplier FROM LookupSuppliers WHERE Title = 'Ταμείο Χωρίς Κατηγορία'")))
+        Answer(DialogResult.OK, DialogResult.Yes, DialogResult.No)
+        Invoke(fOutcomeTax, "Save")
+        Pump()
+        StringAssert.Contains("Δεν έχετε επιλέξει προμηθευτή.", String.Join(" | ", Messages))
+        Assert.AreEqual(Before, CInt(Scalar("SELECT COUNT(*) FROM tblTaxStatements")))
+    End Sub
+
     ''' <summary>Επισκόπηση of a tax statement shows its companies table.</summary>
     <Test>
     Public Sub ViewTaxStatement()

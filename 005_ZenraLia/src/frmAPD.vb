@@ -200,7 +200,7 @@ Public Class frmAPD
 
     ''' <summary>
     ''' This loads the supplier's details and yearly receipt totals by id. Supplier.Tag holds the id
-    ''' that Save sends. If there is no single matching row, Supplier is cleared so FieldsValid
+    ''' that Save sends. If there is no single matching row that is read, Supplier is cleared so FieldsValid
     ''' rejects the entry.
     ''' </summary>
     Public Sub InitSupplier(ByVal IDSupplier As Integer)
@@ -253,6 +253,7 @@ Public Class frmAPD
 
         Catch ex As Exception
             Exc = ex.Message
+            Supplier = Nothing
         Finally
             Conn.Close()
             cmdSP.Parameters.Clear()

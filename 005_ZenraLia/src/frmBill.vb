@@ -361,8 +361,8 @@ Public Class frmBill
     End Sub
 
     ''' <summary>
-    ''' Sets the supplier from its id. Anything other than exactly one matching row clears the
-    ''' supplier.
+    ''' Sets the supplier from its id. Anything other than exactly one matching row that is read
+    ''' clears the supplier.
     ''' </summary>
     Public Sub InitSupplier(ByVal IDSupplier As Integer)
         Dim drSup As DataRow = Nothing
@@ -387,6 +387,7 @@ Public Class frmBill
             End If
         Catch ex As Exception
             Exc = ex.Message
+            Supplier = Nothing
         Finally
             Conn.Close()
         End Try

@@ -95,6 +95,7 @@ Public Class frmOutcomeIKA
             End If
         Catch ex As Exception
             Exc = ex.Message
+            Supplier = Nothing
         Finally
             Conn.Close()
         End Try

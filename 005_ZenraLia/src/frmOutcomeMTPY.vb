@@ -109,7 +109,7 @@ Public Class frmOutcomeMTPY
     ''' <summary>
     ''' Loads one supplier by id into a ListViewItem with the layout SetSupplier expects: Text is
     ''' the category, SubItems 1 to 3 are title, AFM and DOY. Any result other than exactly one row
-    ''' clears Supplier, so validation then reports that no supplier is selected.
+    ''' that is read clears Supplier, so validation then reports that no supplier is selected.
     ''' </summary>
     Public Sub InitSupplier(ByVal IDSupplier As Integer)
 
@@ -164,6 +164,7 @@ Public Class frmOutcomeMTPY
 
             'Πιάσιμο εξαίρεσης
             myMod.Exc = exc.Message
+            Supplier = Nothing
 
         Finally
 

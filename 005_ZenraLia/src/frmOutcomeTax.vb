@@ -105,6 +105,7 @@ Public Class frmOutcomeTax
             End If
         Catch ex As Exception
             Exc = ex.Message 'Αποθήκ. μηνύματος εξαίρεσης
+            Supplier = Nothing
         Finally
             Conn.Close()
         End Try

@@ -84,6 +84,7 @@ Public Class frmOutcomeTaxTemp
             End If
         Catch ex As Exception
             Exc = ex.Message
+            Supplier = Nothing
         Finally
             Conn.Close()
         End Try
