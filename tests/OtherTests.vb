@@ -124,7 +124,7 @@ Public Class OtherTests
         Assert.AreEqual("Ιλιάς", Grid.Rows(0).Cells("Title").Value)
     End Sub
 
-    ''' <summary>Search by keyword in the title and by author.</summary>
+    ''' <summary>Search by keyword in the title, in the title or the comments, and by author.</summary>
     <Test>
     Public Sub BookSearch()
         Connected()
@@ -136,6 +136,13 @@ Public Class OtherTests
         Assert.AreEqual(2, Search(Index).Rows.Count)
         Ctl(Of TextBox)(Index, "txtKeyword").Text = "Οδύσ*"
         Assert.AreEqual("Οδύσσεια", Search(Index).Rows.Cast(Of DataGridViewRow).Single().Cells("Title").Value)
+        Dim Command As New VistaDB.Provider.VistaDBCommand With {.Connection = Conn, .CommandText = "UPDATE tblBooks SET Comments='Οδύσσεια και Αντιγόνη' WHERE Title='Αντιγόνη'"}
+        Conn.Open()
+        Command.ExecuteNonQuery()
+        Conn.Close()
+        Ctl(Of CheckBox)(Index, "chkInComments").Checked = True
+        Assert.AreEqual(2, Search(Index).Rows.Count)
+        Ctl(Of CheckBox)(Index, "chkInComments").Checked = False
         Ctl(Of TextBox)(Index, "txtKeyword").Text = ""
         Ctl(Of ListView)(Index, "lstAuthors").Items.Cast(Of ListViewItem).First(Function(I) I.Text = "Σοφοκλής").Checked = True
         Assert.AreEqual("Αντιγόνη", Search(Index).Rows.Cast(Of DataGridViewRow).Single().Cells("Title").Value)

@@ -231,12 +231,12 @@ Public Class frmBooksIndex
                 StrCriteria.Append(" Title LIKE '" & Keywords & "' ")
             End If
 
-            ' When both boxes are checked, the keyword must match the title AND the comments.
+            ' When both boxes are checked, the keyword may match the title OR the comments.
             If chkInComments.Checked = True Then
                 If StrCriteria.Length = 0 Then
                     StrCriteria.Append(" Comments LIKE '" & Keywords & "' ")
                 Else
-                    StrCriteria.Append(" AND Comments LIKE '" & Keywords & "' ")
+                    StrCriteria.Insert(0, " (").Append(" OR Comments LIKE '" & Keywords & "') ")
                 End If
             End If
         End If
