@@ -844,9 +844,14 @@ Public Class frmWFSendReceive
                         Thread.Sleep(500)
                         Dim IDOutcomes As String = ""
                         Dim IDLabors As String = ""
+                        Dim IDPairs As String = ""
+                        Dim Pairs As New List(Of VistaDB.Provider.VistaDBParameter)
                         For Each Rq In SelectedRows
                             IDOutcomes = IDOutcomes & Rq.Cells("idOutcome").Value & ","
                             IDLabors = IDLabors & Rq.Cells("idLabor").Value & ","
+                            IDPairs = IDPairs & " OR (idOutcome=@O" & Rq.Index & " AND idLabor=@L" & Rq.Index & ")"
+                            Pairs.Add(New VistaDB.Provider.VistaDBParameter("@O" & Rq.Index, Rq.Cells("idOutcome").Value))
+                            Pairs.Add(New VistaDB.Provider.VistaDBParameter("@L" & Rq.Index, Rq.Cells("idLabor").Value))
                         Next
                         If IDOutcomes.Length > 0 And IDLabors.Length > 0 Then
                             IDOutcomes = IDOutcomes.Substring(0, IDOutcomes.LastIndexOf(","))
@@ -856,8 +861,10 @@ Public Class frmWFSendReceive
                             Try
                                 ClearDataset()
                                 DS = New DataSet
+                                cmdTXT.Parameters.Clear()
+                                cmdTXT.Parameters.AddRange(Pairs.ToArray())
                                 cmdTXT.CommandText = "SELECT idOfficial,idOutcome,idLabor,isDeleted,isApproved,isRejected,isCancelled,requestSatisfied,RejectReason,idDrawingBudget,idOutcomeType,idInvoiceType FROM LaborOutcomes " & _
-                                                     " WHERE idOutcome IN " & IDOutcomes & " AND idLabor IN " & IDLabors & " And idBudget = " & Organization.Budget.IdBudget
+                                                     " WHERE idOutcome IN " & IDOutcomes & " AND idLabor IN " & IDLabors & " AND (" & IDPairs.Substring(4) & ") And idBudget = " & Organization.Budget.IdBudget
                                 adGen.SelectCommand = cmdTXT
                                 Conn.Open()
                                 adGen.Fill(DS, "Outcomes")
@@ -865,6 +872,7 @@ Public Class frmWFSendReceive
                                 Exc = EX.Message
                             Finally
                                 Conn.Close()
+                                cmdTXT.Parameters.Clear()
                             End Try
                             If Exc.Length = 0 Then
                                 CNTA = 0
@@ -879,7 +887,8 @@ Public Class frmWFSendReceive
                                         Try
                                             CMDTXT.Parameters.Clear()
                                             CMDTXT.Parameters.Add(New VistaDB.Provider.VistaDBParameter("@DateUPD", DateUPDRet))
-                                            CMDTXT.CommandText = "UPDATE LaborOutcomes SET hasChanges=0,requestSatisfied=1,DateUPD=@DateUPD WHERE idOutcome IN " & IDOutcomes & " AND idLabor IN " & IDLabors & " And idBudget = " & Organization.Budget.IdBudget
+                                            CMDTXT.Parameters.AddRange(Pairs.ToArray())
+                                            CMDTXT.CommandText = "UPDATE LaborOutcomes SET hasChanges=0,requestSatisfied=1,DateUPD=@DateUPD WHERE idOutcome IN " & IDOutcomes & " AND idLabor IN " & IDLabors & " AND (" & IDPairs.Substring(4) & ") And idBudget = " & Organization.Budget.IdBudget
                                             Conn.Open()
                                             CMDTXT.ExecuteNonQuery()
                                             UpdateProgress("Ολοκληρώθηκε.")
