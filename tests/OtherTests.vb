@@ -823,6 +823,39 @@ Public Class OtherTests
     End Sub
 
     ''' <summary>
+    ''' Of two units' submissions numbered 1 and 2, A's 1 and B's 2 are chosen and sent: only they are
+    ''' marked sent. While they go, the grid's menu offers no send, delete or reject, and Εύρεση is off.
+    ''' </summary>
+    <Test>
+    Public Sub WorkflowChosenSent()
+        NewDataFileWithYear()
+        Dim A As frmWFAssignments = UnitWithCodes()
+        Invoke(A, "mnuSendChanges_Click", Nothing, EventArgs.Empty)
+        WaitFor(Function() Messages.Contains("Η αποστολή των δεδομένων ολοκληρώθηκε με επιτυχία."), 30, "upload")
+        UnitSubmits(80D)
+        Dim F As frmWFSendReceive = Receive()
+        NewUnit(A, "Τμήμα Β", "TB01", "secret2")
+        Dim LaborA As Object = Query("SELECT idLabor FROM WorkFlowLabors WHERE Code='TA01'").Rows(0)(0), LaborB As Object = Query("SELECT idLabor FROM WorkFlowLabors WHERE Code='TB01'").Rows(0)(0)
+        For Each Other As Object() In {New Object() {2, LaborA, 81}, New Object() {1, LaborB, 82}, New Object() {2, LaborB, 83}}
+            Exec("INSERT INTO LaborOutcomes (idOutcome,idLabor,idBudget,idDrawingBudget,idOutcomeType,idInvoiceType,DateBill,Amount,SupAFM) SELECT @p0,@p1,idBudget,idDrawingBudget,idOutcomeType,idInvoiceType,DateBill,@p2,SupAFM FROM LaborOutcomes WHERE Amount=80", Other)
+        Next
+        Ctl(Of Button)(F, "btnSearch").PerformClick()
+        Pump()
+        Dim Grid As DataGridView = Ctl(Of DataGridView)(F, "grdItems")
+        Grid.ClearSelection()
+        For Each Row As DataGridViewRow In Grid.Rows
+            Row.Selected = CDec(Row.Cells("Amount").Value) = 80D OrElse CDec(Row.Cells("Amount").Value) = 83D
+        Next
+        Invoke(F, "mnuSend_Click", Nothing, EventArgs.Empty)
+        Invoke(F, "MNU_Opening", Nothing, New System.ComponentModel.CancelEventArgs())
+        Dim Offered = Function(Item As String) CType(Field(F, Item), ToolStripMenuItem).Enabled
+        Assert.IsFalse(Offered("mnuSend") Or Offered("mnuDelete") Or Offered("mnuReject") Or Ctl(Of Button)(F, "btnSearch").Enabled)
+        WaitFor(Function() Messages.Contains("Η αποστολή των κινήσεων ολοκληρώθηκε με επιτυχία."), 30, "send chosen")
+        Assert.AreEqual(0, Query("SELECT COUNT(*) FROM LaborOutcomes WHERE requestSatisfied=1 AND Amount IN (81,82)").Rows(0)(0))
+        Assert.AreEqual(2, Query("SELECT COUNT(*) FROM LaborOutcomes WHERE requestSatisfied=1 AND hasChanges=0 AND Amount IN (80,83)").Rows(0)(0))
+    End Sub
+
+    ''' <summary>
     ''' A unit's details are refused when its password is shorter than 6 characters or its code is
     ''' already used by another unit.
     ''' </summary>

@@ -619,6 +619,7 @@ Public Class frmWFSendReceive
         End If
         IsWorking = True
         WorkerState = WorkerStates.UploadData
+        btnSearch.Enabled = False
         btnReceive.Enabled = False
         btnSendAll.Enabled = False
 
@@ -701,9 +702,9 @@ Public Class frmWFSendReceive
             For Each ROW In grdItems.SelectedRows
                 If ROW.Cells("isApproved").Value Then HardCheck = True
             Next
-            mnuDelete.Enabled = Not HardCheck And Organization.Budget.IsActive And (LoggedUser.IsAdmin Or LoggedUser.EditData)
-            mnuReject.Enabled = Not HardCheck And Organization.Budget.IsActive And (LoggedUser.IsAdmin Or LoggedUser.EditData)
-            mnuSend.Enabled = Organization.Budget.IsActive And (LoggedUser.IsAdmin Or LoggedUser.EditData)
+            mnuDelete.Enabled = Not HardCheck And Not IsWorking And Organization.Budget.IsActive And (LoggedUser.IsAdmin Or LoggedUser.EditData)
+            mnuReject.Enabled = Not HardCheck And Not IsWorking And Organization.Budget.IsActive And (LoggedUser.IsAdmin Or LoggedUser.EditData)
+            mnuSend.Enabled = Not IsWorking And Organization.Budget.IsActive And (LoggedUser.IsAdmin Or LoggedUser.EditData)
         End If
     End Sub
 
