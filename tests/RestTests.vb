@@ -225,10 +225,15 @@ Public Class RestTests
         Dim Codes As ComboBox = Ctl(Of ComboBox)(F, "cboBudgetCodes")
         Dim Second As Integer = CInt(Query("SELECT idDrawingBudget FROM LaborOutcomes WHERE Amount=25").Rows(0)(0))
         Codes.SelectedItem = Codes.Items.Cast(Of cComboItem).First(Function(I) I.ID = Second)
-        ' Αιτιολογία offers the reasons of the chosen code.
-        Assert.AreEqual(Query("SELECT Title FROM LookupOutcomeTypes WHERE idDrawingBudget=" & Second & " ORDER BY Title").Rows(0)(0), Ctl(Of ComboBox)(F, "cboOutcomeTypes").Text)
+        ' Αιτιολογία offers 'all reasons' first, then the reasons of the chosen code; choosing one narrows the search.
+        Dim Reasons As ComboBox = Ctl(Of ComboBox)(F, "cboOutcomeTypes")
+        Assert.AreEqual("Όλες οι αιτιολογίες", Reasons.Text)
+        Assert.AreEqual(Query("SELECT Title FROM LookupOutcomeTypes WHERE idDrawingBudget=" & Second & " ORDER BY Title").Rows(0)(0), Reasons.Items(1).ToString())
         Search(F)
         Assert.AreEqual(25D, CDec(Grid.Rows.Cast(Of DataGridViewRow).Single().Cells("Amount").Value))
+        Reasons.SelectedIndex = 1
+        Search(F)
+        Assert.AreEqual(0, Grid.Rows.Count)
         Ctl(Of Button)(F, "btnClear").PerformClick()
         Ctl(Of DateTimePicker)(F, "DateFrom").Checked = True
         Ctl(Of DateTimePicker)(F, "DateFrom").Value = Date.Today.AddDays(1)

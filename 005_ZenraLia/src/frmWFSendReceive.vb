@@ -1150,6 +1150,7 @@ Public Class frmWFSendReceive
             Else
                 coll = tblOutcomeTypes.Select("idDrawingBudget=" & CType(cboBudgetCodes.SelectedItem, cComboItem).ID)
                 If coll.Length > 0 Then
+                    cboOutcomeTypes.Items.Add(New cComboItem("Όλες οι αιτιολογίες", 0))
                     For Each ROW In coll
                         ITM = New cComboItem(ROW)
                         cboOutcomeTypes.Items.Add(ITM)
