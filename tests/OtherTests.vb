@@ -824,7 +824,8 @@ Public Class OtherTests
 
     ''' <summary>
     ''' Of two units' submissions numbered 1 and 2, A's 1 and B's 2 are chosen and sent: only they are
-    ''' marked sent. While they go, the grid's menu offers no send, delete or reject, and Εύρεση is off.
+    ''' marked sent. While they go, the grid's menu offers no send, delete or reject, Εύρεση is off and
+    ''' the toolbar's Delete does nothing.
     ''' </summary>
     <Test>
     Public Sub WorkflowChosenSent()
@@ -850,6 +851,8 @@ Public Class OtherTests
         Invoke(F, "MNU_Opening", Nothing, New System.ComponentModel.CancelEventArgs())
         Dim Offered = Function(Item As String) CType(Field(F, Item), ToolStripMenuItem).Enabled
         Assert.IsFalse(Offered("mnuSend") Or Offered("mnuDelete") Or Offered("mnuReject") Or Ctl(Of Button)(F, "btnSearch").Enabled)
+        F.Delete()
+        Assert.IsFalse(Messages.Any(Function(M) M.StartsWith("Πρόκειται να σημανθούν")), "the toolbar's Delete while sending")
         WaitFor(Function() Messages.Contains("Η αποστολή των κινήσεων ολοκληρώθηκε με επιτυχία."), 30, "send chosen")
         Assert.AreEqual(0, Query("SELECT COUNT(*) FROM LaborOutcomes WHERE requestSatisfied=1 AND Amount IN (81,82)").Rows(0)(0))
         Assert.AreEqual(2, Query("SELECT COUNT(*) FROM LaborOutcomes WHERE requestSatisfied=1 AND hasChanges=0 AND Amount IN (80,83)").Rows(0)(0))

@@ -395,6 +395,8 @@ Public Class frmWFSendReceive
     End Sub
     Public Sub Delete()
         Dim ROW As DataGridViewRow = Nothing
+        ' The toolbar's Delete stays on while a check, download or upload runs.
+        If IsWorking Then Exit Sub
         If MsgBox("Πρόκειται να σημανθούν οι επιλεγμένες κινήσεις ως διεγραμμένες." & vbCrLf & "Μετά την ενέργεια αυτή, οι κινήσεις αυτές δα θα μπορούν πια να ενταλματοποιηθούν." & vbCrLf & MSGSure, MsgBoxStyle.YesNo, MSGActConfirm) = MsgBoxResult.No Then Exit Sub
         Exc = ""
         Try
