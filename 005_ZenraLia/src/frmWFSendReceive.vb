@@ -395,6 +395,8 @@ Public Class frmWFSendReceive
     End Sub
     Public Sub Delete()
         Dim ROW As DataGridViewRow = Nothing
+        ' The toolbar's Delete stays on while a check, download or upload runs.
+        If IsWorking Then Exit Sub
         If MsgBox("Πρόκειται να σημανθούν οι επιλεγμένες κινήσεις ως διεγραμμένες." & vbCrLf & "Μετά την ενέργεια αυτή, οι κινήσεις αυτές δα θα μπορούν πια να ενταλματοποιηθούν." & vbCrLf & MSGSure, MsgBoxStyle.YesNo, MSGActConfirm) = MsgBoxResult.No Then Exit Sub
         Exc = ""
         Try
@@ -619,6 +621,7 @@ Public Class frmWFSendReceive
         End If
         IsWorking = True
         WorkerState = WorkerStates.UploadData
+        btnSearch.Enabled = False
         btnReceive.Enabled = False
         btnSendAll.Enabled = False
 
@@ -701,9 +704,9 @@ Public Class frmWFSendReceive
             For Each ROW In grdItems.SelectedRows
                 If ROW.Cells("isApproved").Value Then HardCheck = True
             Next
-            mnuDelete.Enabled = Not HardCheck And Organization.Budget.IsActive And (LoggedUser.IsAdmin Or LoggedUser.EditData)
-            mnuReject.Enabled = Not HardCheck And Organization.Budget.IsActive And (LoggedUser.IsAdmin Or LoggedUser.EditData)
-            mnuSend.Enabled = Organization.Budget.IsActive And (LoggedUser.IsAdmin Or LoggedUser.EditData)
+            mnuDelete.Enabled = Not HardCheck And Not IsWorking And Organization.Budget.IsActive And (LoggedUser.IsAdmin Or LoggedUser.EditData)
+            mnuReject.Enabled = Not HardCheck And Not IsWorking And Organization.Budget.IsActive And (LoggedUser.IsAdmin Or LoggedUser.EditData)
+            mnuSend.Enabled = Not IsWorking And Organization.Budget.IsActive And (LoggedUser.IsAdmin Or LoggedUser.EditData)
         End If
     End Sub
 
@@ -844,9 +847,14 @@ Public Class frmWFSendReceive
                         Thread.Sleep(500)
                         Dim IDOutcomes As String = ""
                         Dim IDLabors As String = ""
+                        Dim IDPairs As String = ""
+                        Dim Pairs As New List(Of VistaDB.Provider.VistaDBParameter)
                         For Each Rq In SelectedRows
                             IDOutcomes = IDOutcomes & Rq.Cells("idOutcome").Value & ","
                             IDLabors = IDLabors & Rq.Cells("idLabor").Value & ","
+                            IDPairs = IDPairs & " OR (idOutcome=@O" & Rq.Index & " AND idLabor=@L" & Rq.Index & ")"
+                            Pairs.Add(New VistaDB.Provider.VistaDBParameter("@O" & Rq.Index, Rq.Cells("idOutcome").Value))
+                            Pairs.Add(New VistaDB.Provider.VistaDBParameter("@L" & Rq.Index, Rq.Cells("idLabor").Value))
                         Next
                         If IDOutcomes.Length > 0 And IDLabors.Length > 0 Then
                             IDOutcomes = IDOutcomes.Substring(0, IDOutcomes.LastIndexOf(","))
@@ -856,8 +864,10 @@ Public Class frmWFSendReceive
                             Try
                                 ClearDataset()
                                 DS = New DataSet
+                                cmdTXT.Parameters.Clear()
+                                cmdTXT.Parameters.AddRange(Pairs.ToArray())
                                 cmdTXT.CommandText = "SELECT idOfficial,idOutcome,idLabor,isDeleted,isApproved,isRejected,isCancelled,requestSatisfied,RejectReason,idDrawingBudget,idOutcomeType,idInvoiceType FROM LaborOutcomes " & _
-                                                     " WHERE idOutcome IN " & IDOutcomes & " AND idLabor IN " & IDLabors & " And idBudget = " & Organization.Budget.IdBudget
+                                                     " WHERE idOutcome IN " & IDOutcomes & " AND idLabor IN " & IDLabors & " AND (" & IDPairs.Substring(4) & ") And idBudget = " & Organization.Budget.IdBudget
                                 adGen.SelectCommand = cmdTXT
                                 Conn.Open()
                                 adGen.Fill(DS, "Outcomes")
@@ -865,6 +875,7 @@ Public Class frmWFSendReceive
                                 Exc = EX.Message
                             Finally
                                 Conn.Close()
+                                cmdTXT.Parameters.Clear()
                             End Try
                             If Exc.Length = 0 Then
                                 CNTA = 0
@@ -879,7 +890,8 @@ Public Class frmWFSendReceive
                                         Try
                                             CMDTXT.Parameters.Clear()
                                             CMDTXT.Parameters.Add(New VistaDB.Provider.VistaDBParameter("@DateUPD", DateUPDRet))
-                                            CMDTXT.CommandText = "UPDATE LaborOutcomes SET hasChanges=0,requestSatisfied=1,DateUPD=@DateUPD WHERE idOutcome IN " & IDOutcomes & " AND idLabor IN " & IDLabors & " And idBudget = " & Organization.Budget.IdBudget
+                                            CMDTXT.Parameters.AddRange(Pairs.ToArray())
+                                            CMDTXT.CommandText = "UPDATE LaborOutcomes SET hasChanges=0,requestSatisfied=1,DateUPD=@DateUPD WHERE idOutcome IN " & IDOutcomes & " AND idLabor IN " & IDLabors & " AND (" & IDPairs.Substring(4) & ") And idBudget = " & Organization.Budget.IdBudget
                                             Conn.Open()
                                             CMDTXT.ExecuteNonQuery()
                                             UpdateProgress("Ολοκληρώθηκε.")
@@ -1140,6 +1152,7 @@ Public Class frmWFSendReceive
             Else
                 coll = tblOutcomeTypes.Select("idDrawingBudget=" & CType(cboBudgetCodes.SelectedItem, cComboItem).ID)
                 If coll.Length > 0 Then
+                    cboOutcomeTypes.Items.Add(New cComboItem("Όλες οι αιτιολογίες", 0))
                     For Each ROW In coll
                         ITM = New cComboItem(ROW)
                         cboOutcomeTypes.Items.Add(ITM)
