@@ -286,10 +286,7 @@ Public Class CashTests
         fSupplier.Close()
         fSuppliers.Close()
         Dim F As frmOutcome = NewOutcome("100")
-        Dim Command As New VistaDB.Provider.VistaDBCommand With {.Connection = Conn, .CommandText = "UPDATE LookupSuppliers SET idCategory=0"}
-        Conn.Open()
-        Command.ExecuteNonQuery()
-        Conn.Close()
+        Exec("UPDATE LookupSuppliers SET idCategory=0")
         F.InitSupplier(CInt(Query("SELECT idSupplier FROM LookupSuppliers").Rows(0)(0)))
         Answer(DialogResult.Yes, DialogResult.No)
         F.Save()

@@ -208,6 +208,20 @@ Public Module Harness
         Return DS.Tables(0)
     End Function
 
+    ''' <summary>Runs a statement on the connected data file (what another job would have written).</summary>
+    Public Sub Exec(ByVal Sql As String, ByVal ParamArray Values() As Object)
+        Dim Command As New VistaDB.Provider.VistaDBCommand With {.Connection = Conn, .CommandText = Sql}
+        For i As Integer = 0 To Values.Length - 1
+            Command.Parameters.Add(New VistaDB.Provider.VistaDBParameter("@p" & i, Values(i)))
+        Next
+        Conn.Open()
+        Try
+            Command.ExecuteNonQuery()
+        Finally
+            Conn.Close()
+        End Try
+    End Sub
+
     ''' <summary>Closes the session as File → Αποσύνδεση does.</summary>
     Public Sub Disconnect()
         If fMain IsNot Nothing Then myMod.Disconnect()

@@ -15,20 +15,6 @@ Public Class OtherTests
         Disconnect()
     End Sub
 
-    ''' <summary>Runs a statement on the connected data file (what another job would have written).</summary>
-    Private Sub Exec(ByVal Sql As String, ByVal ParamArray Values() As Object)
-        Dim Command As New VistaDB.Provider.VistaDBCommand With {.Connection = Conn, .CommandText = Sql}
-        For i As Integer = 0 To Values.Length - 1
-            Command.Parameters.Add(New VistaDB.Provider.VistaDBParameter("@p" & i, Values(i)))
-        Next
-        Conn.Open()
-        Try
-            Command.ExecuteNonQuery()
-        Finally
-            Conn.Close()
-        End Try
-    End Sub
-
     ''' <summary>Clicks a main-window menu item and waits for the window it opens.</summary>
     Private Function Open(Of T As Form)(ByVal MenuName As String) As T
         Menu(MenuName)
@@ -136,10 +122,7 @@ Public Class OtherTests
         Assert.AreEqual(2, Search(Index).Rows.Count)
         Ctl(Of TextBox)(Index, "txtKeyword").Text = "Οδύσ*"
         Assert.AreEqual("Οδύσσεια", Search(Index).Rows.Cast(Of DataGridViewRow).Single().Cells("Title").Value)
-        Dim Command As New VistaDB.Provider.VistaDBCommand With {.Connection = Conn, .CommandText = "UPDATE tblBooks SET Comments='Οδύσσεια και Αντιγόνη' WHERE Title='Αντιγόνη'"}
-        Conn.Open()
-        Command.ExecuteNonQuery()
-        Conn.Close()
+        Exec("UPDATE tblBooks SET Comments='Οδύσσεια και Αντιγόνη' WHERE Title='Αντιγόνη'")
         Ctl(Of CheckBox)(Index, "chkInComments").Checked = True
         Assert.AreEqual(2, Search(Index).Rows.Count)
         Ctl(Of CheckBox)(Index, "chkInComments").Checked = False

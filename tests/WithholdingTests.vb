@@ -241,10 +241,7 @@ Public Class WithholdingTests
         Ctl(Of Button)(Open(TaxSt), "btnCreateStatement").PerformClick()
         WaitFor(Function() fOutcomeTax IsNot Nothing AndAlso fOutcomeTax.Visible, 10, "frmOutcomeTax")
         FillVoucher(fOutcomeTax, "Ταμείο Χωρίς Κατηγορία")
-        Dim Command As New VistaDB.Provider.VistaDBCommand With {.Connection = Conn, .CommandText = "UPDATE LookupSuppliers SET idCategory=0 WHERE Title = 'Ταμείο Χωρίς Κατηγορία'"}
-        Conn.Open()
-        Command.ExecuteNonQuery()
-        Conn.Close()
+        Exec("UPDATE LookupSuppliers SET idCategory=0 WHERE Title = 'Ταμείο Χωρίς Κατηγορία'")
         fOutcomeTax.InitSupplier(CInt(Scalar("SELECT idSupplier FROM LookupSuppliers WHERE Title = 'Ταμείο Χωρίς Κατηγορία'")))
         Answer(DialogResult.OK, DialogResult.Yes, DialogResult.No)
         Invoke(fOutcomeTax, "Save")
