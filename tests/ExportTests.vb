@@ -238,19 +238,23 @@ Public Class ExportTests
         Assert.IsTrue(C.Focused, C.Name & " has no focus")
     End Sub
 
-    ''' <summary>
-    ''' Εργαλεία → Στατιστικά εσόδων - εξόδων, tab Έσοδα: Νέο... on the groups tree named Title, the
-    ''' income codes whose text Pick accepts copied from the list and pasted into it. Returns the group node.
-    ''' </summary>
-    Private Function DefineGroup(ByVal Title As String, ByVal Pick As Func(Of ListViewItem, Boolean)) As TreeNode
+    ''' <summary>Εργαλεία → Στατιστικά εσόδων - εξόδων, tab Έσοδα: Νέο... on the groups tree, named Title. Returns the group node.</summary>
+    Private Function NewGroup(ByVal Title As String) As TreeNode
         If fMovementsAnalisys Is Nothing Then Menu("mnuMovementsAnalisys")
         WaitFor(Function() fMovementsAnalisys IsNot Nothing AndAlso fMovementsAnalisys.Visible, 10, "frmMovementsAnalisys")
-        Dim Tree As TreeView = Ctl(Of TreeView)(fMovementsAnalisys, "trIncomeGroups"), List As ListView = Ctl(Of ListView)(fMovementsAnalisys, "lstIncomeCodes")
+        Dim Tree As TreeView = Ctl(Of TreeView)(fMovementsAnalisys, "trIncomeGroups")
         FocusOn(Tree)
         ContextClick(fMovementsAnalisys, "mnuNew")
         Dim Group As TreeNode = CType(Field(fMovementsAnalisys, "TempNode"), TreeNode)
         ' The label typed into the new node, as its edit ends.
         Invoke(fMovementsAnalisys, "trIncomeGroups_AfterLabelEdit", Tree, New NodeLabelEditEventArgs(Group, Title))
+        Return Group
+    End Function
+
+    ''' <summary>A new income group named Title (NewGroup), the codes whose text Pick accepts copied from the list and pasted into it. Returns the group node.</summary>
+    Private Function DefineGroup(ByVal Title As String, ByVal Pick As Func(Of ListViewItem, Boolean)) As TreeNode
+        Dim Group As TreeNode = NewGroup(Title)
+        Dim Tree As TreeView = Ctl(Of TreeView)(fMovementsAnalisys, "trIncomeGroups"), List As ListView = Ctl(Of ListView)(fMovementsAnalisys, "lstIncomeCodes")
         For Each Item As ListViewItem In List.Items
             Item.Selected = Pick(Item)
         Next
@@ -290,13 +294,8 @@ Public Class ExportTests
     ''' <summary>Paste inserts the two codes copied, though another code was selected in the list before pasting.</summary>
     <Test>
     Public Sub StatisticsCopiedCodesKept()
-        If fMovementsAnalisys Is Nothing Then Menu("mnuMovementsAnalisys")
-        WaitFor(Function() fMovementsAnalisys IsNot Nothing AndAlso fMovementsAnalisys.Visible, 10, "frmMovementsAnalisys")
+        Dim Group As TreeNode = NewGroup("Αντιγραμμένοι")
         Dim Tree As TreeView = Ctl(Of TreeView)(fMovementsAnalisys, "trIncomeGroups"), List As ListView = Ctl(Of ListView)(fMovementsAnalisys, "lstIncomeCodes")
-        FocusOn(Tree)
-        ContextClick(fMovementsAnalisys, "mnuNew")
-        Dim Group As TreeNode = CType(Field(fMovementsAnalisys, "TempNode"), TreeNode)
-        Invoke(fMovementsAnalisys, "trIncomeGroups_AfterLabelEdit", Tree, New NodeLabelEditEventArgs(Group, "Αντιγραμμένοι"))
         ' The last codes, which the other tests leave listed, other than donations: two copied, a third clicked afterwards.
         Dim Free As List(Of ListViewItem) = List.Items.Cast(Of ListViewItem).Where(Function(I) Not I.SubItems(1).Text.Contains("Δωρεές")).Reverse().ToList()
         Dim Copied As String = String.Join(",", {CInt(Free(0).Tag), CInt(Free(1).Tag)}.OrderBy(Function(C) C))

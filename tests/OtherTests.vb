@@ -768,15 +768,20 @@ Public Class OtherTests
         Return F
     End Function
 
-    ''' <summary>An outcome submitted by a unit is received, stored with its supplier and shown in the list.</summary>
-    <Test>
-    Public Sub WorkflowSubmissionReceived()
-        NewDataFileWithYear()
+    ''' <summary>A unit with two codes uploaded, an outcome of 80 submitted by it (UnitSubmits) and received (Receive).</summary>
+    Private Function ReceivedSubmission() As frmWFSendReceive
         Dim A As frmWFAssignments = UnitWithCodes()
         Invoke(A, "mnuSendChanges_Click", Nothing, EventArgs.Empty)
         WaitFor(Function() Messages.Contains("Η αποστολή των δεδομένων ολοκληρώθηκε με επιτυχία."), 30, "upload")
         UnitSubmits(80D)
-        Dim F As frmWFSendReceive = Receive()
+        Return Receive()
+    End Function
+
+    ''' <summary>An outcome submitted by a unit is received, stored with its supplier and shown in the list.</summary>
+    <Test>
+    Public Sub WorkflowSubmissionReceived()
+        NewDataFileWithYear()
+        Dim F As frmWFSendReceive = ReceivedSubmission()
         Assert.AreEqual(80D, CDec(Query("SELECT Amount FROM LaborOutcomes").Rows(0)(0)))
         Assert.AreEqual(1, Query("SELECT COUNT(*) FROM LookupSuppliers WHERE AFM='094014201'").Rows(0)(0))
         Assert.AreEqual(1, Ctl(Of DataGridView)(F, "grdItems").Rows.Count)
@@ -786,11 +791,7 @@ Public Class OtherTests
     <Test>
     Public Sub WorkflowStateSentBack()
         NewDataFileWithYear()
-        Dim A As frmWFAssignments = UnitWithCodes()
-        Invoke(A, "mnuSendChanges_Click", Nothing, EventArgs.Empty)
-        WaitFor(Function() Messages.Contains("Η αποστολή των δεδομένων ολοκληρώθηκε με επιτυχία."), 30, "upload")
-        UnitSubmits(80D)
-        Dim F As frmWFSendReceive = Receive()
+        Dim F As frmWFSendReceive = ReceivedSubmission()
         Pick(Ctl(Of DataGridView)(F, "grdItems"), "Amount", Ctl(Of DataGridView)(F, "grdItems").Rows(0).Cells("Amount").Value)
         WhenShown(Of frmRejectReason)(Sub(R)
                                           Ctl(Of TextBox)(R, "txtReason").Text = "Λείπει το τιμολόγιο"
@@ -813,12 +814,8 @@ Public Class OtherTests
     <Test>
     Public Sub WorkflowChosenSent()
         NewDataFileWithYear()
-        Dim A As frmWFAssignments = UnitWithCodes()
-        Invoke(A, "mnuSendChanges_Click", Nothing, EventArgs.Empty)
-        WaitFor(Function() Messages.Contains("Η αποστολή των δεδομένων ολοκληρώθηκε με επιτυχία."), 30, "upload")
-        UnitSubmits(80D)
-        Dim F As frmWFSendReceive = Receive()
-        NewUnit(A, "Τμήμα Β", "TB01", "secret2")
+        Dim F As frmWFSendReceive = ReceivedSubmission()
+        NewUnit(fWFAssignments, "Τμήμα Β", "TB01", "secret2")
         Dim LaborA As Object = Query("SELECT idLabor FROM WorkFlowLabors WHERE Code='TA01'").Rows(0)(0), LaborB As Object = Query("SELECT idLabor FROM WorkFlowLabors WHERE Code='TB01'").Rows(0)(0)
         For Each Other As Object() In {New Object() {2, LaborA, 81}, New Object() {1, LaborB, 82}, New Object() {2, LaborB, 83}}
             Exec("INSERT INTO LaborOutcomes (idOutcome,idLabor,idBudget,idDrawingBudget,idOutcomeType,idInvoiceType,DateBill,Amount,SupAFM) SELECT @p0,@p1,idBudget,idDrawingBudget,idOutcomeType,idInvoiceType,DateBill,@p2,SupAFM FROM LaborOutcomes WHERE Amount=80", Other)
